@@ -1,0 +1,53 @@
+Partial Class Frmmain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lkbcpkcmx5 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkbygczywcx5 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkbkcrbdb5 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkbcpkchzb5 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkbkcbj5 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkbwjgcptj5 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkbzzcb5 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkbkccx5 As System.Windows.Forms.LinkLabel
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents lkbcpcx5 As System.Windows.Forms.LinkLabel
+    Friend WithEvents Label26 As System.Windows.Forms.Label
+    Friend WithEvents lkbckxx5 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkbdjzt5 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkbzzgx5 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkbgyslb5 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkbcpzl5 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkbgyszl5 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkbclzdzzs5 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkbclzdzzs1 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkbclzdzzs2 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkbxyfb2 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkbywdjbz2 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkbxyfb4 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkbywdjbz4 As System.Windows.Forms.LinkLabel
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents btncgxj_admin2 As System.Windows.Forms.Button
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents llbcgxj_dsh As System.Windows.Forms.LinkLabel
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents llbcgxj_wwc As System.Windows.Forms.LinkLabel
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents btncght_admin2 As System.Windows.Forms.Button
+    Friend WithEvents Label27 As System.Windows.Forms.Label
+    Friend WithEvents llbcght_dsh As System.Windows.Forms.LinkLabel
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+    Friend WithEvents llbcght_wwc As System.Windows.Forms.LinkLabel
+    Friend WithEvents Panel4 As System.Windows.Forms.Panel
+    Friend WithEvents Label30 As System.Windows.Forms.Label
+    Friend WithEvents llbcght_sendmessage As System.Windows.Forms.LinkLabel
+    Friend WithEvents Label29 As System.Windows.Forms.Label
+    Friend WithEvents llbcgxj_sendmessage As System.Windows.Forms.LinkLabel
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label31 As System.Windows.Forms.Label
+    Friend WithEvents llbcgdd_sendmessage As System.Windows.Forms.LinkLabel
+    Friend WithEvents btncgdd_admin2 As System.Windows.Forms.Button
+    Friend WithEvents Label32 As System.Windows.Forms.Label
+    Friend WithEvents llbcgdd_dsh As System.Windows.Forms.LinkLabel
+    Friend WithEvents Label33 As System.Windows.Forms.Label
+    Friend WithEvents llbcgdd_wwc As System.Windows.Forms.LinkLabel
+End Class

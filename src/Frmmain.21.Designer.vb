@@ -1,0 +1,52 @@
+Partial Class Frmmain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents 产品形态转换单查询ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 借取单查询ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 其它出库查询ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 其它入库查询ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents 采购询价单查询ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 采购合同查询ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 采购订单查询ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 采购到货单查询ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 采购验收单查询ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 采购入库单查询ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents 销售报价查询ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 销售合同查询ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 销售订单查询ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 销售出库单查询ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem13 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents 委托外加工单查询ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 外加工入库单查询ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 外加工出库单查询ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem16 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents 其它收入查询ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 费用支出查询ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Panel37 As System.Windows.Forms.Panel
+    Friend WithEvents Panel38 As System.Windows.Forms.Panel
+    Friend WithEvents UcLeft_Exit As Uc_Btn_Mid
+    Friend WithEvents Panel48 As System.Windows.Forms.Panel
+    Friend WithEvents UcLeft_xtgj As Uc_Btn_Mid
+    Friend WithEvents Panel47 As System.Windows.Forms.Panel
+    Friend WithEvents UcLeft_cwjs As Uc_Btn_Mid
+    Friend WithEvents Panel45 As System.Windows.Forms.Panel
+    Friend WithEvents UcLeft_ygjj As Uc_Btn_Mid
+    Friend WithEvents Panel44 As System.Windows.Forms.Panel
+    Friend WithEvents UcLeft_ckkc As Uc_Btn_Mid
+    Friend WithEvents Panel43 As System.Windows.Forms.Panel
+    Friend WithEvents UcLeft_xsyw As Uc_Btn_Mid
+    Friend WithEvents Panel42 As System.Windows.Forms.Panel
+    Friend WithEvents UcLeft_scgl As Uc_Btn_Mid
+    Friend WithEvents Panel41 As System.Windows.Forms.Panel
+    Friend WithEvents UcLeft_cgyw As Uc_Btn_Mid
+    Friend WithEvents Panel40 As System.Windows.Forms.Panel
+    Friend WithEvents UcLeft_base As Uc_Btn_Mid
+    Friend WithEvents Panel46 As System.Windows.Forms.Panel
+    Friend WithEvents Panel39 As System.Windows.Forms.Panel
+    Friend WithEvents 客户片区ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 物流公司ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 收款ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem17 As System.Windows.Forms.ToolStripSeparator
+End Class

@@ -1,0 +1,52 @@
+Partial Class Frmmain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip
+    Friend WithEvents ToolStripLBver As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ToolStripLBreg As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents Timelivdog As System.Windows.Forms.Timer
+    Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Friend WithEvents 基础数据维护ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 产品资料ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 产品辅助信息ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 产品类别ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents 单位ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 产品产地ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 产品品牌ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 货架号ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 其它属性ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents 客户信息ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 供应商信息ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 往来单位辅助信息ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 客户类别ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 供应商类别ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents 信用等级ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 经营范围ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 货款结算方式ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 发货方式ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents 仓库信息ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 结算方式ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 业务单据的备注ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents 收入类别ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 费用类别ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 采购业务ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem12 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents 销售业务ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents 仓库管理ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 库存盘点ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 库存转仓ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 库存报损ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 库存报废ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem41 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents 其它业务ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 其它收入ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 费用支出ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem18 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents 预付款单ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+End Class

@@ -1,0 +1,4 @@
+Partial Class Frmmain
+    Inherits System.Windows.Forms.Form
+
+End Class

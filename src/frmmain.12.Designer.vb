@@ -1,0 +1,53 @@
+Partial Class Frmmain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lkbgxwlslzj3 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkbgxwlxtzh3 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkbgxwlsh3 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkbgxwllz3 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkbglscgx3 As System.Windows.Forms.LinkLabel
+    Friend WithEvents Panbtn_xsyw As System.Windows.Forms.Panel
+    Friend WithEvents Panbtn_ckkc As System.Windows.Forms.Panel
+    Friend WithEvents Panbtn_ygjj As System.Windows.Forms.Panel
+    Friend WithEvents lkbygxx6 As System.Windows.Forms.LinkLabel
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents lkbgxdjb6 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkbbjsxm6 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkbjsgzxm6 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkbzjgzxm6 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkbckjjgz6 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkbckgzd6 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkbyggztj6 As System.Windows.Forms.LinkLabel
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents btngzd6 As System.Windows.Forms.Button
+    Friend WithEvents btnjjgz6 As System.Windows.Forms.Button
+    Friend WithEvents Panbtn_cwjs As System.Windows.Forms.Panel
+    Friend WithEvents lkbckskd7 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkbckfkd7 As System.Windows.Forms.LinkLabel
+    Friend WithEvents btngysjs7 As System.Windows.Forms.Button
+    Friend WithEvents btnkhjs7 As System.Windows.Forms.Button
+    Friend WithEvents lkbgysxx7 As System.Windows.Forms.LinkLabel
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents lkbkhxx7 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkbjsfs7 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkbfylb7 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkbsrlb7 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkbkhyszb7 As System.Windows.Forms.LinkLabel
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents btnfyzc7 As System.Windows.Forms.Button
+    Friend WithEvents btnqtsr7 As System.Windows.Forms.Button
+    Friend WithEvents lkbgysyfzb7 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkbgyswlmx7 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkbkhwlmx7 As System.Windows.Forms.LinkLabel
+    Friend WithEvents Panbtn_xtgj As System.Windows.Forms.Panel
+    Friend WithEvents lkbqcjz8 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkbhelp8 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkbxtrz8 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkbjz8 As System.Windows.Forms.LinkLabel
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents lkbabout8 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkbggczy8 As System.Windows.Forms.LinkLabel
+End Class

@@ -1,0 +1,51 @@
+Partial Class Frmmain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lkbdysz8 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkbygxx8 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkbxtsz8 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkbgsxx8 As System.Windows.Forms.LinkLabel
+    Friend WithEvents Panbtn_exit As System.Windows.Forms.Panel
+    Friend WithEvents ContextMenuStrip_jq As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents 借入ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 借入还回ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem27 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents 借出ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 借出还回ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lkbbb6 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkbinold8 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkbindata8 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkbclsall8 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkbxtcj8 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkbscdj8 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkbscgysdj8 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkbsckhdj8 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkbscbgsz8 As System.Windows.Forms.LinkLabel
+    Friend WithEvents ContextMenuStrip_indata As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents 从excel文件导入产品信息ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 从excel文件导入产品组装关系ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem31 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents 从excel文件导入客户信息ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 从excel文件导入供应商信息ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContextMenuStrip_qcjz As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents 录入商品的期初库存成本单价ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 录入客户的期初应收款ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 录入供应商的期初应付款ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem32 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents 结束期初ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lkbscgx1 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkbzzgx1 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkbgyszl1 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkbcpzl1 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkbkhzl1 As System.Windows.Forms.LinkLabel
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents lkbcpcx1 As System.Windows.Forms.LinkLabel
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents lkbckxx1 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkbzzcb1 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkbkccx1 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkbbb1 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkbcpxshz1 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkbcpcghz1 As System.Windows.Forms.LinkLabel
+End Class

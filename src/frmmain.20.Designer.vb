@@ -1,0 +1,56 @@
+Partial Class Frmmain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents llbsclc_wwc3 As System.Windows.Forms.LinkLabel
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents ContextMenuStrip_cwjs As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents llbre_load As System.Windows.Forms.LinkLabel
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents GroupBox29 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label105 As System.Windows.Forms.Label
+    Friend WithEvents llbxsck_sendmessage4 As System.Windows.Forms.LinkLabel
+    Friend WithEvents btnxsck4 As System.Windows.Forms.Button
+    Friend WithEvents Label106 As System.Windows.Forms.Label
+    Friend WithEvents llbxsck_dsh4 As System.Windows.Forms.LinkLabel
+    Friend WithEvents Label107 As System.Windows.Forms.Label
+    Friend WithEvents llbxsck_wwc4 As System.Windows.Forms.LinkLabel
+    Friend WithEvents Panel8 As System.Windows.Forms.Panel
+    Friend WithEvents Panel33 As System.Windows.Forms.Panel
+    Friend WithEvents Panel32 As System.Windows.Forms.Panel
+    Friend WithEvents Panel11 As System.Windows.Forms.Panel
+    Friend WithEvents Panel34 As System.Windows.Forms.Panel
+    Friend WithEvents GroupBox30 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label108 As System.Windows.Forms.Label
+    Friend WithEvents llbcgrk_sendmessage2 As System.Windows.Forms.LinkLabel
+    Friend WithEvents btncgrk_admin2 As System.Windows.Forms.Button
+    Friend WithEvents Label109 As System.Windows.Forms.Label
+    Friend WithEvents llbcgrk_dsh2 As System.Windows.Forms.LinkLabel
+    Friend WithEvents Label110 As System.Windows.Forms.Label
+    Friend WithEvents llbcgrk_wwc2 As System.Windows.Forms.LinkLabel
+    Friend WithEvents Panel35 As System.Windows.Forms.Panel
+    Friend WithEvents GroupBox31 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label111 As System.Windows.Forms.Label
+    Friend WithEvents llbcgys_sendmessage2 As System.Windows.Forms.LinkLabel
+    Friend WithEvents btncgys_admin2 As System.Windows.Forms.Button
+    Friend WithEvents Label112 As System.Windows.Forms.Label
+    Friend WithEvents llbcgys_dsh2 As System.Windows.Forms.LinkLabel
+    Friend WithEvents Label113 As System.Windows.Forms.Label
+    Friend WithEvents llbcgys_wwc2 As System.Windows.Forms.LinkLabel
+    Friend WithEvents Panel36 As System.Windows.Forms.Panel
+    Friend WithEvents GroupBox32 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label114 As System.Windows.Forms.Label
+    Friend WithEvents llbcgdh_sendmessage2 As System.Windows.Forms.LinkLabel
+    Friend WithEvents btncgdh_admin2 As System.Windows.Forms.Button
+    Friend WithEvents Label115 As System.Windows.Forms.Label
+    Friend WithEvents llbcgdh_dsh2 As System.Windows.Forms.LinkLabel
+    Friend WithEvents Label116 As System.Windows.Forms.Label
+    Friend WithEvents llbcgdh_wwc2 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkbcjzxwlgl3 As System.Windows.Forms.LinkLabel
+    Friend WithEvents 生产入库单查询ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 领料出库单查询ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 盘点单查询ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 报损单查询ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 报废单查询ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 转仓单查询ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 存货调价单查询ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+End Class

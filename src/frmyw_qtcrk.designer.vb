@@ -1,0 +1,1136 @@
+Partial Class frmyw_qtcrk
+    Inherits System.Windows.Forms.Form
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmyw_qtcrk))
+        Me.BtnHelp = New System.Windows.Forms.Button()
+        Me.Label4 = New System.Windows.Forms.Label()
+        Me.Label12 = New System.Windows.Forms.Label()
+        Me.Btnclose = New System.Windows.Forms.Button()
+        Me.lbckname = New System.Windows.Forms.Label()
+        Me.BtnPrn = New System.Windows.Forms.Button()
+        Me.Label3 = New System.Windows.Forms.Label()
+        Me.BtnDgvSet = New System.Windows.Forms.Button()
+        Me.BtnLook_History = New System.Windows.Forms.Button()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.BtnDj_Down = New System.Windows.Forms.Button()
+        Me.btnselect_yg = New System.Windows.Forms.Button()
+        Me.btnselect_kh = New System.Windows.Forms.Button()
+        Me.Label13 = New System.Windows.Forms.Label()
+        Me.cmbjqr = New System.Windows.Forms.ComboBox()
+        Me.cmbck = New System.Windows.Forms.ComboBox()
+        Me.BtnDj_Up = New System.Windows.Forms.Button()
+        Me.lbobject = New System.Windows.Forms.Label()
+        Me.panmenu = New System.Windows.Forms.Panel()
+        Me.cmbDj_State = New System.Windows.Forms.ComboBox()
+        Me.BtnEdit = New System.Windows.Forms.Button()
+        Me.Panel1 = New System.Windows.Forms.Panel()
+        Me.LBmain = New System.Windows.Forms.Label()
+        Me.LBZF_state = New System.Windows.Forms.Label()
+        Me.TxtDjbh = New System.Windows.Forms.TextBox()
+        Me.LbSh_State = New System.Windows.Forms.Label()
+        Me.CmbJsr = New lanrinia.comboboxYG()
+        Me.Panel5 = New System.Windows.Forms.Panel()
+        Me.lbdispic = New System.Windows.Forms.LinkLabel()
+        Me.Pansh = New System.Windows.Forms.Panel()
+        Me.lbshr = New System.Windows.Forms.Label()
+        Me.Label9 = New System.Windows.Forms.Label()
+        Me.Panel6 = New System.Windows.Forms.Panel()
+        Me.lbshrq = New System.Windows.Forms.Label()
+        Me.Label18 = New System.Windows.Forms.Label()
+        Me.Panzf = New System.Windows.Forms.Panel()
+        Me.Panel7 = New System.Windows.Forms.Panel()
+        Me.lbzfrq = New System.Windows.Forms.Label()
+        Me.Label17 = New System.Windows.Forms.Label()
+        Me.lbzfr = New System.Windows.Forms.Label()
+        Me.Label19 = New System.Windows.Forms.Label()
+        Me.BtnSelect_yggh = New System.Windows.Forms.Button()
+        Me.lbhjje = New System.Windows.Forms.Label()
+        Me.Label7 = New System.Windows.Forms.Label()
+        Me.cmbcrktype = New System.Windows.Forms.ComboBox()
+        Me.lbcrktype = New System.Windows.Forms.Label()
+        Me.btnselect_gys = New System.Windows.Forms.Button()
+        Me.lbhjcb = New System.Windows.Forms.Label()
+        Me.lbhjzl = New System.Windows.Forms.Label()
+        Me.Lbgh = New System.Windows.Forms.Label()
+        Me.LBhjsl = New System.Windows.Forms.Label()
+        Me.Label6 = New System.Windows.Forms.Label()
+        Me.Label14 = New System.Windows.Forms.Label()
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.cmbdjbz = New System.Windows.Forms.ComboBox()
+        Me.Label10 = New System.Windows.Forms.Label()
+        Me.Label11 = New System.Windows.Forms.Label()
+        Me.DTPrq = New System.Windows.Forms.DateTimePicker()
+        Me.Label29 = New System.Windows.Forms.Label()
+        Me.Panel3 = New System.Windows.Forms.Panel()
+        Me.DGV = New lanrinia.DataGridViewYwDj()
+        Me.ToolStripMenuItem5 = New System.Windows.Forms.ToolStripSeparator()
+        Me.删除产品间的空行ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.删除选中行ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.删除所有空行ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.查看产品ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ContextMenuStrip_Edit = New System.Windows.Forms.ContextMenuStrip(Me.components)
+        Me.插入空行ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem4 = New System.Windows.Forms.ToolStripSeparator()
+        Me.清空表格ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.相同产品的数量合并为一行ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem2 = New System.Windows.Forms.ToolStripSeparator()
+        Me.上移ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.下移ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem1 = New System.Windows.Forms.ToolStripSeparator()
+        Me.导入ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.以对话框方式录入便于条形码扫描操作ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.BtnSave = New System.Windows.Forms.Button()
+        Me.Panel2 = New System.Windows.Forms.Panel()
+        Me.btnrktype = New System.Windows.Forms.Button()
+        Me.btncktype = New System.Windows.Forms.Button()
+        Me.btnfind_dj = New System.Windows.Forms.Button()
+        Me.Pan_btn = New System.Windows.Forms.Panel()
+        Me.Pansend = New System.Windows.Forms.Panel()
+        Me.Pansendstate = New System.Windows.Forms.Panel()
+        Me.lbDj_Staterq = New System.Windows.Forms.Label()
+        Me.lbrecrq = New System.Windows.Forms.Label()
+        Me.Label20 = New System.Windows.Forms.Label()
+        Me.Label21 = New System.Windows.Forms.Label()
+        Me.Pansendywlx = New System.Windows.Forms.Panel()
+        Me.cmbsendbz = New System.Windows.Forms.ComboBox()
+        Me.Label25 = New System.Windows.Forms.Label()
+        Me.cmbsendywlx = New System.Windows.Forms.ComboBox()
+        Me.Label22 = New System.Windows.Forms.Label()
+        Me.UC_ywdj_pic_list1 = New lanrinia.UC_ywdj_pic_list()
+        Me.查看产品图片ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.Panel1.SuspendLayout()
+        Me.Panel5.SuspendLayout()
+        Me.Pansh.SuspendLayout()
+        Me.Panzf.SuspendLayout()
+        Me.Panel3.SuspendLayout()
+        CType(Me.DGV, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.ContextMenuStrip_Edit.SuspendLayout()
+        Me.Panel2.SuspendLayout()
+        Me.Pan_btn.SuspendLayout()
+        Me.Pansend.SuspendLayout()
+        Me.Pansendstate.SuspendLayout()
+        Me.Pansendywlx.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'BtnHelp
+        '
+        Me.BtnHelp.AutoSize = True
+        Me.BtnHelp.Dock = System.Windows.Forms.DockStyle.Left
+        Me.BtnHelp.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.BtnHelp.Location = New System.Drawing.Point(777, 5)
+        Me.BtnHelp.Name = "BtnHelp"
+        Me.BtnHelp.Size = New System.Drawing.Size(72, 30)
+        Me.BtnHelp.TabIndex = 10
+        Me.BtnHelp.Text = "&H 帮助"
+        Me.BtnHelp.UseVisualStyleBackColor = True
+        '
+        'Label4
+        '
+        Me.Label4.AutoSize = True
+        Me.Label4.Font = New System.Drawing.Font("宋体", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.Label4.Location = New System.Drawing.Point(524, 142)
+        Me.Label4.Name = "Label4"
+        Me.Label4.Size = New System.Drawing.Size(149, 12)
+        Me.Label4.TabIndex = 792
+        Me.Label4.Text = "只用来统计产品的进出数量"
+        '
+        'Label12
+        '
+        Me.Label12.AutoSize = True
+        Me.Label12.Location = New System.Drawing.Point(524, 14)
+        Me.Label12.Name = "Label12"
+        Me.Label12.Size = New System.Drawing.Size(59, 12)
+        Me.Label12.TabIndex = 779
+        Me.Label12.Text = "制单工号:"
+        '
+        'Btnclose
+        '
+        Me.Btnclose.AutoSize = True
+        Me.Btnclose.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.Btnclose.Dock = System.Windows.Forms.DockStyle.Left
+        Me.Btnclose.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.Btnclose.Location = New System.Drawing.Point(849, 5)
+        Me.Btnclose.Name = "Btnclose"
+        Me.Btnclose.Size = New System.Drawing.Size(66, 30)
+        Me.Btnclose.TabIndex = 11
+        Me.Btnclose.Text = "&X 关闭"
+        Me.Btnclose.UseVisualStyleBackColor = True
+        '
+        'lbckname
+        '
+        Me.lbckname.AutoSize = True
+        Me.lbckname.Location = New System.Drawing.Point(14, 48)
+        Me.lbckname.Name = "lbckname"
+        Me.lbckname.Size = New System.Drawing.Size(59, 12)
+        Me.lbckname.TabIndex = 767
+        Me.lbckname.Text = "出货仓库:"
+        '
+        'BtnPrn
+        '
+        Me.BtnPrn.AutoSize = True
+        Me.BtnPrn.Dock = System.Windows.Forms.DockStyle.Left
+        Me.BtnPrn.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.BtnPrn.Location = New System.Drawing.Point(690, 5)
+        Me.BtnPrn.Name = "BtnPrn"
+        Me.BtnPrn.Size = New System.Drawing.Size(87, 30)
+        Me.BtnPrn.TabIndex = 9
+        Me.BtnPrn.Text = "&P 打印、导出"
+        Me.BtnPrn.UseVisualStyleBackColor = True
+        '
+        'Label3
+        '
+        Me.Label3.AutoSize = True
+        Me.Label3.Location = New System.Drawing.Point(268, 103)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(59, 12)
+        Me.Label3.TabIndex = 765
+        Me.Label3.Text = "单据状态:"
+        '
+        'BtnDgvSet
+        '
+        Me.BtnDgvSet.AutoSize = True
+        Me.BtnDgvSet.Dock = System.Windows.Forms.DockStyle.Left
+        Me.BtnDgvSet.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.BtnDgvSet.Location = New System.Drawing.Point(624, 5)
+        Me.BtnDgvSet.Name = "BtnDgvSet"
+        Me.BtnDgvSet.Size = New System.Drawing.Size(66, 30)
+        Me.BtnDgvSet.TabIndex = 8
+        Me.BtnDgvSet.Text = "表格设置"
+        Me.BtnDgvSet.UseVisualStyleBackColor = True
+        '
+        'BtnLook_History
+        '
+        Me.BtnLook_History.AutoSize = True
+        Me.BtnLook_History.Dock = System.Windows.Forms.DockStyle.Left
+        Me.BtnLook_History.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.BtnLook_History.Location = New System.Drawing.Point(537, 5)
+        Me.BtnLook_History.Name = "BtnLook_History"
+        Me.BtnLook_History.Size = New System.Drawing.Size(87, 30)
+        Me.BtnLook_History.TabIndex = 7
+        Me.BtnLook_History.Text = "查看单据历史"
+        Me.BtnLook_History.UseVisualStyleBackColor = True
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.Font = New System.Drawing.Font("宋体", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.Label1.Location = New System.Drawing.Point(524, 127)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(185, 12)
+        Me.Label1.TabIndex = 791
+        Me.Label1.Text = "此业务不影响客户、供应商的欠款"
+        '
+        'BtnDj_Down
+        '
+        Me.BtnDj_Down.AutoSize = True
+        Me.BtnDj_Down.Dock = System.Windows.Forms.DockStyle.Left
+        Me.BtnDj_Down.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.BtnDj_Down.Location = New System.Drawing.Point(204, 5)
+        Me.BtnDj_Down.Name = "BtnDj_Down"
+        Me.BtnDj_Down.Size = New System.Drawing.Size(66, 30)
+        Me.BtnDj_Down.TabIndex = 3
+        Me.BtnDj_Down.Text = "F4 下单"
+        Me.BtnDj_Down.UseVisualStyleBackColor = True
+        '
+        'btnselect_yg
+        '
+        Me.btnselect_yg.AutoSize = True
+        Me.btnselect_yg.Image = My.Resources.Resources.放大镜
+        Me.btnselect_yg.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.btnselect_yg.Location = New System.Drawing.Point(449, 38)
+        Me.btnselect_yg.Name = "btnselect_yg"
+        Me.btnselect_yg.Size = New System.Drawing.Size(52, 22)
+        Me.btnselect_yg.TabIndex = 7
+        Me.btnselect_yg.Text = "员工"
+        Me.btnselect_yg.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.btnselect_yg.UseVisualStyleBackColor = True
+        '
+        'btnselect_kh
+        '
+        Me.btnselect_kh.AutoSize = True
+        Me.btnselect_kh.Image = My.Resources.Resources.放大镜
+        Me.btnselect_kh.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.btnselect_kh.Location = New System.Drawing.Point(331, 38)
+        Me.btnselect_kh.Name = "btnselect_kh"
+        Me.btnselect_kh.Size = New System.Drawing.Size(52, 22)
+        Me.btnselect_kh.TabIndex = 5
+        Me.btnselect_kh.Text = "客户"
+        Me.btnselect_kh.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.btnselect_kh.UseVisualStyleBackColor = True
+        '
+        'Label13
+        '
+        Me.Label13.AutoSize = True
+        Me.Label13.Font = New System.Drawing.Font("宋体", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.Label13.Location = New System.Drawing.Point(524, 35)
+        Me.Label13.Name = "Label13"
+        Me.Label13.Size = New System.Drawing.Size(59, 12)
+        Me.Label13.TabIndex = 777
+        Me.Label13.Text = "数量合计:"
+        '
+        'cmbjqr
+        '
+        Me.cmbjqr.DropDownStyle = System.Windows.Forms.ComboBoxStyle.Simple
+        Me.cmbjqr.Enabled = False
+        Me.cmbjqr.FormattingEnabled = True
+        Me.cmbjqr.Location = New System.Drawing.Point(331, 14)
+        Me.cmbjqr.Margin = New System.Windows.Forms.Padding(2)
+        Me.cmbjqr.Name = "cmbjqr"
+        Me.cmbjqr.Size = New System.Drawing.Size(167, 19)
+        Me.cmbjqr.TabIndex = 4
+        '
+        'cmbck
+        '
+        Me.cmbck.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.Suggest
+        Me.cmbck.AutoCompleteSource = System.Windows.Forms.AutoCompleteSource.ListItems
+        Me.cmbck.FormattingEnabled = True
+        Me.cmbck.Location = New System.Drawing.Point(83, 41)
+        Me.cmbck.Name = "cmbck"
+        Me.cmbck.Size = New System.Drawing.Size(148, 20)
+        Me.cmbck.Sorted = True
+        Me.cmbck.TabIndex = 1
+        '
+        'BtnDj_Up
+        '
+        Me.BtnDj_Up.AutoSize = True
+        Me.BtnDj_Up.Dock = System.Windows.Forms.DockStyle.Left
+        Me.BtnDj_Up.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.BtnDj_Up.Location = New System.Drawing.Point(138, 5)
+        Me.BtnDj_Up.Name = "BtnDj_Up"
+        Me.BtnDj_Up.Size = New System.Drawing.Size(66, 30)
+        Me.BtnDj_Up.TabIndex = 2
+        Me.BtnDj_Up.Text = "F3 上单"
+        Me.BtnDj_Up.UseVisualStyleBackColor = True
+        '
+        'lbobject
+        '
+        Me.lbobject.AutoSize = True
+        Me.lbobject.Location = New System.Drawing.Point(268, 21)
+        Me.lbobject.Name = "lbobject"
+        Me.lbobject.Size = New System.Drawing.Size(47, 12)
+        Me.lbobject.TabIndex = 774
+        Me.lbobject.Text = "接收人:"
+        '
+        'panmenu
+        '
+        Me.panmenu.BackColor = System.Drawing.Color.Gray
+        Me.panmenu.Dock = System.Windows.Forms.DockStyle.Left
+        Me.panmenu.Location = New System.Drawing.Point(0, 35)
+        Me.panmenu.Margin = New System.Windows.Forms.Padding(2)
+        Me.panmenu.Name = "panmenu"
+        Me.panmenu.Size = New System.Drawing.Size(8, 595)
+        Me.panmenu.TabIndex = 778
+        '
+        'cmbDj_State
+        '
+        Me.cmbDj_State.FormattingEnabled = True
+        Me.cmbDj_State.Location = New System.Drawing.Point(331, 97)
+        Me.cmbDj_State.Margin = New System.Windows.Forms.Padding(2)
+        Me.cmbDj_State.Name = "cmbDj_State"
+        Me.cmbDj_State.Size = New System.Drawing.Size(167, 20)
+        Me.cmbDj_State.TabIndex = 9
+        '
+        'BtnEdit
+        '
+        Me.BtnEdit.AutoSize = True
+        Me.BtnEdit.Dock = System.Windows.Forms.DockStyle.Left
+        Me.BtnEdit.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.BtnEdit.Location = New System.Drawing.Point(70, 5)
+        Me.BtnEdit.Name = "BtnEdit"
+        Me.BtnEdit.Size = New System.Drawing.Size(68, 30)
+        Me.BtnEdit.TabIndex = 1
+        Me.BtnEdit.Text = "&F 功能▼"
+        Me.BtnEdit.UseVisualStyleBackColor = True
+        '
+        'Panel1
+        '
+        Me.Panel1.BackColor = System.Drawing.Color.FromArgb(CType(CType(128, Byte), Integer), CType(CType(128, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.Panel1.Controls.Add(Me.LBmain)
+        Me.Panel1.Dock = System.Windows.Forms.DockStyle.Top
+        Me.Panel1.Location = New System.Drawing.Point(0, 0)
+        Me.Panel1.Name = "Panel1"
+        Me.Panel1.Size = New System.Drawing.Size(934, 35)
+        Me.Panel1.TabIndex = 777
+        '
+        'LBmain
+        '
+        Me.LBmain.AutoSize = True
+        Me.LBmain.Font = New System.Drawing.Font("宋体", 15.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.LBmain.Location = New System.Drawing.Point(10, 7)
+        Me.LBmain.Name = "LBmain"
+        Me.LBmain.Size = New System.Drawing.Size(51, 20)
+        Me.LBmain.TabIndex = 0
+        Me.LBmain.Text = "借取"
+        '
+        'LBZF_state
+        '
+        Me.LBZF_state.AutoSize = True
+        Me.LBZF_state.Font = New System.Drawing.Font("楷体", 15.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.LBZF_state.ForeColor = System.Drawing.Color.Red
+        Me.LBZF_state.Location = New System.Drawing.Point(689, 50)
+        Me.LBZF_state.Name = "LBZF_state"
+        Me.LBZF_state.Size = New System.Drawing.Size(72, 20)
+        Me.LBZF_state.TabIndex = 753
+        Me.LBZF_state.Text = "已作废"
+        '
+        'TxtDjbh
+        '
+        Me.TxtDjbh.Location = New System.Drawing.Point(83, 95)
+        Me.TxtDjbh.Margin = New System.Windows.Forms.Padding(2)
+        Me.TxtDjbh.Name = "TxtDjbh"
+        Me.TxtDjbh.Size = New System.Drawing.Size(148, 21)
+        Me.TxtDjbh.TabIndex = 3
+        '
+        'LbSh_State
+        '
+        Me.LbSh_State.AutoSize = True
+        Me.LbSh_State.Font = New System.Drawing.Font("楷体", 15.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.LbSh_State.ForeColor = System.Drawing.Color.Red
+        Me.LbSh_State.Location = New System.Drawing.Point(689, 15)
+        Me.LbSh_State.Name = "LbSh_State"
+        Me.LbSh_State.Size = New System.Drawing.Size(72, 20)
+        Me.LbSh_State.TabIndex = 750
+        Me.LbSh_State.Text = "待审核"
+        '
+        'CmbJsr
+        '
+        Me.CmbJsr.FormattingEnabled = True
+        Me.CmbJsr.Location = New System.Drawing.Point(83, 69)
+        Me.CmbJsr.Margin = New System.Windows.Forms.Padding(2)
+        Me.CmbJsr.Name = "CmbJsr"
+        Me.CmbJsr.Size = New System.Drawing.Size(118, 20)
+        Me.CmbJsr.TabIndex = 2
+        '
+        'Panel5
+        '
+        Me.Panel5.Controls.Add(Me.lbdispic)
+        Me.Panel5.Controls.Add(Me.Pansh)
+        Me.Panel5.Controls.Add(Me.Panzf)
+        Me.Panel5.Controls.Add(Me.BtnSelect_yggh)
+        Me.Panel5.Controls.Add(Me.lbhjje)
+        Me.Panel5.Controls.Add(Me.Label7)
+        Me.Panel5.Controls.Add(Me.cmbcrktype)
+        Me.Panel5.Controls.Add(Me.lbcrktype)
+        Me.Panel5.Controls.Add(Me.Label4)
+        Me.Panel5.Controls.Add(Me.Label1)
+        Me.Panel5.Controls.Add(Me.btnselect_yg)
+        Me.Panel5.Controls.Add(Me.btnselect_kh)
+        Me.Panel5.Controls.Add(Me.btnselect_gys)
+        Me.Panel5.Controls.Add(Me.lbhjcb)
+        Me.Panel5.Controls.Add(Me.lbhjzl)
+        Me.Panel5.Controls.Add(Me.Lbgh)
+        Me.Panel5.Controls.Add(Me.LBhjsl)
+        Me.Panel5.Controls.Add(Me.Label6)
+        Me.Panel5.Controls.Add(Me.Label14)
+        Me.Panel5.Controls.Add(Me.Label12)
+        Me.Panel5.Controls.Add(Me.Label13)
+        Me.Panel5.Controls.Add(Me.cmbjqr)
+        Me.Panel5.Controls.Add(Me.lbobject)
+        Me.Panel5.Controls.Add(Me.cmbck)
+        Me.Panel5.Controls.Add(Me.lbckname)
+        Me.Panel5.Controls.Add(Me.cmbDj_State)
+        Me.Panel5.Controls.Add(Me.Label3)
+        Me.Panel5.Controls.Add(Me.LBZF_state)
+        Me.Panel5.Controls.Add(Me.TxtDjbh)
+        Me.Panel5.Controls.Add(Me.LbSh_State)
+        Me.Panel5.Controls.Add(Me.CmbJsr)
+        Me.Panel5.Controls.Add(Me.Label2)
+        Me.Panel5.Controls.Add(Me.cmbdjbz)
+        Me.Panel5.Controls.Add(Me.Label10)
+        Me.Panel5.Controls.Add(Me.Label11)
+        Me.Panel5.Controls.Add(Me.DTPrq)
+        Me.Panel5.Controls.Add(Me.Label29)
+        Me.Panel5.Dock = System.Windows.Forms.DockStyle.Top
+        Me.Panel5.Location = New System.Drawing.Point(0, 0)
+        Me.Panel5.Margin = New System.Windows.Forms.Padding(2)
+        Me.Panel5.Name = "Panel5"
+        Me.Panel5.Size = New System.Drawing.Size(926, 174)
+        Me.Panel5.TabIndex = 0
+        '
+        'lbdispic
+        '
+        Me.lbdispic.AutoSize = True
+        Me.lbdispic.Location = New System.Drawing.Point(82, 155)
+        Me.lbdispic.Name = "lbdispic"
+        Me.lbdispic.Size = New System.Drawing.Size(119, 12)
+        Me.lbdispic.TabIndex = 893
+        Me.lbdispic.TabStop = True
+        Me.lbdispic.Text = "点击添加单据图片 ▼"
+        '
+        'Pansh
+        '
+        Me.Pansh.Controls.Add(Me.lbshr)
+        Me.Pansh.Controls.Add(Me.Label9)
+        Me.Pansh.Controls.Add(Me.Panel6)
+        Me.Pansh.Controls.Add(Me.lbshrq)
+        Me.Pansh.Controls.Add(Me.Label18)
+        Me.Pansh.Location = New System.Drawing.Point(764, 12)
+        Me.Pansh.Margin = New System.Windows.Forms.Padding(2)
+        Me.Pansh.Name = "Pansh"
+        Me.Pansh.Size = New System.Drawing.Size(332, 22)
+        Me.Pansh.TabIndex = 882
+        Me.Pansh.Visible = False
+        '
+        'lbshr
+        '
+        Me.lbshr.AutoSize = True
+        Me.lbshr.Font = New System.Drawing.Font("宋体", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.lbshr.Location = New System.Drawing.Point(207, 5)
+        Me.lbshr.Name = "lbshr"
+        Me.lbshr.Size = New System.Drawing.Size(75, 12)
+        Me.lbshr.TabIndex = 878
+        Me.lbshr.Text = "2017-10-26"
+        '
+        'Label9
+        '
+        Me.Label9.AutoSize = True
+        Me.Label9.Location = New System.Drawing.Point(156, 5)
+        Me.Label9.Name = "Label9"
+        Me.Label9.Size = New System.Drawing.Size(47, 12)
+        Me.Label9.TabIndex = 877
+        Me.Label9.Text = "操作人:"
+        '
+        'Panel6
+        '
+        Me.Panel6.BackColor = System.Drawing.Color.Black
+        Me.Panel6.Location = New System.Drawing.Point(9, 19)
+        Me.Panel6.Margin = New System.Windows.Forms.Padding(2)
+        Me.Panel6.Name = "Panel6"
+        Me.Panel6.Size = New System.Drawing.Size(304, 1)
+        Me.Panel6.TabIndex = 876
+        '
+        'lbshrq
+        '
+        Me.lbshrq.AutoSize = True
+        Me.lbshrq.Font = New System.Drawing.Font("宋体", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.lbshrq.Location = New System.Drawing.Point(68, 5)
+        Me.lbshrq.Name = "lbshrq"
+        Me.lbshrq.Size = New System.Drawing.Size(75, 12)
+        Me.lbshrq.TabIndex = 873
+        Me.lbshrq.Text = "2017-10-26"
+        '
+        'Label18
+        '
+        Me.Label18.AutoSize = True
+        Me.Label18.Location = New System.Drawing.Point(5, 5)
+        Me.Label18.Name = "Label18"
+        Me.Label18.Size = New System.Drawing.Size(59, 12)
+        Me.Label18.TabIndex = 872
+        Me.Label18.Text = "审核日期:"
+        '
+        'Panzf
+        '
+        Me.Panzf.Controls.Add(Me.Panel7)
+        Me.Panzf.Controls.Add(Me.lbzfrq)
+        Me.Panzf.Controls.Add(Me.Label17)
+        Me.Panzf.Controls.Add(Me.lbzfr)
+        Me.Panzf.Controls.Add(Me.Label19)
+        Me.Panzf.Location = New System.Drawing.Point(764, 48)
+        Me.Panzf.Margin = New System.Windows.Forms.Padding(2)
+        Me.Panzf.Name = "Panzf"
+        Me.Panzf.Size = New System.Drawing.Size(332, 22)
+        Me.Panzf.TabIndex = 881
+        Me.Panzf.Visible = False
+        '
+        'Panel7
+        '
+        Me.Panel7.BackColor = System.Drawing.Color.Black
+        Me.Panel7.Location = New System.Drawing.Point(9, 19)
+        Me.Panel7.Margin = New System.Windows.Forms.Padding(2)
+        Me.Panel7.Name = "Panel7"
+        Me.Panel7.Size = New System.Drawing.Size(304, 1)
+        Me.Panel7.TabIndex = 876
+        '
+        'lbzfrq
+        '
+        Me.lbzfrq.AutoSize = True
+        Me.lbzfrq.Font = New System.Drawing.Font("宋体", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.lbzfrq.Location = New System.Drawing.Point(68, 5)
+        Me.lbzfrq.Name = "lbzfrq"
+        Me.lbzfrq.Size = New System.Drawing.Size(75, 12)
+        Me.lbzfrq.TabIndex = 875
+        Me.lbzfrq.Text = "2017-10-26"
+        '
+        'Label17
+        '
+        Me.Label17.AutoSize = True
+        Me.Label17.Location = New System.Drawing.Point(156, 5)
+        Me.Label17.Name = "Label17"
+        Me.Label17.Size = New System.Drawing.Size(47, 12)
+        Me.Label17.TabIndex = 874
+        Me.Label17.Text = "操作人:"
+        '
+        'lbzfr
+        '
+        Me.lbzfr.AutoSize = True
+        Me.lbzfr.Font = New System.Drawing.Font("宋体", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.lbzfr.Location = New System.Drawing.Point(207, 5)
+        Me.lbzfr.Name = "lbzfr"
+        Me.lbzfr.Size = New System.Drawing.Size(75, 12)
+        Me.lbzfr.TabIndex = 873
+        Me.lbzfr.Text = "2017-10-26"
+        '
+        'Label19
+        '
+        Me.Label19.AutoSize = True
+        Me.Label19.Location = New System.Drawing.Point(5, 5)
+        Me.Label19.Name = "Label19"
+        Me.Label19.Size = New System.Drawing.Size(59, 12)
+        Me.Label19.TabIndex = 872
+        Me.Label19.Text = "作废日期:"
+        '
+        'BtnSelect_yggh
+        '
+        Me.BtnSelect_yggh.Image = My.Resources.Resources.放大镜
+        Me.BtnSelect_yggh.Location = New System.Drawing.Point(206, 68)
+        Me.BtnSelect_yggh.Name = "BtnSelect_yggh"
+        Me.BtnSelect_yggh.Size = New System.Drawing.Size(25, 19)
+        Me.BtnSelect_yggh.TabIndex = 863
+        Me.BtnSelect_yggh.UseVisualStyleBackColor = True
+        '
+        'lbhjje
+        '
+        Me.lbhjje.AutoSize = True
+        Me.lbhjje.Font = New System.Drawing.Font("宋体", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.lbhjje.Location = New System.Drawing.Point(587, 57)
+        Me.lbhjje.Name = "lbhjje"
+        Me.lbhjje.Size = New System.Drawing.Size(29, 12)
+        Me.lbhjje.TabIndex = 798
+        Me.lbhjje.Text = "0.00"
+        '
+        'Label7
+        '
+        Me.Label7.AutoSize = True
+        Me.Label7.Font = New System.Drawing.Font("宋体", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.Label7.Location = New System.Drawing.Point(524, 57)
+        Me.Label7.Name = "Label7"
+        Me.Label7.Size = New System.Drawing.Size(59, 12)
+        Me.Label7.TabIndex = 797
+        Me.Label7.Text = "金额合计:"
+        '
+        'cmbcrktype
+        '
+        Me.cmbcrktype.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbcrktype.FormattingEnabled = True
+        Me.cmbcrktype.Location = New System.Drawing.Point(83, 14)
+        Me.cmbcrktype.Margin = New System.Windows.Forms.Padding(2)
+        Me.cmbcrktype.Name = "cmbcrktype"
+        Me.cmbcrktype.Size = New System.Drawing.Size(148, 20)
+        Me.cmbcrktype.TabIndex = 0
+        '
+        'lbcrktype
+        '
+        Me.lbcrktype.AutoSize = True
+        Me.lbcrktype.Location = New System.Drawing.Point(14, 20)
+        Me.lbcrktype.Name = "lbcrktype"
+        Me.lbcrktype.Size = New System.Drawing.Size(59, 12)
+        Me.lbcrktype.TabIndex = 794
+        Me.lbcrktype.Text = "出库类型:"
+        '
+        'btnselect_gys
+        '
+        Me.btnselect_gys.AutoSize = True
+        Me.btnselect_gys.Image = My.Resources.Resources.放大镜
+        Me.btnselect_gys.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.btnselect_gys.Location = New System.Drawing.Point(385, 38)
+        Me.btnselect_gys.Name = "btnselect_gys"
+        Me.btnselect_gys.Size = New System.Drawing.Size(62, 22)
+        Me.btnselect_gys.TabIndex = 6
+        Me.btnselect_gys.Text = "供应商"
+        Me.btnselect_gys.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.btnselect_gys.UseVisualStyleBackColor = True
+        '
+        'lbhjcb
+        '
+        Me.lbhjcb.AutoSize = True
+        Me.lbhjcb.Font = New System.Drawing.Font("宋体", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.lbhjcb.Location = New System.Drawing.Point(587, 101)
+        Me.lbhjcb.Name = "lbhjcb"
+        Me.lbhjcb.Size = New System.Drawing.Size(29, 12)
+        Me.lbhjcb.TabIndex = 786
+        Me.lbhjcb.Text = "0.00"
+        Me.lbhjcb.Visible = False
+        '
+        'lbhjzl
+        '
+        Me.lbhjzl.AutoSize = True
+        Me.lbhjzl.Font = New System.Drawing.Font("宋体", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.lbhjzl.Location = New System.Drawing.Point(587, 79)
+        Me.lbhjzl.Name = "lbhjzl"
+        Me.lbhjzl.Size = New System.Drawing.Size(29, 12)
+        Me.lbhjzl.TabIndex = 784
+        Me.lbhjzl.Text = "0.00"
+        '
+        'Lbgh
+        '
+        Me.Lbgh.AutoSize = True
+        Me.Lbgh.Font = New System.Drawing.Font("宋体", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.Lbgh.Location = New System.Drawing.Point(587, 14)
+        Me.Lbgh.Name = "Lbgh"
+        Me.Lbgh.Size = New System.Drawing.Size(29, 12)
+        Me.Lbgh.TabIndex = 780
+        Me.Lbgh.Text = "0.00"
+        '
+        'LBhjsl
+        '
+        Me.LBhjsl.AutoSize = True
+        Me.LBhjsl.Font = New System.Drawing.Font("宋体", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.LBhjsl.Location = New System.Drawing.Point(587, 35)
+        Me.LBhjsl.Name = "LBhjsl"
+        Me.LBhjsl.Size = New System.Drawing.Size(29, 12)
+        Me.LBhjsl.TabIndex = 778
+        Me.LBhjsl.Text = "0.00"
+        '
+        'Label6
+        '
+        Me.Label6.AutoSize = True
+        Me.Label6.Font = New System.Drawing.Font("宋体", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.Label6.Location = New System.Drawing.Point(524, 101)
+        Me.Label6.Name = "Label6"
+        Me.Label6.Size = New System.Drawing.Size(59, 12)
+        Me.Label6.TabIndex = 785
+        Me.Label6.Text = "成本合计:"
+        '
+        'Label14
+        '
+        Me.Label14.AutoSize = True
+        Me.Label14.Font = New System.Drawing.Font("宋体", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.Label14.Location = New System.Drawing.Point(524, 79)
+        Me.Label14.Name = "Label14"
+        Me.Label14.Size = New System.Drawing.Size(59, 12)
+        Me.Label14.TabIndex = 783
+        Me.Label14.Text = "重量合计:"
+        '
+        'Label2
+        '
+        Me.Label2.AutoSize = True
+        Me.Label2.Location = New System.Drawing.Point(14, 75)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(47, 12)
+        Me.Label2.TabIndex = 749
+        Me.Label2.Text = "经手人:"
+        '
+        'cmbdjbz
+        '
+        Me.cmbdjbz.FormattingEnabled = True
+        Me.cmbdjbz.Location = New System.Drawing.Point(83, 124)
+        Me.cmbdjbz.Margin = New System.Windows.Forms.Padding(2)
+        Me.cmbdjbz.Name = "cmbdjbz"
+        Me.cmbdjbz.Size = New System.Drawing.Size(415, 20)
+        Me.cmbdjbz.TabIndex = 10
+        '
+        'Label10
+        '
+        Me.Label10.AutoSize = True
+        Me.Label10.Location = New System.Drawing.Point(14, 103)
+        Me.Label10.Name = "Label10"
+        Me.Label10.Size = New System.Drawing.Size(59, 12)
+        Me.Label10.TabIndex = 732
+        Me.Label10.Text = "单据编号:"
+        '
+        'Label11
+        '
+        Me.Label11.AutoSize = True
+        Me.Label11.Location = New System.Drawing.Point(14, 130)
+        Me.Label11.Name = "Label11"
+        Me.Label11.Size = New System.Drawing.Size(59, 12)
+        Me.Label11.TabIndex = 736
+        Me.Label11.Text = "单据备注:"
+        '
+        'DTPrq
+        '
+        Me.DTPrq.Location = New System.Drawing.Point(331, 68)
+        Me.DTPrq.Name = "DTPrq"
+        Me.DTPrq.Size = New System.Drawing.Size(165, 21)
+        Me.DTPrq.TabIndex = 8
+        '
+        'Label29
+        '
+        Me.Label29.AutoSize = True
+        Me.Label29.Location = New System.Drawing.Point(262, 76)
+        Me.Label29.Name = "Label29"
+        Me.Label29.Size = New System.Drawing.Size(59, 12)
+        Me.Label29.TabIndex = 734
+        Me.Label29.Text = "制单日期:"
+        '
+        'Panel3
+        '
+        Me.Panel3.Controls.Add(Me.Panel5)
+        Me.Panel3.Dock = System.Windows.Forms.DockStyle.Top
+        Me.Panel3.Location = New System.Drawing.Point(8, 79)
+        Me.Panel3.Margin = New System.Windows.Forms.Padding(2)
+        Me.Panel3.Name = "Panel3"
+        Me.Panel3.Size = New System.Drawing.Size(926, 177)
+        Me.Panel3.TabIndex = 774
+        '
+        'DGV
+        '
+        Me.DGV.AllowDrop = True
+        Me.DGV.AllowUserToAddRows = False
+        Me.DGV.AllowUserToDeleteRows = False
+        Me.DGV.AllowUserToOrderColumns = True
+        Me.DGV.AllowUserToResizeRows = False
+        Me.DGV.Alow_Select_cpbh_Flag = True
+        Me.DGV.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
+        Me.DGV.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.DGV.EditMode = System.Windows.Forms.DataGridViewEditMode.EditOnEnter
+        Me.DGV.Location = New System.Drawing.Point(8, 329)
+        Me.DGV.Margin = New System.Windows.Forms.Padding(2)
+        Me.DGV.Name = "DGV"
+        Me.DGV.NoUseColName = Nothing
+        Me.DGV.RowTemplate.Height = 27
+        Me.DGV.Size = New System.Drawing.Size(926, 301)
+        Me.DGV.TabIndex = 776
+        '
+        'ToolStripMenuItem5
+        '
+        Me.ToolStripMenuItem5.Name = "ToolStripMenuItem5"
+        Me.ToolStripMenuItem5.Size = New System.Drawing.Size(301, 6)
+        '
+        '删除产品间的空行ToolStripMenuItem
+        '
+        Me.删除产品间的空行ToolStripMenuItem.Name = "删除产品间的空行ToolStripMenuItem"
+        Me.删除产品间的空行ToolStripMenuItem.Size = New System.Drawing.Size(304, 22)
+        Me.删除产品间的空行ToolStripMenuItem.Text = "删除产品间的空行"
+        '
+        '删除选中行ToolStripMenuItem
+        '
+        Me.删除选中行ToolStripMenuItem.Name = "删除选中行ToolStripMenuItem"
+        Me.删除选中行ToolStripMenuItem.Size = New System.Drawing.Size(304, 22)
+        Me.删除选中行ToolStripMenuItem.Text = "删除选中行"
+        '
+        '删除所有空行ToolStripMenuItem
+        '
+        Me.删除所有空行ToolStripMenuItem.Name = "删除所有空行ToolStripMenuItem"
+        Me.删除所有空行ToolStripMenuItem.Size = New System.Drawing.Size(304, 22)
+        Me.删除所有空行ToolStripMenuItem.Text = "删除所有空行"
+        '
+        '查看产品ToolStripMenuItem
+        '
+        Me.查看产品ToolStripMenuItem.Name = "查看产品ToolStripMenuItem"
+        Me.查看产品ToolStripMenuItem.Size = New System.Drawing.Size(304, 22)
+        Me.查看产品ToolStripMenuItem.Text = "查看产品"
+        '
+        'ContextMenuStrip_Edit
+        '
+        Me.ContextMenuStrip_Edit.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.查看产品ToolStripMenuItem, Me.查看产品图片ToolStripMenuItem, Me.ToolStripMenuItem5, Me.插入空行ToolStripMenuItem, Me.ToolStripMenuItem4, Me.删除产品间的空行ToolStripMenuItem, Me.删除选中行ToolStripMenuItem, Me.删除所有空行ToolStripMenuItem, Me.清空表格ToolStripMenuItem, Me.相同产品的数量合并为一行ToolStripMenuItem, Me.ToolStripMenuItem2, Me.上移ToolStripMenuItem, Me.下移ToolStripMenuItem, Me.ToolStripMenuItem1, Me.导入ToolStripMenuItem, Me.以对话框方式录入便于条形码扫描操作ToolStripMenuItem})
+        Me.ContextMenuStrip_Edit.Name = "ContextMenuStrip_Edit"
+        Me.ContextMenuStrip_Edit.Size = New System.Drawing.Size(305, 314)
+        '
+        '插入空行ToolStripMenuItem
+        '
+        Me.插入空行ToolStripMenuItem.Name = "插入空行ToolStripMenuItem"
+        Me.插入空行ToolStripMenuItem.Size = New System.Drawing.Size(304, 22)
+        Me.插入空行ToolStripMenuItem.Text = "插入空行"
+        '
+        'ToolStripMenuItem4
+        '
+        Me.ToolStripMenuItem4.Name = "ToolStripMenuItem4"
+        Me.ToolStripMenuItem4.Size = New System.Drawing.Size(301, 6)
+        '
+        '清空表格ToolStripMenuItem
+        '
+        Me.清空表格ToolStripMenuItem.Name = "清空表格ToolStripMenuItem"
+        Me.清空表格ToolStripMenuItem.Size = New System.Drawing.Size(304, 22)
+        Me.清空表格ToolStripMenuItem.Text = "清空表格"
+        '
+        '相同产品的数量合并为一行ToolStripMenuItem
+        '
+        Me.相同产品的数量合并为一行ToolStripMenuItem.Name = "相同产品的数量合并为一行ToolStripMenuItem"
+        Me.相同产品的数量合并为一行ToolStripMenuItem.Size = New System.Drawing.Size(304, 22)
+        Me.相同产品的数量合并为一行ToolStripMenuItem.Text = "相同产品的数量合并为一行"
+        '
+        'ToolStripMenuItem2
+        '
+        Me.ToolStripMenuItem2.Name = "ToolStripMenuItem2"
+        Me.ToolStripMenuItem2.Size = New System.Drawing.Size(301, 6)
+        '
+        '上移ToolStripMenuItem
+        '
+        Me.上移ToolStripMenuItem.Name = "上移ToolStripMenuItem"
+        Me.上移ToolStripMenuItem.Size = New System.Drawing.Size(304, 22)
+        Me.上移ToolStripMenuItem.Text = "上移"
+        '
+        '下移ToolStripMenuItem
+        '
+        Me.下移ToolStripMenuItem.Name = "下移ToolStripMenuItem"
+        Me.下移ToolStripMenuItem.Size = New System.Drawing.Size(304, 22)
+        Me.下移ToolStripMenuItem.Text = "下移"
+        '
+        'ToolStripMenuItem1
+        '
+        Me.ToolStripMenuItem1.Name = "ToolStripMenuItem1"
+        Me.ToolStripMenuItem1.Size = New System.Drawing.Size(301, 6)
+        '
+        '导入ToolStripMenuItem
+        '
+        Me.导入ToolStripMenuItem.Name = "导入ToolStripMenuItem"
+        Me.导入ToolStripMenuItem.Size = New System.Drawing.Size(304, 22)
+        Me.导入ToolStripMenuItem.Text = "导入"
+        '
+        '以对话框方式录入便于条形码扫描操作ToolStripMenuItem
+        '
+        Me.以对话框方式录入便于条形码扫描操作ToolStripMenuItem.Name = "以对话框方式录入便于条形码扫描操作ToolStripMenuItem"
+        Me.以对话框方式录入便于条形码扫描操作ToolStripMenuItem.Size = New System.Drawing.Size(304, 22)
+        Me.以对话框方式录入便于条形码扫描操作ToolStripMenuItem.Text = "以对话框方式录入（便于条形码扫描操作）"
+        '
+        'BtnSave
+        '
+        Me.BtnSave.AutoSize = True
+        Me.BtnSave.Dock = System.Windows.Forms.DockStyle.Left
+        Me.BtnSave.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.BtnSave.Location = New System.Drawing.Point(4, 5)
+        Me.BtnSave.Name = "BtnSave"
+        Me.BtnSave.Size = New System.Drawing.Size(66, 30)
+        Me.BtnSave.TabIndex = 0
+        Me.BtnSave.Text = "&S 保存"
+        Me.BtnSave.UseVisualStyleBackColor = True
+        '
+        'Panel2
+        '
+        Me.Panel2.Controls.Add(Me.Btnclose)
+        Me.Panel2.Controls.Add(Me.BtnHelp)
+        Me.Panel2.Controls.Add(Me.BtnPrn)
+        Me.Panel2.Controls.Add(Me.BtnDgvSet)
+        Me.Panel2.Controls.Add(Me.BtnLook_History)
+        Me.Panel2.Controls.Add(Me.btnrktype)
+        Me.Panel2.Controls.Add(Me.btncktype)
+        Me.Panel2.Controls.Add(Me.btnfind_dj)
+        Me.Panel2.Controls.Add(Me.BtnDj_Down)
+        Me.Panel2.Controls.Add(Me.BtnDj_Up)
+        Me.Panel2.Controls.Add(Me.BtnEdit)
+        Me.Panel2.Controls.Add(Me.BtnSave)
+        Me.Panel2.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Panel2.Location = New System.Drawing.Point(0, 0)
+        Me.Panel2.Name = "Panel2"
+        Me.Panel2.Padding = New System.Windows.Forms.Padding(4, 5, 4, 5)
+        Me.Panel2.Size = New System.Drawing.Size(922, 40)
+        Me.Panel2.TabIndex = 0
+        '
+        'btnrktype
+        '
+        Me.btnrktype.AutoSize = True
+        Me.btnrktype.Dock = System.Windows.Forms.DockStyle.Left
+        Me.btnrktype.Font = New System.Drawing.Font("宋体", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.btnrktype.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.btnrktype.Location = New System.Drawing.Point(444, 5)
+        Me.btnrktype.Name = "btnrktype"
+        Me.btnrktype.Size = New System.Drawing.Size(93, 30)
+        Me.btnrktype.TabIndex = 6
+        Me.btnrktype.Text = "管理入库类型"
+        Me.btnrktype.UseVisualStyleBackColor = True
+        Me.btnrktype.Visible = False
+        '
+        'btncktype
+        '
+        Me.btncktype.AutoSize = True
+        Me.btncktype.Dock = System.Windows.Forms.DockStyle.Left
+        Me.btncktype.Font = New System.Drawing.Font("宋体", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.btncktype.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.btncktype.Location = New System.Drawing.Point(351, 5)
+        Me.btncktype.Name = "btncktype"
+        Me.btncktype.Size = New System.Drawing.Size(93, 30)
+        Me.btncktype.TabIndex = 5
+        Me.btncktype.Text = "管理出库类型"
+        Me.btncktype.UseVisualStyleBackColor = True
+        Me.btncktype.Visible = False
+        '
+        'btnfind_dj
+        '
+        Me.btnfind_dj.AutoSize = True
+        Me.btnfind_dj.Dock = System.Windows.Forms.DockStyle.Left
+        Me.btnfind_dj.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.btnfind_dj.Location = New System.Drawing.Point(270, 5)
+        Me.btnfind_dj.Name = "btnfind_dj"
+        Me.btnfind_dj.Size = New System.Drawing.Size(81, 30)
+        Me.btnfind_dj.TabIndex = 4
+        Me.btnfind_dj.Text = "F5 查找单据"
+        Me.btnfind_dj.UseVisualStyleBackColor = True
+        '
+        'Pan_btn
+        '
+        Me.Pan_btn.BackColor = System.Drawing.Color.Silver
+        Me.Pan_btn.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.Pan_btn.Controls.Add(Me.Panel2)
+        Me.Pan_btn.Dock = System.Windows.Forms.DockStyle.Top
+        Me.Pan_btn.Location = New System.Drawing.Point(8, 35)
+        Me.Pan_btn.Name = "Pan_btn"
+        Me.Pan_btn.Size = New System.Drawing.Size(926, 44)
+        Me.Pan_btn.TabIndex = 775
+        '
+        'Pansend
+        '
+        Me.Pansend.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.Pansend.Controls.Add(Me.Pansendstate)
+        Me.Pansend.Controls.Add(Me.Pansendywlx)
+        Me.Pansend.Dock = System.Windows.Forms.DockStyle.Top
+        Me.Pansend.Location = New System.Drawing.Point(8, 256)
+        Me.Pansend.Margin = New System.Windows.Forms.Padding(2)
+        Me.Pansend.Name = "Pansend"
+        Me.Pansend.Size = New System.Drawing.Size(926, 35)
+        Me.Pansend.TabIndex = 881
+        '
+        'Pansendstate
+        '
+        Me.Pansendstate.Controls.Add(Me.lbDj_Staterq)
+        Me.Pansendstate.Controls.Add(Me.lbrecrq)
+        Me.Pansendstate.Controls.Add(Me.Label20)
+        Me.Pansendstate.Controls.Add(Me.Label21)
+        Me.Pansendstate.Dock = System.Windows.Forms.DockStyle.Left
+        Me.Pansendstate.Location = New System.Drawing.Point(495, 0)
+        Me.Pansendstate.Margin = New System.Windows.Forms.Padding(2)
+        Me.Pansendstate.Name = "Pansendstate"
+        Me.Pansendstate.Size = New System.Drawing.Size(444, 33)
+        Me.Pansendstate.TabIndex = 874
+        Me.Pansendstate.Visible = False
+        '
+        'lbDj_Staterq
+        '
+        Me.lbDj_Staterq.AutoSize = True
+        Me.lbDj_Staterq.Font = New System.Drawing.Font("宋体", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.lbDj_Staterq.Location = New System.Drawing.Point(317, 12)
+        Me.lbDj_Staterq.Name = "lbDj_Staterq"
+        Me.lbDj_Staterq.Size = New System.Drawing.Size(75, 12)
+        Me.lbDj_Staterq.TabIndex = 875
+        Me.lbDj_Staterq.Text = "2017-10-26"
+        '
+        'lbrecrq
+        '
+        Me.lbrecrq.AutoSize = True
+        Me.lbrecrq.Font = New System.Drawing.Font("宋体", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.lbrecrq.Location = New System.Drawing.Point(98, 12)
+        Me.lbrecrq.Name = "lbrecrq"
+        Me.lbrecrq.Size = New System.Drawing.Size(75, 12)
+        Me.lbrecrq.TabIndex = 875
+        Me.lbrecrq.Text = "2017-10-26"
+        '
+        'Label20
+        '
+        Me.Label20.AutoSize = True
+        Me.Label20.Location = New System.Drawing.Point(187, 12)
+        Me.Label20.Name = "Label20"
+        Me.Label20.Size = New System.Drawing.Size(131, 12)
+        Me.Label20.TabIndex = 874
+        Me.Label20.Text = "单据状态最后更新日期:"
+        '
+        'Label21
+        '
+        Me.Label21.AutoSize = True
+        Me.Label21.Location = New System.Drawing.Point(12, 12)
+        Me.Label21.Name = "Label21"
+        Me.Label21.Size = New System.Drawing.Size(83, 12)
+        Me.Label21.TabIndex = 874
+        Me.Label21.Text = "推送接收日期:"
+        '
+        'Pansendywlx
+        '
+        Me.Pansendywlx.Controls.Add(Me.cmbsendbz)
+        Me.Pansendywlx.Controls.Add(Me.Label25)
+        Me.Pansendywlx.Controls.Add(Me.cmbsendywlx)
+        Me.Pansendywlx.Controls.Add(Me.Label22)
+        Me.Pansendywlx.Dock = System.Windows.Forms.DockStyle.Left
+        Me.Pansendywlx.Location = New System.Drawing.Point(0, 0)
+        Me.Pansendywlx.Margin = New System.Windows.Forms.Padding(2)
+        Me.Pansendywlx.Name = "Pansendywlx"
+        Me.Pansendywlx.Size = New System.Drawing.Size(495, 33)
+        Me.Pansendywlx.TabIndex = 873
+        '
+        'cmbsendbz
+        '
+        Me.cmbsendbz.FormattingEnabled = True
+        Me.cmbsendbz.Location = New System.Drawing.Point(336, 6)
+        Me.cmbsendbz.Margin = New System.Windows.Forms.Padding(2)
+        Me.cmbsendbz.Name = "cmbsendbz"
+        Me.cmbsendbz.Size = New System.Drawing.Size(146, 20)
+        Me.cmbsendbz.TabIndex = 873
+        '
+        'Label25
+        '
+        Me.Label25.AutoSize = True
+        Me.Label25.Location = New System.Drawing.Point(297, 12)
+        Me.Label25.Name = "Label25"
+        Me.Label25.Size = New System.Drawing.Size(35, 12)
+        Me.Label25.TabIndex = 872
+        Me.Label25.Text = "备注:"
+        '
+        'cmbsendywlx
+        '
+        Me.cmbsendywlx.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbsendywlx.FormattingEnabled = True
+        Me.cmbsendywlx.Location = New System.Drawing.Point(143, 6)
+        Me.cmbsendywlx.Margin = New System.Windows.Forms.Padding(2)
+        Me.cmbsendywlx.Name = "cmbsendywlx"
+        Me.cmbsendywlx.Size = New System.Drawing.Size(150, 20)
+        Me.cmbsendywlx.TabIndex = 870
+        '
+        'Label22
+        '
+        Me.Label22.AutoSize = True
+        Me.Label22.Location = New System.Drawing.Point(13, 12)
+        Me.Label22.Name = "Label22"
+        Me.Label22.Size = New System.Drawing.Size(131, 12)
+        Me.Label22.TabIndex = 871
+        Me.Label22.Text = "单据审核后推送消息给:"
+        '
+        'UC_ywdj_pic_list1
+        '
+        Me.UC_ywdj_pic_list1.Dock = System.Windows.Forms.DockStyle.Top
+        Me.UC_ywdj_pic_list1.Location = New System.Drawing.Point(8, 291)
+        Me.UC_ywdj_pic_list1.Name = "UC_ywdj_pic_list1"
+        Me.UC_ywdj_pic_list1.Size = New System.Drawing.Size(926, 38)
+        Me.UC_ywdj_pic_list1.TabIndex = 883
+        Me.UC_ywdj_pic_list1.Visible = False
+        Me.UC_ywdj_pic_list1.Work_db_flag = False
+        '
+        '查看产品图片ToolStripMenuItem
+        '
+        Me.查看产品图片ToolStripMenuItem.Name = "查看产品图片ToolStripMenuItem"
+        Me.查看产品图片ToolStripMenuItem.Size = New System.Drawing.Size(304, 22)
+        Me.查看产品图片ToolStripMenuItem.Text = "查看产品图片"
+        '
+        'frmyw_qtcrk
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(934, 630)
+        Me.Controls.Add(Me.DGV)
+        Me.Controls.Add(Me.UC_ywdj_pic_list1)
+        Me.Controls.Add(Me.Pansend)
+        Me.Controls.Add(Me.Panel3)
+        Me.Controls.Add(Me.Pan_btn)
+        Me.Controls.Add(Me.panmenu)
+        Me.Controls.Add(Me.Panel1)
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.KeyPreview = True
+        Me.Margin = New System.Windows.Forms.Padding(2)
+        Me.Name = "frmyw_qtcrk"
+        Me.Text = "frmyw_qtcrk"
+        Me.Panel1.ResumeLayout(False)
+        Me.Panel1.PerformLayout()
+        Me.Panel5.ResumeLayout(False)
+        Me.Panel5.PerformLayout()
+        Me.Pansh.ResumeLayout(False)
+        Me.Pansh.PerformLayout()
+        Me.Panzf.ResumeLayout(False)
+        Me.Panzf.PerformLayout()
+        Me.Panel3.ResumeLayout(False)
+        CType(Me.DGV, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ContextMenuStrip_Edit.ResumeLayout(False)
+        Me.Panel2.ResumeLayout(False)
+        Me.Panel2.PerformLayout()
+        Me.Pan_btn.ResumeLayout(False)
+        Me.Pansend.ResumeLayout(False)
+        Me.Pansendstate.ResumeLayout(False)
+        Me.Pansendstate.PerformLayout()
+        Me.Pansendywlx.ResumeLayout(False)
+        Me.Pansendywlx.PerformLayout()
+        Me.ResumeLayout(False)
+
+    End Sub
+End Class

@@ -1,0 +1,57 @@
+Partial Class frmyw_scrkys
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ToolStripMenuItem4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents panmenu As System.Windows.Forms.Panel
+    Friend WithEvents 插入空行ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Btnclose As System.Windows.Forms.Button
+    Friend WithEvents ToolStripMenuItem5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ContextMenuStrip_Edit As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents 查看产品ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 删除产品间的空行ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 删除选中行ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 删除所有空行ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 清空表格ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 相同产品的数量合并为一行ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents 上移ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 下移ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents 导入ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 导入生产到货单的产品清单ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents 以对话框方式录入便于条形码扫描操作ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents BtnPrn As System.Windows.Forms.Button
+    Friend WithEvents BtnDgvSet As System.Windows.Forms.Button
+    Friend WithEvents BtnLook_History As System.Windows.Forms.Button
+    Friend WithEvents btnfind_dj As System.Windows.Forms.Button
+    Friend WithEvents BtnDj_Down As System.Windows.Forms.Button
+    Friend WithEvents BtnDj_Up As System.Windows.Forms.Button
+    Friend WithEvents btncreat_scrkd As System.Windows.Forms.Button
+    Friend WithEvents BtnEdit As System.Windows.Forms.Button
+    Friend WithEvents btnchg As System.Windows.Forms.Button
+    Friend WithEvents BtnSave As System.Windows.Forms.Button
+    Friend WithEvents Pan_btn As System.Windows.Forms.Panel
+    Friend WithEvents LBmain As System.Windows.Forms.Label
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents 更改单据备注ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 更改单据状态ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Panel5 As System.Windows.Forms.Panel
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents BtnLook_scrwd As System.Windows.Forms.Button
+    Friend WithEvents BtnSelect_djbh As System.Windows.Forms.Button
+    Friend WithEvents txtscrwdh As System.Windows.Forms.TextBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents ContextMenuStrip_chg As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents cmbsendbz As System.Windows.Forms.ComboBox
+    Friend WithEvents Label25 As System.Windows.Forms.Label
+    Friend WithEvents Pansendstate As System.Windows.Forms.Panel
+    Friend WithEvents lbDj_Staterq As System.Windows.Forms.Label
+    Friend WithEvents lbrecrq As System.Windows.Forms.Label
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents cmbsendywlx As System.Windows.Forms.ComboBox
+    Friend WithEvents DGV As lanrinia.DataGridViewYwDj
+    Friend WithEvents Pansend As System.Windows.Forms.Panel
+End Class

@@ -1,0 +1,4 @@
+Partial Class frmyw_wjgdhd
+    Inherits System.Windows.Forms.Form
+
+End Class

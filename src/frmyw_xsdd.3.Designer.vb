@@ -1,0 +1,64 @@
+Partial Class frmyw_xsdd
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents BtnSelect_yggh As System.Windows.Forms.Button
+    Friend WithEvents Uc_kh1 As lanrinia.Uc_kh
+    Friend WithEvents btnfind_dj As System.Windows.Forms.Button
+    Friend WithEvents lbalready_xsck As System.Windows.Forms.Label
+    Friend WithEvents btncreat_xsckd As System.Windows.Forms.Button
+    Friend WithEvents cmbsendywlx As System.Windows.Forms.ComboBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Pansend As System.Windows.Forms.Panel
+    Friend WithEvents Pansendstate As System.Windows.Forms.Panel
+    Friend WithEvents lbrecrq As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents lbshrq As System.Windows.Forms.Label
+    Friend WithEvents Pansendywlx As System.Windows.Forms.Panel
+    Friend WithEvents lbDj_Staterq As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Panzf As System.Windows.Forms.Panel
+    Friend WithEvents lbzfrq As System.Windows.Forms.Label
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents lbzfr As System.Windows.Forms.Label
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents Pansh As System.Windows.Forms.Panel
+    Friend WithEvents Panel6 As System.Windows.Forms.Panel
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents Panel4 As System.Windows.Forms.Panel
+    Friend WithEvents lbshr As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents cmbsendbz As System.Windows.Forms.ComboBox
+    Friend WithEvents Label25 As System.Windows.Forms.Label
+    Friend WithEvents lbalready_scrw As System.Windows.Forms.Label
+    Friend WithEvents btnchg As System.Windows.Forms.Button
+    Friend WithEvents ContextMenuStrip_chg As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents 更改单据状态ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 更改单据备注ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents UC_ywdj_pic_list1 As lanrinia.UC_ywdj_pic_list
+    Friend WithEvents lbdispic As System.Windows.Forms.LinkLabel
+    Friend WithEvents panDK_no As System.Windows.Forms.Panel
+    Friend WithEvents dtpdk_yjrq As System.Windows.Forms.DateTimePicker
+    Friend WithEvents txtDK_yjrq As System.Windows.Forms.TextBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents 更改到款状态及开票信息ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmbfplx As System.Windows.Forms.ComboBox
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents chkkp_flag As System.Windows.Forms.CheckBox
+    Friend WithEvents dtpskzq As System.Windows.Forms.DateTimePicker
+    Friend WithEvents txtskzq As System.Windows.Forms.TextBox
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents chkkdfh_flag As System.Windows.Forms.CheckBox
+    Friend WithEvents panDK_yes As System.Windows.Forms.Panel
+    Friend WithEvents cmbdk_flag As System.Windows.Forms.ComboBox
+    Friend WithEvents Pandk As System.Windows.Forms.Panel
+    Friend WithEvents lbhjsqje As System.Windows.Forms.Label
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents btncheck_kcsl As System.Windows.Forms.Button
+    Friend WithEvents btnxsdd_to_cgdd As System.Windows.Forms.Button
+    Friend WithEvents 查看产品图片ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 统一税率ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmbxs_type As System.Windows.Forms.ComboBox
+    Friend WithEvents Label27 As System.Windows.Forms.Label
+    Friend WithEvents 统一数量ToolStripMenuItem3 As System.Windows.Forms.ToolStripMenuItem
+
+End Class

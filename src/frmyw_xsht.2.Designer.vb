@@ -1,0 +1,62 @@
+Partial Class frmyw_xsht
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents BtnPrn As System.Windows.Forms.Button
+    Friend WithEvents 删除产品间的空行ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BtnDgvSet As System.Windows.Forms.Button
+    Friend WithEvents BtnLook_History As System.Windows.Forms.Button
+    Friend WithEvents BtnDj_Down As System.Windows.Forms.Button
+    Friend WithEvents ContextMenuStrip_Edit As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents 查看产品ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents 插入空行ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents 删除选中行ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 删除所有空行ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 清空表格ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 上移ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 下移ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents 导入ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BtnDj_Up As System.Windows.Forms.Button
+    Friend WithEvents BtnEdit As System.Windows.Forms.Button
+    Friend WithEvents BtnSave As System.Windows.Forms.Button
+    Friend WithEvents Pan_btn As System.Windows.Forms.Panel
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+
+    Friend WithEvents Btnclose As System.Windows.Forms.Button
+    Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
+    Friend WithEvents TabPage1 As System.Windows.Forms.TabPage
+    Friend WithEvents DGV As DataGridViewYwDj
+    Friend WithEvents TabPage2 As System.Windows.Forms.TabPage
+    Friend WithEvents TxtOther_ydsx As System.Windows.Forms.RichTextBox
+    Friend WithEvents Panel4 As System.Windows.Forms.Panel
+    Friend WithEvents txtQDDD As System.Windows.Forms.TextBox
+    Friend WithEvents BtnRead_htfb As System.Windows.Forms.Button
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents LBmain As System.Windows.Forms.Label
+    Friend WithEvents lbhjzl As System.Windows.Forms.Label
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents cmbDj_State As System.Windows.Forms.ComboBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents lbhjje As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents LBZF_state As System.Windows.Forms.Label
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents TxtDjbh As System.Windows.Forms.TextBox
+    Friend WithEvents LbSh_State As System.Windows.Forms.Label
+    Friend WithEvents CmbJsr As comboboxYG
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Lbgh As System.Windows.Forms.Label
+    Friend WithEvents DTPyxrq As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents cmbdjbz As System.Windows.Forms.ComboBox
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents LBhjsl As System.Windows.Forms.Label
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents DTPrq As System.Windows.Forms.DateTimePicker
+End Class

@@ -1,0 +1,55 @@
+Partial Class frmzzyl
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
+    Friend WithEvents TVkcyl As System.Windows.Forms.TreeView
+    Friend WithEvents Btnyl As System.Windows.Forms.Button
+    Friend WithEvents DGVkcyl As System.Windows.Forms.DataGridView
+    Friend WithEvents DGVCP As lanrinia.DataGridViewYwDj
+    Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
+    Friend WithEvents Tab_dgv As System.Windows.Forms.TabPage
+    Friend WithEvents Tab_tree As System.Windows.Forms.TabPage
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents LBmain As System.Windows.Forms.Label
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents btncxcp As System.Windows.Forms.Button
+    Friend WithEvents Btnzzcp As System.Windows.Forms.Button
+    Friend WithEvents Panel5 As System.Windows.Forms.Panel
+    Friend WithEvents btncreat_cgdd As System.Windows.Forms.Button
+    Friend WithEvents BtnEdit As System.Windows.Forms.Button
+    Friend WithEvents btnhelp As System.Windows.Forms.Button
+    Friend WithEvents btnin As System.Windows.Forms.Button
+    Friend WithEvents panmenu As System.Windows.Forms.Panel
+    Friend WithEvents BtnPrn As System.Windows.Forms.Button
+    Friend WithEvents btnhide_no_ql_cp As System.Windows.Forms.Button
+    Friend WithEvents Panel6 As System.Windows.Forms.Panel
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents btnselectck As System.Windows.Forms.Button
+    Friend WithEvents txtck As System.Windows.Forms.TextBox
+    Friend WithEvents Panel8 As System.Windows.Forms.Panel
+    Friend WithEvents Panel7 As System.Windows.Forms.Panel
+    Friend WithEvents btnset_jc_ckname As System.Windows.Forms.Button
+    Friend WithEvents Panel4 As System.Windows.Forms.Panel
+    Friend WithEvents Btnsetzzqd As System.Windows.Forms.Button
+    Friend WithEvents BtnDgvKcylSet As System.Windows.Forms.Button
+    Friend WithEvents btncreat_wjgckd As System.Windows.Forms.Button
+    Friend WithEvents Panel9 As System.Windows.Forms.Panel
+    Friend WithEvents Panel10 As System.Windows.Forms.Panel
+    Friend WithEvents btncmp_zzcp_kzzs As System.Windows.Forms.Button
+    Friend WithEvents ContextMenuStrip_tvkcyl_dispitem As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents 产品名称ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 规格型号ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 单位ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 库存ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 组装率ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 需求ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 欠缺ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 类别ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 供应商ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 单品重量ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 货架号ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 产地ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 品牌ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+End Class
