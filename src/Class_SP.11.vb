@@ -7,7 +7,6 @@ Partial Public Class Class_SP
     ''' These are shared by the methods of this instance, so each call overwrites the values left by
     ''' the previous one.
     ''' </summary>
-    Dim SqlStr$
 
     ''' <summary>
     ''' Returns the product codes on the document followed by the codes found in up to five

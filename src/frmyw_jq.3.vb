@@ -5,7 +5,6 @@ Partial Public Class frmyw_jq
     Inherits System.Windows.Forms.Form
 
 
-    Dim DjYwlx$
     Private Sub Dgv_init()
         Try
             Dim i As Int32

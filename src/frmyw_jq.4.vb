@@ -6,8 +6,6 @@ Imports lanrinia.MyDJ
 Partial Public Class frmyw_jq
     Inherits System.Windows.Forms.Form
 
-    Public Property Dj_Sh_Flag As Boolean
-    Public Property Dj_ZF_Flag As Boolean
 
     Public Function Load_Dj(ByVal Djbh As String) As Boolean
         If IsNothing(Djbh) Then

@@ -5,8 +5,6 @@ Imports lanrinia.MyDJ
 Partial Public Class frmyw_pdd
     Inherits System.Windows.Forms.Form
 
-    Public Property Dj_Sh_Flag As Boolean
-    Public Property Dj_ZF_Flag As Boolean
 
     Public Function Load_Dj(ByVal Djbh As String) As Boolean
         '导入相关单据的明细记录至dgv中

@@ -77,7 +77,6 @@ Partial Public Class frmyw_scrkd
     Friend WithEvents 查看产品图片ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents 统一数量ToolStripMenuItem6 As System.Windows.Forms.ToolStripMenuItem
 
-    Dim SqlStr As String
 
     '下面几个值是为了下达计划任务时，生产验收单减去相应的库存需要用到的
 

@@ -6,8 +6,6 @@ Imports lanrinia.MyDJBH
 Partial Public Class frmyw_scrkys
     Inherits System.Windows.Forms.Form
 
-    Public Property Dj_Sh_Flag As Boolean
-    Public Property Dj_ZF_Flag As Boolean
 
     ''' <summary>
     ''' Returns False when automatic creation is switched off, when the permission check fails or

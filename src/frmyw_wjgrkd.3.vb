@@ -3,10 +3,6 @@ Imports lanrinia.MyVal
 Partial Public Class frmyw_wjgrkd
     Inherits System.Windows.Forms.Form
 
-    Dim DGVCOL_name As String(),
-           DGVCOL_Type As Type(),
-           DGVCOL_DispFlag As Boolean(),
-           DGVCOL_Sort() As String
     '- ========== 与UI安全相关操作 开始 =========
     Private Sub Dgv_init()
         ' Builds the item grid: column list, empty rows, editable columns, defaults, permission

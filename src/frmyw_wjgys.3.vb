@@ -11,7 +11,6 @@ Imports Newtonsoft.Json.Linq
 Partial Public Class frmyw_wjgys
     Inherits System.Windows.Forms.Form
 
-    Private Work_State_str$ '窗体的工作状态
     ''' <summary>
     ''' Builds the item grid: column schema, blank numbered rows, binding, editable columns,
     ''' defaults, column permissions and totals. Any exception is shown in a message box, and the

@@ -5,8 +5,6 @@ Imports lanrinia.MyYgxx
 Partial Public Class frmyw_xsckd
     Inherits System.Windows.Forms.Form
 
-    Public Property Dj_TH_Flag As Boolean
-    Public Property Dj_Sh_Flag As Boolean
     ''' <summary>
     ''' Posts an approved slip: stock movements, customer prices, order fulfilment and the
     ''' receivable. It must run inside the caller's transaction.

@@ -36,7 +36,7 @@ Partial Public Class frmyw_xsht
     Dim SqlStr As String = ""
     Dim Sp As New Class_SP
     Dim Work_State_str As String = ""
-    Dim Sou_djbh As String = "", Sou_Dj_Sh_Flag As Boolean = False, Sou_Dj_ZF_Flag As Boolean = False
+    Dim Sou_djbh As String = ""
 
     Public Property Dj_Sh_Flag As Boolean
         Get

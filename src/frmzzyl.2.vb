@@ -7,24 +7,7 @@ Imports lanrinia.MyProg
 Partial Public Class frmzzyl
     Inherits System.Windows.Forms.Form
 
-    Private Structure _CP_Pre_Load
-        Dim cpbh As String
-        Dim cpmc As String
-        Dim ggxh As String
-        Dim dw As String
-        Dim lb As String
-        Dim gys As String
-        Dim dpzl As Decimal
-        Dim hjh As String
-        Dim cd As String
-        Dim pp As String
-        Dim cz As String
-        Dim qtsx As String
-        Dim fzbh1 As String
-        Dim fzbh2 As String
-        Dim zz_flag As Boolean '组装标志
-        Dim Xql As Decimal
-    End Structure
+
 
     Private UClefttree As New UC_LeftTree
 

@@ -4,7 +4,6 @@ Imports lanrinia.MyProg.Mdl_公共子程序
 Namespace MyDJ
 Partial Module Mdl_金额_收款单_付款单
 
-    Dim SqlStr$
 
 
     Function Ywdj_Set_DjZT(ByVal djbh$, ByVal Ywlx$, ByVal NewDjZT$, ByVal update_ywlx$, ByVal update_djbh$) As Boolean

@@ -1,0 +1,3 @@
+' TEMPORARY build scaffold: delete this file when the real class is written.
+Public Class Class_MyInData
+End Class
