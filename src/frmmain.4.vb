@@ -77,6 +77,89 @@ Partial Public Class Frmmain
             lb_cz_st = "sendmessage"
         End If
 
+        Dim ywdj_s As String = Llb_Ywdj_Name(llb_s)
+        ' A link whose name gives no type or no action does nothing.
+        If ywdj_s = "" Or lb_cz_st = "" Then
+            Exit Sub
+        End If
+        ' "_dsh" and "_wwc" links open the count window for pending or unfinished documents of
+        ' that type. Anything else reaching here is "_sendmessage", which opens the document
+        ' screen instead.
+        Select Case lb_cz_st
+            Case "llbdshdj", "llbwwcdj"
+                ' Disp_djnum_window receives the action key itself ("llbdshdj" or "llbwwcdj"), so
+                ' these strings must stay in step with it.
+                Call MyState.Mdl_state.Disp_djnum_window(ywdj_s, lb_cz_st)
+            Case Else
+                ' Each type string set above needs a Case here that matches it exactly. A type
+                ' with no Case opens nothing on a "_sendmessage" click.
+                Select Case ywdj_s
+                    Case "采购询价"
+                        Call MainWindow_Menu.Mdl_MainWindow_Menu.Menu_采购询价单管理()
+                    Case "采购合同"
+                        Call MainWindow_Menu.Mdl_MainWindow_Menu.Menu_采购合同管理()
+                    Case "采购订单"
+                        Call MainWindow_Menu.Mdl_MainWindow_Menu.Menu_采购订单管理()
+                    Case "采购到货单"
+                        Call MainWindow_Menu.Mdl_MainWindow_Menu.Menu_采购到货管理()
+                    Case "采购验收"
+                        Call MainWindow_Menu.Mdl_MainWindow_Menu.Menu_采购验收单管理()
+                    Case "采购入库单"
+                        Call MainWindow_Menu.Mdl_MainWindow_Menu.Menu_采购入库单管理()
+                    Case "销售报价"
+                        Call MainWindow_Menu.Mdl_MainWindow_Menu.Menu_销售报价管理()
+                    Case "销售合同"
+                        Call MainWindow_Menu.Mdl_MainWindow_Menu.Menu_销售合同管理()
+                    Case "销售订单"
+                        Call MainWindow_Menu.Mdl_MainWindow_Menu.Menu_销售订单管理()
+                    Case "销售出库单"
+                        Call MainWindow_Menu.Mdl_MainWindow_Menu.Menu_销售出库管理()
+                    Case "盘点单"
+                        Call MainWindow_Menu.Mdl_MainWindow_Menu.Menu_盘点单管理()
+                    Case "报损单"
+                        Call MainWindow_Menu.Mdl_MainWindow_Menu.Menu_报损单管理()
+                    Case "报废单"
+                        Call MainWindow_Menu.Mdl_MainWindow_Menu.Menu_报废单管理()
+                    Case "调价单"
+                        Call MainWindow_Menu.Mdl_MainWindow_Menu.Menu_存货调价单管理()
+                    Case "形态转换单"
+                        Call MainWindow_Menu.Mdl_MainWindow_Menu.Menu_产品形态转换单管理()
+                    Case "转仓单"
+                        Call MainWindow_Menu.Mdl_MainWindow_Menu.Menu_转仓单管理()
+                    Case "领料出库单"
+                        Call MainWindow_Menu.Mdl_MainWindow_Menu.Menu_领料出库管理()
+                    Case "生产入库单"
+                        Call MainWindow_Menu.Mdl_MainWindow_Menu.Menu_生产入库管理()
+                    Case "外加工出库单"
+                        Call MainWindow_Menu.Mdl_MainWindow_Menu.Menu_外加工出库单管理()
+                    Case "外加工入库单"
+                        Call MainWindow_Menu.Mdl_MainWindow_Menu.Menu_外加工入库单管理()
+                    Case Ywdj_jq_ALL
+                        Call MainWindow_Menu.Mdl_MainWindow_Menu.Menu_借取单管理()
+                    Case "其它出库"
+                        Call MainWindow_Menu.Mdl_MainWindow_Menu.Menu_其它出库管理()
+                    Case "其它入库"
+                        Call MainWindow_Menu.Mdl_MainWindow_Menu.Menu_其它入库管理()
+                    Case "生产任务单"
+                        Call MainWindow_Menu.Mdl_MainWindow_Menu.Menu_生产任务单管理()
+
+                    Case "其它收入"
+                        Call MainWindow_Menu.Mdl_MainWindow_Menu.Menu_其它收入管理()
+                    Case "费用支出"
+                        Call MainWindow_Menu.Mdl_MainWindow_Menu.Menu_费用支出管理() '费用支出
+
+                    Case "生产流程表"
+                        Call MainWindow_Menu.Mdl_MainWindow_Menu.Menu_产品生产流程管理()
+
+                End Select
+        End Select
+
+    End Sub
+
+    ''' <summary>
+    ''' The document type a status link names; the same rule serves the click and the counts.
+    ''' </summary>
+    Private Function Llb_Ywdj_Name(ByVal llb_s As String) As String
         ' Every check runs and a later match overwrites an earlier one. A new key that is
         ' contained in an existing one must therefore come before it, or the longer key's result
         ' is lost.
@@ -172,83 +255,8 @@ Partial Public Class Frmmain
         If llb_s.IndexOf("fyzc") >= 0 Then
             ywdj_s = "费用支出"
         End If
-        ' A link whose name gives no type or no action does nothing.
-        If ywdj_s = "" Or lb_cz_st = "" Then
-            Exit Sub
-        End If
-        ' "_dsh" and "_wwc" links open the count window for pending or unfinished documents of
-        ' that type. Anything else reaching here is "_sendmessage", which opens the document
-        ' screen instead.
-        Select Case lb_cz_st
-            Case "llbdshdj", "llbwwcdj"
-                ' Disp_djnum_window receives the action key itself ("llbdshdj" or "llbwwcdj"), so
-                ' these strings must stay in step with it.
-                Call MyState.Mdl_state.Disp_djnum_window(ywdj_s, lb_cz_st)
-            Case Else
-                ' Each type string set above needs a Case here that matches it exactly. A type
-                ' with no Case opens nothing on a "_sendmessage" click.
-                Select Case ywdj_s
-                    Case "采购询价"
-                        Call MainWindow_Menu.Mdl_MainWindow_Menu.Menu_采购询价单管理()
-                    Case "采购合同"
-                        Call MainWindow_Menu.Mdl_MainWindow_Menu.Menu_采购合同管理()
-                    Case "采购订单"
-                        Call MainWindow_Menu.Mdl_MainWindow_Menu.Menu_采购订单管理()
-                    Case "采购到货单"
-                        Call MainWindow_Menu.Mdl_MainWindow_Menu.Menu_采购到货管理()
-                    Case "采购验收"
-                        Call MainWindow_Menu.Mdl_MainWindow_Menu.Menu_采购验收单管理()
-                    Case "采购入库单"
-                        Call MainWindow_Menu.Mdl_MainWindow_Menu.Menu_采购入库单管理()
-                    Case "销售报价"
-                        Call MainWindow_Menu.Mdl_MainWindow_Menu.Menu_销售报价管理()
-                    Case "销售合同"
-                        Call MainWindow_Menu.Mdl_MainWindow_Menu.Menu_销售合同管理()
-                    Case "销售订单"
-                        Call MainWindow_Menu.Mdl_MainWindow_Menu.Menu_销售订单管理()
-                    Case "销售出库单"
-                        Call MainWindow_Menu.Mdl_MainWindow_Menu.Menu_销售出库管理()
-                    Case "盘点单"
-                        Call MainWindow_Menu.Mdl_MainWindow_Menu.Menu_盘点单管理()
-                    Case "报损单"
-                        Call MainWindow_Menu.Mdl_MainWindow_Menu.Menu_报损单管理()
-                    Case "报废单"
-                        Call MainWindow_Menu.Mdl_MainWindow_Menu.Menu_报废单管理()
-                    Case "调价单"
-                        Call MainWindow_Menu.Mdl_MainWindow_Menu.Menu_存货调价单管理()
-                    Case "形态转换单"
-                        Call MainWindow_Menu.Mdl_MainWindow_Menu.Menu_产品形态转换单管理()
-                    Case "转仓单"
-                        Call MainWindow_Menu.Mdl_MainWindow_Menu.Menu_转仓单管理()
-                    Case "领料出库单"
-                        Call MainWindow_Menu.Mdl_MainWindow_Menu.Menu_领料出库管理()
-                    Case "生产入库单"
-                        Call MainWindow_Menu.Mdl_MainWindow_Menu.Menu_生产入库管理()
-                    Case "外加工出库单"
-                        Call MainWindow_Menu.Mdl_MainWindow_Menu.Menu_外加工出库单管理()
-                    Case "外加工入库单"
-                        Call MainWindow_Menu.Mdl_MainWindow_Menu.Menu_外加工入库单管理()
-                    Case Ywdj_jq_ALL
-                        Call MainWindow_Menu.Mdl_MainWindow_Menu.Menu_借取单管理()
-                    Case "其它出库"
-                        Call MainWindow_Menu.Mdl_MainWindow_Menu.Menu_其它出库管理()
-                    Case "其它入库"
-                        Call MainWindow_Menu.Mdl_MainWindow_Menu.Menu_其它入库管理()
-                    Case "生产任务单"
-                        Call MainWindow_Menu.Mdl_MainWindow_Menu.Menu_生产任务单管理()
-
-                    Case "其它收入"
-                        Call MainWindow_Menu.Mdl_MainWindow_Menu.Menu_其它收入管理()
-                    Case "费用支出"
-                        Call MainWindow_Menu.Mdl_MainWindow_Menu.Menu_费用支出管理() '费用支出
-
-                    Case "生产流程表"
-                        Call MainWindow_Menu.Mdl_MainWindow_Menu.Menu_产品生产流程管理()
-
-                End Select
-        End Select
-
-    End Sub
+        Return ywdj_s
+    End Function
     Private Sub 生产入库单查询ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 生产入库单查询ToolStripMenuItem.Click
         MainWindow_Menu.Mdl_MainWindow_Menu.Menu_生产入库管理()
     End Sub
@@ -369,31 +377,28 @@ Partial Public Class Frmmain
         MainWindow_Menu.Mdl_MainWindow_Menu.Menu_收款()
     End Sub
 
-    ''' <summary>
-    ''' Only the button is wired here. No menu item is listed in this Handles clause.
-    ''' </summary>
-    Private Sub 付款ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles btngysjs7.Click
+    Private Sub 付款ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles btngysjs7.Click, 付款ToolStripMenuItem.Click
         MainWindow_Menu.Mdl_MainWindow_Menu.Menu_付款()
     End Sub
 
-    Private Sub 生产到货ToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub 生产到货ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 生产到货ToolStripMenuItem.Click
         MainWindow_Menu.Mdl_MainWindow_Menu.Menu_生产到货管理()
     End Sub
 
-    Private Sub 生产验收ToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub 生产验收ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 生产验收ToolStripMenuItem.Click
         MainWindow_Menu.Mdl_MainWindow_Menu.Menu_生产验收管理()
     End Sub
 
-    Private Sub 外加工到货ToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub 外加工到货ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 外加工到货ToolStripMenuItem.Click
         MainWindow_Menu.Mdl_MainWindow_Menu.Menu_外加工到货管理()
     End Sub
 
-    Private Sub 外加工验收ToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub 外加工验收ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 外加工验收ToolStripMenuItem.Click
         MainWindow_Menu.Mdl_MainWindow_Menu.Menu_外加工验收管理()
     End Sub
 
 
-    Private Sub 发票类型ToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub 发票类型ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 发票类型ToolStripMenuItem.Click
 
         Dim frm As New frmfplx
         ' A form just created with New is neither Nothing nor disposed, so the dialog always
@@ -407,23 +412,23 @@ Partial Public Class Frmmain
         End If
     End Sub
 
-    Private Sub 质检类别ToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub 质检类别ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 质检类别ToolStripMenuItem.Click
         MyProg.Mdl_公共子程序.Set_info("质检类别")
     End Sub
 
-    Private Sub 公司收支明细表ToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub 公司收支明细表ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 公司收支明细表ToolStripMenuItem.Click, lkbgsszmxb.Click
         MainWindow_Menu.Mdl_MainWindow_Menu.Menu_公司收支明细表()
     End Sub
 
-    Private Sub 现金银行收支表ToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub 现金银行收支表ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 现金银行收支表ToolStripMenuItem.Click, lkbxjyhszb.Click
         MainWindow_Menu.Mdl_MainWindow_Menu.Menu_现金银行收支表()
     End Sub
 
-    Private Sub 现金银行收支明细ToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub 现金银行收支明细ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 现金银行收支明细ToolStripMenuItem.Click, lkbxjyhszmx.Click
         MainWindow_Menu.Mdl_MainWindow_Menu.Menu_现金银行收支明细()
     End Sub
 
-    Private Sub 设置商家编号ToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub 设置商家编号ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 设置商家编号ToolStripMenuItem.Click
         Dim frm As New frmsoftid
         If frm Is Nothing OrElse frm.IsDisposed Then
         Else
@@ -432,7 +437,7 @@ Partial Public Class Frmmain
         End If
     End Sub
 
-    Private Sub 微信小程序传入的单据ToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub 微信小程序传入的单据ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 微信小程序传入的单据ToolStripMenuItem.Click
         Dim frm As New frmreport_wxxcx
         If frm Is Nothing OrElse frm.IsDisposed Then
         Else
@@ -442,7 +447,7 @@ Partial Public Class Frmmain
         End If
     End Sub
 
-    Private Sub 微信小程序说明ToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub 微信小程序说明ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 微信小程序说明ToolStripMenuItem.Click
         Dim frm As New frmxcx_qrcode
         frm.ShowDialog()
     End Sub
@@ -499,11 +504,11 @@ Partial Public Class Frmmain
         Call Process.Start("http://" & MyVal.Mdl_全局常量.OCEAN_http_url)
     End Sub
 
-    Private Sub 销售业务类型ToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub 销售业务类型ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 销售业务类型ToolStripMenuItem.Click
         Call MyProg.Mdl_公共子程序.Set_info("销售业务类型")
     End Sub
 
-    Private Sub 采购业务类型ToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub 采购业务类型ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 采购业务类型ToolStripMenuItem.Click
         Call MyProg.Mdl_公共子程序.Set_info("采购业务类型")
     End Sub
 
