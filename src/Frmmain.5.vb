@@ -15,11 +15,8 @@ Partial Public Class Frmmain
         If DbMain_open() = False Then End
         Call Mdl_读系统表.Read_sysinfo()
         If Mdl_公共子程序.Check_DbUpdate_Flag() = True Then
-            Dim frmUp As New FrmDbUpdate
-            frmUp.Show()
-            Application.DoEvents()
             Call Mdl_软件更新.DbUpdate_Main()
-            frmUp.Close()
+            Call Mdl_软件更新.DbUpdate_Sys()
         End If
 
         Dim dlg As frmenter = New frmenter("进入系统")
@@ -38,6 +35,7 @@ Partial Public Class Frmmain
             Timer_dsh.Interval = LOC_Int_TX_Dsh_auto_refert_minute * 60 * 1000
             Timer_dsh.Enabled = True
         End If
+        TimerSoft_update.Enabled = True
         Call MainWindow_Menu.Mdl_MainWindow_Menu.Disp_tx_dsh(True)
         Call MainWindow_Menu.Mdl_MainWindow_Menu.Disp_tx_jhrq_ywdj(True)
     End Sub
@@ -124,6 +122,18 @@ Partial Public Class Frmmain
 
     Private Sub TimerAutoBak_Tick(sender As Object, e As EventArgs) Handles TimerAutoBak.Tick
         Call Mdb_Bak.mdb_bak.Auto_Bak()
+    End Sub
+
+    ''' <summary>
+    ''' One second after the start the FTP folder of the settings is asked once for a newer version.
+    ''' </summary>
+    Private Sub TimerSoft_update_Tick(sender As Object, e As EventArgs) Handles TimerSoft_update.Tick
+        TimerSoft_update.Enabled = False
+        Dim Files() As String = Nothing, errmsg As String = ""
+        If FrmSet_SoftUpdate.Is_New_Ver(FrmSet_SoftUpdate.Get_Ftp_Ver(Files, errmsg)) Then
+            btnsoft_update.Text = "发现新版本"
+            btnsoft_update.ForeColor = Color.Red
+        End If
     End Sub
 
     Private Sub Timer_dsh_Tick(sender As Object, e As EventArgs) Handles Timer_dsh.Tick

@@ -126,7 +126,7 @@ Public Class frmyw_SendMessage_find
                 Exit Sub
             End If
 
-            MyProg.MyDJ.Mdl_金额_收款单_付款单.Ywdj_Look_DJ(DJ_bh, "推送消息", False, "", False)
+            MyDJ.Mdl_金额_收款单_付款单.Ywdj_Look_DJ(DJ_bh, "推送消息", False, "", False)
 
         End If
     End Sub
@@ -181,7 +181,7 @@ Public Class frmyw_SendMessage_find
         End If
 
         For i As Integer = 0 To Index
-            MyProg.MyDJ.Mdl_金额_收款单_付款单.Ywdj_SendMessage_Del(Djbhs(i))
+            MyDJ.Mdl_金额_收款单_付款单.Ywdj_SendMessage_Del(Djbhs(i))
         Next
 
         MessageBox.Show("单据删除操作完成!")
