@@ -111,6 +111,13 @@ Public Class FrmFrom_txt_in
         End If
         Me.DialogResult = Windows.Forms.DialogResult.OK
     End Sub
+    ''' <summary>
+    ''' Reads FileName in the current layout without showing the dialog.
+    ''' </summary>
+    Public Sub Read_File(ByVal FileName As String)
+        TxtPath_Filename.Text = FileName
+        Call Read_txt()
+    End Sub
     Private Sub Read_txt()
         If TxtPath_Filename.Text <> "" Then
             If File.Exists(TxtPath_Filename.Text) = False Then

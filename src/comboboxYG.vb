@@ -28,7 +28,7 @@ Public Class comboboxYG
     Private listNew As New List(Of String)
     Private _yg As Struct_YG()
 
-    Public Sub Fill_Val(ByVal yg As Struct_YG(), Enter_Flag As Boolean)
+    Public Sub Fill_Val(ByVal yg As Struct_YG(), Optional Enter_Flag As Boolean = False)
         Try
             ' The lists are rebuilt so repeated calls replace entries instead of appending. A
             ' Nothing array throws below, is reported, and leaves _yg unchanged.

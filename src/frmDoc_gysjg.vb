@@ -19,7 +19,7 @@ Public Class frmDoc_gysjg
 
         Me.Uc_Gys1.cmbgys.Text = ""
         ' 在 InitializeComponent() 调用之后添加任何初始化。
-        Call Proc_Disa_Look_DjJe_TextBox(Txtdj)
+        Call Proc_Disa_Look_DjJe_TextBox(New TextBox() {Txtdj})
     End Sub
 
     Public Property Set_Cur_Dgv_row As Integer

@@ -1,7 +1,7 @@
 Partial Public Class frmgys
     Inherits System.Windows.Forms.Form
 
-    Private Sub BtnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BtnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnAdd.Click
 
         Try
             Me.Cursor = Cursors.WaitCursor
@@ -32,7 +32,7 @@ Partial Public Class frmgys
         End Try
 
     End Sub
-    Private Sub BtnChg_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BtnChg_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnChg.Click
 
         Try
             ' LbSou_bh holds the number of the loaded supplier. If it is empty, no supplier has
@@ -70,7 +70,7 @@ Partial Public Class frmgys
             Disa_Focus_Flag = True
         End Try
     End Sub
-    Private Sub BtnSelect_bh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BtnSelect_bh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnSelect_bh.Click
 
         Dim frm As New frmgys_Find
         If frm.Set_Window_Work_State("单选") = False Then frm.Dispose() : Exit Sub
@@ -93,7 +93,7 @@ Partial Public Class frmgys
 
     End Sub
 
-    Private Sub focusmove_up(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub focusmove_up(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TxtDh.KeyUp, Txtbh.KeyUp, TxtMc.KeyUp, Txtemail.KeyUp, TxtSj.KeyUp, TxtDz.KeyUp, Txthttp.KeyUp, txtsh.KeyUp, CmbKhh1.KeyUp, Txtzh1.KeyUp, cmbkhh2.KeyUp, txtzh2.KeyUp, cmbkhh4.KeyUp, txtzh4.KeyUp, cmbkhh3.KeyUp, txtzh3.KeyUp, TxtLxr1.KeyUp, Txtcz.KeyUp, Txtyb.KeyUp, txtzje.KeyUp, txtfkqx.KeyUp, cmbxydj.KeyUp, cmbjyfw.KeyUp, cmbfhfs.KeyUp, cmbjsfs.KeyUp, CmbLb.KeyUp, chkstop.KeyUp, txtqq.KeyUp
 
         ' The add, change and delete handlers set this flag in their Finally blocks, so the first
         ' key-up after one of them is swallowed here and the flag cleared. Without it, the release
@@ -130,11 +130,11 @@ Partial Public Class frmgys
         End If
     End Sub
 
-    Private Sub BtnCls_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BtnCls_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnCls.Click
         Clear_Val()
     End Sub
 
-    Private Sub BtnDel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BtnDel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDel.Click
 
         Try
             If Txtbh.Text = "" Then MsgBox("请先选取一个供应商！") : Exit Sub
@@ -153,7 +153,7 @@ Partial Public Class frmgys
 
 
 
-    Private Sub txtzje_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtzje_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtzje.LostFocus
         ' A read-only total is left exactly as loaded.
         If txtzje.ReadOnly = True Then Exit Sub
 
@@ -169,23 +169,23 @@ Partial Public Class frmgys
 
     End Sub
 
-    Private Sub txtzje_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtzje_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtzje.TextChanged
         txtzqk.Text = txtzje.Text
     End Sub
 
 
-    Private Sub btnGet_spbh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnGet_spbh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGet_spbh.Click
         ' The new number is generated from the category text shown in CmbLb.
         Txtbh.Text = Gys.Get_gys_New_gysbh(CmbLb.Text)
     End Sub
 
-    Private Sub BtnHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BtnHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnHelp.Click
         MyProg.Mdl_公共子程序.Show_Help("供应商信息")
     End Sub
 
 
 
-    Private Sub BtnReport_gysyfzb_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BtnReport_gysyfzb_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MnuReport_gysyfzb.Click
         ' Each report needs a supplier number because it filters by the number in Txtbh.
         If Txtbh.Text = "" Then MessageBox.Show("供应商编号为空，请先录入！") : Exit Sub
 
@@ -197,7 +197,7 @@ Partial Public Class frmgys
         Frm_yfzb.Find_sp()
     End Sub
 
-    Private Sub MnuReport_Fkd_Find_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MnuReport_Fkd_Find_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MnuReport_Fkd_Find.Click
         If Txtbh.Text = "" Then MessageBox.Show("供应商编号为空，请先录入！") : Exit Sub
 
         Dim Frm_yfzb As New frmyw_fkd_find
@@ -209,7 +209,7 @@ Partial Public Class frmgys
     End Sub
 
 
-    Private Sub MnuReport_Gysghhz_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MnuReport_Gysghhz_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MnuReport_Gysghhz.Click
         If Txtbh.Text = "" Then MessageBox.Show("供应商编号为空，请先录入！") : Exit Sub
 
         Dim Frm_yfzb As New frmreport_gysghhzb
@@ -220,7 +220,7 @@ Partial Public Class frmgys
         Frm_yfzb.Find_sp()
     End Sub
 
-    Private Sub MnuReport_cpcghzb_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MnuReport_cpcghzb_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MnuReport_cpcghzb.Click
         If Txtbh.Text = "" Then MessageBox.Show("供应商编号为空，请先录入！") : Exit Sub
 
         Dim Frm_yfzb As New frmreport_spcghzb
@@ -231,11 +231,11 @@ Partial Public Class frmgys
         Frm_yfzb.Find_sp()
     End Sub
 
-    Private Sub BtnReport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BtnReport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnReport.Click
         MnuReport.Show(MousePosition.X, MousePosition.Y)
     End Sub
 
-    Private Sub BtnPrn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BtnPrn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnPrn.Click
         ' This uses the same table key as Find_sp, Me.Name & "." & DGV.Name, so printing picks up
         ' the grid's saved settings.
         Dim FRM_PRNDGV As New frmprndgv(DGV, Me.Name & "." & DGV.Name, "产品采购明细表", "")
@@ -243,7 +243,7 @@ Partial Public Class frmgys
         FRM_PRNDGV.ShowDialog() : FRM_PRNDGV.Dispose()
     End Sub
 
-    Private Sub BtnFind_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BtnFind_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnFind.Click
         Find_sp()
     End Sub
 
@@ -306,7 +306,7 @@ Partial Public Class frmgys
         MyProg.Mdl_公共子程序.Set_DGV_YgQx(DGV, Nothing, Nothing)
     End Sub
 
-    Private Sub 表格设置ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub 表格设置ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 表格设置ToolStripMenuItem.Click
 
         Dim FRM As New frmDgvMenu(Me, DGV, "", Nothing, Nothing)
         FRM.Left = MousePosition.X
@@ -315,7 +315,7 @@ Partial Public Class frmgys
         FRM.Dispose()
     End Sub
 
-    Private Sub 供应商结算ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub 供应商结算ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 供应商结算ToolStripMenuItem.Click
         If Txtbh.Text = "" Then MessageBox.Show("供应商编号为空，请先录入！") : Exit Sub
 
         Dim Frm_yfzb As New frmyw_yfkd(True)
@@ -325,27 +325,27 @@ Partial Public Class frmgys
         Frm_yfzb.Uc_Gys1.SetBh(Txtbh.Text)
     End Sub
 
-    Private Sub btnselecthkjsfs_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnselecthkjsfs_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnselecthkjsfs.Click
         Dim re As String = MyProg.Mdl_公共子程序.Select_info("结算方式")
         ' An empty result means nothing was picked, so the current text is kept.
         If re = "" Then Exit Sub
         cmbjsfs.Text = re
     End Sub
 
-    Private Sub btnselectfhfs_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnselectfhfs_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnselectfhfs.Click
         Dim re As String = MyProg.Mdl_公共子程序.Select_info("发货方式")
         If re = "" Then Exit Sub
         cmbfhfs.Text = re
     End Sub
 
 
-    Private Sub btnselectjyfw_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnselectjyfw_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnselectjyfw.Click
         Dim re As String = MyProg.Mdl_公共子程序.Select_info("经营范围")
         If re = "" Then Exit Sub
         cmbjyfw.Text = re
     End Sub
 
-    Private Sub btnselectxydj_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnselectxydj_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnselectxydj.Click
         Dim re As String = MyProg.Mdl_公共子程序.Select_info("信用等级")
         If re = "" Then Exit Sub
         cmbxydj.Text = re

@@ -4,7 +4,7 @@ Imports lanrinia.MyProg
 Partial Public Class frmkh
     Inherits System.Windows.Forms.Form
 
-    Private Chg_Add_Del_Flag As Boolean = False
+    Public Chg_Add_Del_Flag As Boolean = False
     Private Item_Type As String = "客户类别"
 
     Private Kh As New Class_Kh

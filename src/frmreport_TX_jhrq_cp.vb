@@ -254,7 +254,7 @@ Public Class frmreport_TX_jhrq_cp
 
     Private Sub DGV_MouseUp(sender As Object, e As MouseEventArgs) Handles DGV.MouseUp
         If e.Button = Windows.Forms.MouseButtons.Right Then
-            proc_dgv_mouse_right(sender, e, MousePosition)
+            proc_dgv_mouse_right(sender, e, MousePosition, "")
         End If
 
     End Sub

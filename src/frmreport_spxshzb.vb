@@ -303,7 +303,7 @@ Public Class frmreport_spxshzb
     End Sub
     Private Sub DGV_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DGV.MouseUp
         If e.Button = System.Windows.Forms.MouseButtons.Right Then
-            MyProg.Mdl_公共子程序.proc_dgv_mouse_right(sender, e, Control.MousePosition)
+            MyProg.Mdl_公共子程序.proc_dgv_mouse_right(sender, e, Control.MousePosition, "")
         End If
     End Sub
 End Class

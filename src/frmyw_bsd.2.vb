@@ -445,7 +445,7 @@ Partial Public Class frmyw_bsd
     Private Sub DGV_CellEndEdit(
                                 ByVal sender As Object,
                                 ByVal e As System.Windows.Forms.DataGridViewCellEventArgs
-                                )
+                                ) Handles DGV.CellEndEdit
         Try
 
 
@@ -520,7 +520,7 @@ Partial Public Class frmyw_bsd
     Private Sub DGV_MouseUp(
                             ByVal sender As Object,
                             ByVal e As MouseEventArgs
-                            )
+                            ) Handles DGV.MouseUp
 
         ' The menu opens only while the edit button is enabled.
         If e.Button = MouseButtons.Right And BtnEdit.Enabled = True Then

@@ -390,7 +390,7 @@ Partial Public Class frmyw_bsd
 
     End Function
 
-    Private Sub BtnDgvSet_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BtnDgvSet_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDgvSet.Click
         Dim Form_Sz As frmDgvMenu
 
         Form_Sz = New frmDgvMenu(Me, DGV, "", Nothing, Nothing)
@@ -406,13 +406,12 @@ Partial Public Class frmyw_bsd
         Check_Qx()
     End Sub
 
-    Private Sub BtnEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-
+    Private Sub BtnEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnEdit.Click
         ContextMenuStrip_Edit.Show(MousePosition.X, MousePosition.Y)
     End Sub
 
 
-    Private Sub 查看产品ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub 查看产品ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 查看产品ToolStripMenuItem.Click
         Look_Doc()
     End Sub
 
@@ -432,26 +431,26 @@ Partial Public Class frmyw_bsd
     End Sub
 
 
-    Private Sub 插入空行ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub 插入空行ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 插入空行ToolStripMenuItem.Click
         DGV.Insert_Empty_Row()
     End Sub
 
-    Private Sub 删除选中行ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub 删除选中行ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 删除选中行ToolStripMenuItem.Click
         DGV.YwDjTable.Dgv_Del_Select_Row(DGV)
         Re_Cmp_HjVal()
     End Sub
 
-    Private Sub 删除产品间的空行ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub 删除产品间的空行ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 删除产品间的空行ToolStripMenuItem.Click
         DGV.YwDjTable.Dgv_Del_Cp_Bettwen_Empty_Row(DGV, "产品编号")
         Re_Cmp_HjVal()
     End Sub
 
-    Private Sub 删除所有空行ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub 删除所有空行ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 删除所有空行ToolStripMenuItem.Click
         DGV.YwDjTable.Dgv_Del_ALL_Empty_Row(DGV, "产品编号", True)
         Re_Cmp_HjVal()
     End Sub
 
-    Private Sub 导入ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub 导入ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 导入ToolStripMenuItem.Click
         Dim MyInData = New Class_MyInData
 
         Dim In_Form As New frmIn_Data("报损单", MyInData)

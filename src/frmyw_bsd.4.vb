@@ -69,15 +69,15 @@ Partial Public Class frmyw_bsd
 #End Region
 
 
-    Private Sub 上移ToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub 上移ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 上移ToolStripMenuItem.Click
         DGV.YwDjTable.Dgv_Row_Move_Up(DGV)
     End Sub
 
-    Private Sub 下移ToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub 下移ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 下移ToolStripMenuItem.Click
         DGV.YwDjTable.Dgv_Row_Move_Down(DGV)
     End Sub
 
-    Private Sub 清空表格ToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub 清空表格ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 清空表格ToolStripMenuItem.Click
         ' Answering No leaves the grid untouched.
         If MessageBox.Show("您确认现在要清空表格吗？", "清空", MessageBoxButtons.YesNo) = DialogResult.No Then
             Return
@@ -86,7 +86,7 @@ Partial Public Class frmyw_bsd
     End Sub
 
 
-    Private Sub BtnDj_Up_Click(sender As Object, e As EventArgs)
+    Private Sub BtnDj_Up_Click(sender As Object, e As EventArgs) Handles BtnDj_Up.Click
         Dim Frmdjbh As String = MyDJ.Mdl_金额_收款单_付款单.Get_Up_Djbh(TxtDjbh.Text, "报损单")
         ' An empty number means there is no earlier document, so only a message is shown.
         If Frmdjbh = "" Then MessageBox.Show("没有找到上一张单据!") : Exit Sub
@@ -97,7 +97,7 @@ Partial Public Class frmyw_bsd
     End Sub
 
 
-    Private Sub BtnDj_down_Click(sender As Object, e As EventArgs)
+    Private Sub BtnDj_down_Click(sender As Object, e As EventArgs) Handles BtnDj_Down.Click
         Dim Frmdjbh As String = MyDJ.Mdl_金额_收款单_付款单.Get_Down_Djbh(TxtDjbh.Text, "报损单")
         If Frmdjbh = "" Then MessageBox.Show("没有找到下一张单据!") : Exit Sub
         MyDJ.Mdl_金额_收款单_付款单.Ywdj_Look_DJ(Frmdjbh, "报损单", False, "", False)
@@ -105,17 +105,17 @@ Partial Public Class frmyw_bsd
     End Sub
 
 
-    Private Sub BtnLook_History_Click(sender As Object, e As EventArgs)
+    Private Sub BtnLook_History_Click(sender As Object, e As EventArgs) Handles BtnLook_History.Click
         MyProg.Mdl_公共子程序.Dj_Operation_History_Look("报损单", TxtDjbh.Text)
     End Sub
 
 
 
-    Private Sub BtnSelect_djbh_Click(sender As Object, e As EventArgs)
+    Private Sub BtnSelect_djbh_Click(sender As Object, e As EventArgs) Handles BtnSelect_djbh.Click
         txtscrwdh.Text = MyProg.Mdl_公共子程序.Select_Djbh("生产任务单")
     End Sub
 
-    Private Sub BtnLook_scrwd_Click(sender As Object, e As EventArgs)
+    Private Sub BtnLook_scrwd_Click(sender As Object, e As EventArgs) Handles BtnLook_scrwd.Click
         ' With no task number there is nothing to open.
         If txtscrwdh.Text = "" Then Exit Sub
         MyDJ.Mdl_金额_收款单_付款单.Ywdj_Look_DJ(txtscrwdh.Text, "生产任务单", False, "查看", False)
@@ -127,7 +127,7 @@ Partial Public Class frmyw_bsd
     ''' product code gets its stock, shelf life and batch dates for that warehouse. Rows with an
     ''' empty code are skipped.
     ''' </summary>
-    Private Sub cmbck_TextChanged(sender As Object, e As EventArgs)
+    Private Sub cmbck_TextChanged(sender As Object, e As EventArgs) Handles cmbck.TextChanged
         DGV.YwDjTable.Cur_CK = cmbck.Text
         For Each dr As DataGridViewRow In DGV.Rows
             Dim MyCPbh As String = MyProg.Mdl_公共子程序.OC_DbFiledVal_Ret_StrVal(dr.Cells("产品编号").Value)
@@ -145,7 +145,7 @@ Partial Public Class frmyw_bsd
         Next
     End Sub
 
-    Private Sub 以对话框方式录入便于条形码扫描操作ToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub 以对话框方式录入便于条形码扫描操作ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 以对话框方式录入便于条形码扫描操作ToolStripMenuItem.Click
         Dim CurFrm As New frmInput_txm("报损单", "", DGV, "数量", "")
         CurFrm.ShowDialog()
         ' The scan dialog may add or change rows, so every row is recalculated from 数量 before the
@@ -156,7 +156,7 @@ Partial Public Class frmyw_bsd
         Re_Cmp_HjVal()
     End Sub
 
-    Private Sub 相同产品的数量合并为一行ToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub 相同产品的数量合并为一行ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 相同产品的数量合并为一行ToolStripMenuItem.Click
         ' Merging changes quantities, so each row's 数量2, weight and cost are rebuilt before the
         ' totals.
         DGV.YwDjTable.Dgv_SampCpbh_Megre(DGV, "数量")
@@ -167,15 +167,15 @@ Partial Public Class frmyw_bsd
     End Sub
 
 
-    Private Sub BtnHelp_Click(sender As Object, e As EventArgs)
+    Private Sub BtnHelp_Click(sender As Object, e As EventArgs) Handles BtnHelp.Click
         MyProg.Mdl_公共子程序.Show_Help("仓库管理")
     End Sub
 
-    Private Sub btnfind_dj_Click(sender As Object, e As EventArgs)
+    Private Sub btnfind_dj_Click(sender As Object, e As EventArgs) Handles btnfind_dj.Click
         MainWindow_Menu.Mdl_MainWindow_Menu.Menu_报损单查询()
     End Sub
 
-    Private Sub 更改单据备注ToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub 更改单据备注ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 更改单据备注ToolStripMenuItem.Click
         ' Nothing changes unless Check_JZ_Date accepts the document date. The document reloads
         ' only when the window returns True.
         If MyProg.Mdl_公共子程序.Check_JZ_Date(DTPrq.Value) = False Then Exit Sub
@@ -184,7 +184,7 @@ Partial Public Class frmyw_bsd
         If MyDJ.Mdl_金额_收款单_付款单.Chg_Djbz_Window(MyArry, "报损单") = True Then Load_Dj(TxtDjbh.Text)
     End Sub
 
-    Private Sub 更改单据状态ToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub 更改单据状态ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 更改单据状态ToolStripMenuItem.Click
         If MyProg.Mdl_公共子程序.Check_JZ_Date(DTPrq.Value) = False Then Exit Sub
         Dim Myarr(0) As String
         Myarr(0) = TxtDjbh.Text
@@ -192,11 +192,11 @@ Partial Public Class frmyw_bsd
 
     End Sub
 
-    Private Sub btnchg_Click(sender As Object, e As EventArgs)
+    Private Sub btnchg_Click(sender As Object, e As EventArgs) Handles btnchg.Click
         ContextMenuStrip_chg.Show(MousePosition)
     End Sub
 
-    Private Sub 查看产品图片ToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub 查看产品图片ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 查看产品图片ToolStripMenuItem.Click
         Sp.lookdocpic(DGV, True)
     End Sub
 

@@ -24,7 +24,7 @@ Partial Public Class frmyw_cgdd
     Dim Sou_djbh As String = ""
     Dim Sou_Dj_Sh_Flag As Boolean = False
     Dim Sou_Dj_ZF_Flag As Boolean = False
-    Dim wxxcx_in_djbh As String = ""
+    Friend wxxcx_in_djbh As String = ""
 
     ''' <summary>
     ''' Passing False skips both the view-permission check and the hiding of amounts.

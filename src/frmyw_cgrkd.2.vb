@@ -47,7 +47,7 @@ Partial Public Class frmyw_cgrkd
     Dim Sou_Dj_Sh_Flag As Boolean = False
     Dim Sou_Dj_ZF_Flag As Boolean = False
     Dim Sou_Dj_TH_Flag As Boolean = False
-    Dim wxxcx_in_djbh As String = ""
+    Friend wxxcx_in_djbh As String = ""
 
 
     Public Property Dj_TH_Flag() As Boolean

@@ -39,7 +39,7 @@ Partial Public Class frmyw_llckd
 
 
             '检查表格有无空产品行
-            If Not MyProg.Mdl_公共子程序.Check_Dgv_Cpbh_Exist(Me.DGV) Then
+            If Not MyProg.Mdl_公共子程序.Check_Dgv_Cpbh_Exist(Me.DGV, Nothing) Then
                 Return ""
             End If
 
@@ -123,14 +123,14 @@ Partial Public Class frmyw_llckd
                         If Not Dj_ZF(Sou_djbh) Then Return ""
                     End If
 
-                    If Not MyDJ.Mdl_金额_收款单_付款单.Ywdj_Del(New String() {Me.TxtDjbh.Text}, "领料出库单") Then Return ""
+                    If Not MyDJ.Mdl_金额_收款单_付款单.Ywdj_Del(New String() {Me.TxtDjbh.Text}, "领料出库单", True, False, False) Then Return ""
 
                 End If
             Else
                 ' For a new slip, a number already in use is silently replaced with a fresh one.
                 ' Otherwise the typed number advances the serial counter.
                 If MyProg.Mdl_公共子程序.Check_Djbh_Exist_Flag("领料出库单", Me.TxtDjbh.Text) Then
-                    Me.TxtDjbh.Text = MyDJBH.Mdl_单据编号.GetORSet_New_Djbh("领料出库单")
+                    Me.TxtDjbh.Text = MyDJBH.Mdl_单据编号.GetORSet_New_Djbh("领料出库单", True, True)
                 Else
                     MyDJBH.Mdl_单据编号.Compute_Djbh_Lsh_And_Update_Currlsh("领料出库单", Me.TxtDjbh.Text)
                 End If
@@ -213,7 +213,7 @@ Partial Public Class frmyw_llckd
                 MxVal(MxRec).Dqrq = MyProg.Mdl_公共子程序.OC_DbFiledVal_Ret_StrVal(Me.DGV.Rows.Item(i).Cells("到期日期").Value.ToString)
             Next
 
-            If Not MyDJ.Mdl_金额_收款单_付款单.Ywdj_Add(ZbVal, MxVal) Then Return ""
+            If Not MyDJ.Mdl_金额_收款单_付款单.Ywdj_Add(ZbVal, MxVal, Nothing) Then Return ""
 
             If Not MyProg.Mdl_公共子程序.Dj_Operation_History_Add("领料出库单", ZbVal.Djbh, _
                                                                   IIf(Sou_djbh = "", "新增单据", "更改单据"), _
@@ -229,7 +229,7 @@ Partial Public Class frmyw_llckd
             Trans_Open_Flag = False
 
             If ZbVal.Already_SH_Flag = True Then
-                If Not DJ_SH(ZbVal.Djbh, False, False) Then Return ""
+                If Not DJ_SH(ZbVal.Djbh, False, False, False) Then Return ""
             End If
 
 
@@ -320,7 +320,7 @@ Partial Public Class frmyw_llckd
     End Sub
 
     Private Sub 删除所有空行ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 删除所有空行ToolStripMenuItem.Click
-        Me.DGV.YwDjTable.Dgv_Del_ALL_Empty_Row(Me.DGV, "产品编号")
+        Me.DGV.YwDjTable.Dgv_Del_ALL_Empty_Row(Me.DGV, "产品编号", True)
         Call Re_Cmp_HjVal()
     End Sub
 
@@ -384,12 +384,12 @@ Partial Public Class frmyw_llckd
 
                 ' Past the last row a new row is appended. An occupied row gets an empty row
                 ' inserted before it, so existing lines are never overwritten.
-                If i > Me.DGV.Rows.Count - 1 Then Me.DGV.YwDjTable.Dgv_Insert_Empty_Row(Me.DGV)
+                If i > Me.DGV.Rows.Count - 1 Then Me.DGV.YwDjTable.Dgv_Insert_Empty_Row(Me.DGV, -1, 1)
 
 
                 If Me.DGV.Rows.Item(i).Cells("产品编号").Value.ToString <> "" Then Me.DGV.YwDjTable.Dgv_Insert_Empty_Row(Me.DGV, i)
 
-                If Not Me.DGV.YwDjTable.Add_row(Me.DGV, MyInData.IN_spbh(j), i, "领料出库单") Then
+                If Not Me.DGV.YwDjTable.Add_row(Me.DGV, MyInData.IN_spbh(j), i, "领料出库单", "") Then
                     Call MyInData.InData_Err_AddRec(MyInData.IN_Sou_Text(j), j + 1)
                 Else
 

@@ -227,10 +227,10 @@ Partial Public Class frmyw_qtcrk
         Select Case DjYwlx
             Case "其它入库"
                 Call SysVal_read("其它入库业务类型")
-                Call Mdl_填充.Fill_qtrktype(cmbcrktype)
+                Call Mdl_填充.Fill_qtrktype(cmbcrktype, False)
             Case "其它出库"
                 Call SysVal_read("其它出库业务类型")
-                Call fill_qtcktype(cmbcrktype)
+                Call fill_qtcktype(cmbcrktype, False)
         End Select
 
         ' Clear_val runs after the type list is filled, because it resets the form for a new
@@ -244,7 +244,7 @@ Partial Public Class frmyw_qtcrk
         Call Dgv_init()
         Sou_djbh = ""
         ' Each reset takes a new document number for this type.
-        TxtDjbh.Text = Mdl_单据编号.GetORSet_New_Djbh(DjYwlx)
+        TxtDjbh.Text = Mdl_单据编号.GetORSet_New_Djbh(DjYwlx, False, True)
 
         Select Case DjYwlx
             Case "其它入库"
@@ -264,10 +264,10 @@ Partial Public Class frmyw_qtcrk
         Me.Text = LBmain.Text
 
         DTPrq.Value = [Now]
-        Call Mdl_填充.Fill_Ck(cmbck, DjYwlx)
+        Call Mdl_填充.Fill_Ck(cmbck, DjYwlx, False, True)
         Call Mdl_填充.Fill_Ywdjbz(cmbdjbz)
         cmbdjbz.Text = ""
-        CmbJsr.Fill_Val(SysVal_Yginfo)
+        CmbJsr.Fill_Val(SysVal_Yginfo, False)
         CmbJsr.Text = ""
         cmbjqr.Items.Clear()
         cmbjqr.Text = ""
@@ -278,7 +278,7 @@ Partial Public Class frmyw_qtcrk
         Dj_Sh_Flag = False
         Dj_ZF_Flag = False
 
-        Call Mdl_填充.Fill_ALL_ywlx(cmbsendywlx)
+        Call Mdl_填充.Fill_ALL_ywlx(cmbsendywlx, False)
         Select Case DjYwlx
             Case "其它出库"
                 cmbsendywlx.Text = LOA_Str_sendmessage_Qtck

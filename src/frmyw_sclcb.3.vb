@@ -152,7 +152,7 @@ Partial Public Class frmyw_sclcb
     End Function
 
     '注意，上下文菜单不一样
-    Private Sub 生产工序流程_插入空行_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub 生产工序流程_插入空行_Click(sender As System.Object, e As System.EventArgs) Handles 生产工序流程_插入空行.Click
         Dim My_Ywdj_Table As New Class_Ywdj_Table
         Dim Current_Row_index As Integer = 0
         ' With no current row, the empty row is inserted at index 0.
@@ -162,33 +162,33 @@ Partial Public Class frmyw_sclcb
         My_Ywdj_Table.Dgv_Insert_Empty_Row(DGV, Current_Row_index, 1)
     End Sub
 
-    Private Sub 生产工序流程_删除选中行_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub 生产工序流程_删除选中行_Click(sender As System.Object, e As System.EventArgs) Handles 生产工序流程_删除选中行.Click
         Dim My_Ywdj_Table As New Class_Ywdj_Table
         My_Ywdj_Table.Dgv_Del_Select_Row(DGV)
     End Sub
 
-    Private Sub 生产工序流程_删除工序中间的空行_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub 生产工序流程_删除工序中间的空行_Click(sender As System.Object, e As System.EventArgs) Handles 生产工序流程_删除工序中间的空行.Click
         Dim My_Ywdj_Table As New Class_Ywdj_Table
         My_Ywdj_Table.Dgv_Del_Cp_Bettwen_Empty_Row(DGV, "生产工序")
     End Sub
 
-    Private Sub 生产工序流程_删除所有空行_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub 生产工序流程_删除所有空行_Click(sender As System.Object, e As System.EventArgs) Handles 生产工序流程_删除所有空行.Click
         Dim My_Ywdj_Table As New Class_Ywdj_Table
         My_Ywdj_Table.Dgv_Del_ALL_Empty_Row(DGV, "生产工序", True)
     End Sub
 
-    Private Sub 生产工序流程_上移_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub 生产工序流程_上移_Click(sender As System.Object, e As System.EventArgs) Handles 生产工序流程_上移.Click
         Dim My_Ywdj_Table As New Class_Ywdj_Table
         My_Ywdj_Table.Dgv_Row_Move_Up(DGV)
     End Sub
 
-    Private Sub 生产工序流程_下移_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub 生产工序流程_下移_Click(sender As System.Object, e As System.EventArgs) Handles 生产工序流程_下移.Click
         Dim My_Ywdj_Table As New Class_Ywdj_Table
         My_Ywdj_Table.Dgv_Row_Move_Down(DGV)
     End Sub
 
 
-    Private Sub 生产工序流程_清空表格_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub 生产工序流程_清空表格_Click(sender As System.Object, e As System.EventArgs) Handles 生产工序流程_清空表格.Click
         ' Answering No leaves the grid untouched. Clearing cannot be undone from this form.
         If MessageBox.Show("您确认现在要清空表格吗？", "清空", MessageBoxButtons.YesNo) = DialogResult.No Then Return
         ' The binding is dropped before re-initialising so the old rows are not kept through the
@@ -206,7 +206,7 @@ Partial Public Class frmyw_sclcb
         End If
     End Sub
 
-    Private Sub BtnSelect_cpbh_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub BtnSelect_cpbh_Click(sender As System.Object, e As System.EventArgs) Handles BtnSelect_cpbh.Click
         Dim Result() As String
         Result = Select_cpbh("单选", txtcpbh.Text)
         ' Nothing means the selection was cancelled. In single-select mode only the first element
@@ -216,20 +216,20 @@ Partial Public Class frmyw_sclcb
         lbdisp_spxx.Text = Disp_cpxx(txtcpbh.Text)
     End Sub
 
-    Private Sub txtcpbh_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtcpbh_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txtcpbh.KeyDown
         Dim Unit As String = Proc_Cmb_Key(Me, sender, e)
     End Sub
 
-    Private Sub txtcpbh_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txtcpbh_LostFocus(sender As Object, e As System.EventArgs) Handles txtcpbh.LostFocus
         lbdisp_spxx.Text = Disp_cpxx(txtcpbh.Text)
     End Sub
 
 
-    Private Sub BtnSelect_scrwd_djbh_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub BtnSelect_scrwd_djbh_Click(sender As System.Object, e As System.EventArgs) Handles BtnSelect_scrwd_djbh.Click
         txtscrwd_djbh.Text = Select_Djbh("生产任务单")
     End Sub
 
-    Private Sub BtnDj_Up_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub BtnDj_Up_Click(sender As System.Object, e As System.EventArgs) Handles BtnDj_Up.Click
         Dim Up_Djbh As String
 
         Up_Djbh = Get_Up_Djbh(TxtDjbh.Text, "生产流程表")
@@ -243,7 +243,7 @@ Partial Public Class frmyw_sclcb
 
     End Sub
 
-    Private Sub BtnDj_down_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub BtnDj_down_Click(sender As System.Object, e As System.EventArgs) Handles BtnDj_Down.Click
         Dim Down_Djbh As String
 
         Down_Djbh = Get_Down_Djbh(TxtDjbh.Text, "生产流程表")
@@ -255,19 +255,19 @@ Partial Public Class frmyw_sclcb
         End If
     End Sub
 
-    Private Sub BtnLook_History_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub BtnLook_History_Click(sender As System.Object, e As System.EventArgs) Handles BtnLook_History.Click
         Dj_Operation_History_Look("生产流程表", TxtDjbh.Text)
     End Sub
 
-    Private Sub BtnEdit_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub BtnEdit_Click(sender As System.Object, e As System.EventArgs) Handles BtnEdit.Click
         ContextMenuStrip_Edit.Show(MousePosition.X, MousePosition.Y)
     End Sub
 
-    Private Sub Btnclose_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Btnclose_Click(sender As System.Object, e As System.EventArgs) Handles Btnclose.Click
         Me.Close()
     End Sub
 
-    Private Sub 查看产品ToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub 查看产品ToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles 查看产品ToolStripMenuItem.Click
         Look_Doc()
     End Sub
 
@@ -279,37 +279,37 @@ Partial Public Class frmyw_sclcb
         Sp.OPEN_window_SP_Look(txtcpbh.Text)
     End Sub
 
-    Private Sub 插入空行ToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub 插入空行ToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles 插入空行ToolStripMenuItem.Click
         DGV.Insert_Empty_Row()
     End Sub
 
-    Private Sub 删除选中行ToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub 删除选中行ToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles 删除选中行ToolStripMenuItem.Click
         DGV.YwDjTable.Dgv_Del_Select_Row(DGV)
 
     End Sub
 
-    Private Sub 删除产品间的空行ToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub 删除产品间的空行ToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles 删除产品间的空行ToolStripMenuItem.Click
         DGV.YwDjTable.Dgv_Del_Cp_Bettwen_Empty_Row(DGV, "产品编号")
     End Sub
 
-    Private Sub 删除所有空行ToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub 删除所有空行ToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles 删除所有空行ToolStripMenuItem.Click
         DGV.YwDjTable.Dgv_Del_ALL_Empty_Row(DGV, "产品编号", True)
     End Sub
 
-    Private Sub 上移ToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub 上移ToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles 上移ToolStripMenuItem.Click
         DGV.YwDjTable.Dgv_Row_Move_Up(DGV)
     End Sub
 
-    Private Sub 下移ToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub 下移ToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles 下移ToolStripMenuItem.Click
         DGV.YwDjTable.Dgv_Row_Move_Down(DGV)
     End Sub
 
-    Private Sub 清空表格ToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub 清空表格ToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles 清空表格ToolStripMenuItem.Click
         If MessageBox.Show("您确认现在要清空表格吗？", "清空", MessageBoxButtons.YesNo) = DialogResult.No Then Return
         dgv_init()
     End Sub
 
-    Private Sub btnreadcp_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnreadcp_Click(sender As System.Object, e As System.EventArgs) Handles btnreadcp.Click
         Read_Cp_Scgxlc(txtcpbh.Text)
     End Sub
 
@@ -317,7 +317,7 @@ Partial Public Class frmyw_sclcb
     ''' Imports product, quantity and plan date from a production task. The user picks the product
     ''' when the task has more than one.
     ''' </summary>
-    Private Sub btnin_scrwd_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnin_scrwd_Click(sender As System.Object, e As System.EventArgs) Handles btnin_scrwd.Click
         Dim Djbh As String = Select_Djbh("生产任务单")
         Dim my_From As frmFrom_djbh_in
         Dim i As Integer
@@ -367,20 +367,20 @@ Partial Public Class frmyw_sclcb
 
     End Sub
 
-    Private Sub btngxwl_find_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btngxwl_find_Click(sender As System.Object, e As System.EventArgs) Handles btngxwl_find.Click
         Menu_工序物料管理()
     End Sub
 
-    Private Sub btnfind_dj_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnfind_dj_Click(sender As System.Object, e As System.EventArgs) Handles btnfind_dj.Click
         Menu_产品生产流程_查询()
     End Sub
 
-    Private Sub btnscjfb_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnscjfb_Click(sender As System.Object, e As System.EventArgs) Handles btnscjfb.Click
         Menu_产品生产流程表_生产计划表()
     End Sub
 
 
-    Private Sub btnlookscjd_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnlookscjd_Click(sender As System.Object, e As System.EventArgs) Handles btnlookscjd.Click
         Dim Dialog As New frmyw_sclcb_jd
         Dialog.Show()
         Dialog.lbdjbh.Text = TxtDjbh.Text
@@ -388,7 +388,7 @@ Partial Public Class frmyw_sclcb
 
     End Sub
 
-    Private Sub lbdispic_LinkClicked(sender As System.Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub lbdispic_LinkClicked(sender As System.Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lbdispic.LinkClicked
         ' This toggles the picture list, and the link text is refreshed afterwards to match the
         ' new visibility.
         Me.UC_ywdj_pic_list1.Visible = Not Me.UC_ywdj_pic_list1.Visible
@@ -409,7 +409,7 @@ Partial Public Class frmyw_sclcb
     ''' Same as the production-task import, but also fills the sales order number and the production
     ''' task derived from it.
     ''' </summary>
-    Private Sub btnin_xsdd_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnin_xsdd_Click(sender As System.Object, e As System.EventArgs) Handles btnin_xsdd.Click
         Dim Djbh As String = Select_Djbh("销售订单")
         Dim my_From As frmFrom_djbh_in
         Dim i As Integer

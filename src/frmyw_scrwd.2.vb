@@ -5,7 +5,7 @@ Partial Public Class frmyw_scrwd
     Inherits System.Windows.Forms.Form
 
 #Region "右键菜单相关"
-    Private Sub DGV_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub DGV_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DGV.MouseUp
         '右键菜单出现
         If e.Button = Windows.Forms.MouseButtons.Right And BtnEdit.Enabled = True Then
             ' Only the view-product item stays visible here.
@@ -138,7 +138,7 @@ Partial Public Class frmyw_scrwd
     End Function
 
 #End Region
-    Private Sub BtnPrn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BtnPrn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnPrn.Click
         If BtnSave.Enabled = True And BtnSave.Visible = True Then
             Prn_Dj()
         Else
@@ -225,12 +225,12 @@ Partial Public Class frmyw_scrwd
     End Sub
 #End Region
 
-    Private Sub Btnclose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Btnclose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btnclose.Click
         Me.Close()
     End Sub
 
 #Region "保存单据"
-    Private Sub BtnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BtnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnSave.Click
         Try
             If BtnSave.Enabled = False Then Exit Sub
             ' The button is disabled while saving to block a second click. Finally turns it back
@@ -257,7 +257,7 @@ Partial Public Class frmyw_scrwd
     End Sub
 #End Region
 
-    Private Sub BtnSelect_yggh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BtnSelect_yggh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnSelect_yggh.Click
         CmbJsr.SetGh(MyYgxx.Select_gh(CmbJsr.GetGh()))
     End Sub
 

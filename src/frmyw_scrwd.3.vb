@@ -391,7 +391,7 @@ Partial Public Class frmyw_scrwd
 
 #Region "菜单操作"
 
-    Private Sub BtnDgvSet_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BtnDgvSet_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDgvSet.Click
         Dim frm As New frmDgvMenu(Me, DGV, "", Nothing, Nothing)
         If frm Is Nothing OrElse frm.IsDisposed Then Exit Sub
         frm.Left = MousePosition.X
@@ -402,11 +402,11 @@ Partial Public Class frmyw_scrwd
         Check_Qx()
     End Sub
 
-    Private Sub BtnEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BtnEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnEdit.Click
         ContextMenuStrip_Edit.Show(MousePosition.X, MousePosition.Y)
     End Sub
 
-    Private Sub 查看产品ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub 查看产品ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 查看产品ToolStripMenuItem.Click
         Call Look_Doc()
     End Sub
 
@@ -419,27 +419,27 @@ Partial Public Class frmyw_scrwd
         Sp.OPEN_window_SP_Look(DGV.Rows(DGV.CurrentRow.Index).Cells("产品编号").Value.ToString())
     End Sub
 
-    Private Sub 插入空行ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub 插入空行ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 插入空行ToolStripMenuItem.Click
         DGV.Insert_Empty_Row()
     End Sub
 
-    Private Sub 删除选中行ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub 删除选中行ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 删除选中行ToolStripMenuItem.Click
         DGV.YwDjTable.Dgv_Del_Select_Row(DGV)
         ' Totals are recalculated after every row removal so that LBhjsl matches the grid.
         Re_Cmp_HjVal()
     End Sub
 
-    Private Sub 删除产品间的空行ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub 删除产品间的空行ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 删除产品间的空行ToolStripMenuItem.Click
         DGV.YwDjTable.Dgv_Del_Cp_Bettwen_Empty_Row(DGV, "产品编号")
         Re_Cmp_HjVal()
     End Sub
 
-    Private Sub 删除所有空行ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub 删除所有空行ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 删除所有空行ToolStripMenuItem.Click
         DGV.YwDjTable.Dgv_Del_ALL_Empty_Row(DGV, "产品编号", True)
         Re_Cmp_HjVal()
     End Sub
 
-    Private Sub 导入ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub 导入ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 导入ToolStripMenuItem.Click
         Dim Mydata As New Class_MyInData
         Dim frmDaoru As New frmIn_Data("生产任务单", Mydata)
         frmDaoru.Left = MousePosition.X

@@ -4,7 +4,7 @@ Imports lanrinia.MyClass
 Partial Public Class frmyw_scrwd
     Inherits System.Windows.Forms.Form
 
-    Private Sub Tabcpjd_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Tabcpjd_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Tabcpjd.SelectedIndexChanged
         LBmain.Text = Tabcpjd.SelectedTab.Text
         ' A report is built only on the first visit to a tab. Later visits reuse it, so the order
         ' number it holds is the one from that first load.
@@ -46,7 +46,7 @@ Partial Public Class frmyw_scrwd
         Tb.Controls.Add(f)
         f.Show()
     End Sub
-    Private Sub 查看产品图片ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub 查看产品图片ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 查看产品图片ToolStripMenuItem.Click
         Sp.lookdocpic(DGV, True)
     End Sub
 End Class

@@ -208,7 +208,7 @@ Partial Public Class frmyw_wjgys
         Fill_DjState(cmbDj_State)
         Me.Dj_Sh_Flag = False
         Me.Dj_ZF_Flag = False
-        Fill_ALL_ywlx(cmbsendywlx)
+        Fill_ALL_ywlx(cmbsendywlx, False)
         cmbsendywlx.Text = LOA_Str_sendmessage_wjgys
 
         lbzfr.Text = ""

@@ -32,7 +32,7 @@ Partial Public Class frmyw_xsdd
     Dim Sou_djbh As String = ""
     Dim Sou_Dj_Sh_Flag As Boolean = False
     Dim Sou_Dj_ZF_Flag As Boolean = False
-    Dim wxxcx_in_djbh As String = ""
+    Friend wxxcx_in_djbh As String = ""
     Dim stop_fplx_autofill As Boolean = False
 
     Public Property Dj_Sh_Flag() As Boolean

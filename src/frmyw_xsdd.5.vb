@@ -27,7 +27,7 @@ Partial Public Class frmyw_xsdd
                 If Check_JZ_Date(DTPrq.Value) = False Then Return ""
 
                 '检查表格，是否有产品编号
-                If Check_Dgv_Cpbh_Exist(DGV) = False Then Return ""
+                If Check_Dgv_Cpbh_Exist(DGV, Nothing) = False Then Return ""
                 Dim frmxtsavetype As Frmdjsavetype_select = New Frmdjsavetype_select("销售订单")
                 If frmxtsavetype Is Nothing OrElse frmxtsavetype.IsDisposed Then
                     Return ""
@@ -80,7 +80,7 @@ Partial Public Class frmyw_xsdd
                     End If
                     ' Changing a document means deleting and re-adding it under the current
                     ' number, all inside the same transaction.
-                    If Ywdj_Del(New String() {TxtDjbh.Text}, "销售订单") = False Then Return ""  '先删除该单据
+                    If Ywdj_Del(New String() {TxtDjbh.Text}, "销售订单", True, False, False) = False Then Return ""  '先删除该单据
                 Else
                     ' For a new document a taken number is silently replaced by a freshly
                     ' generated one. Otherwise the typed number advances the serial counter.
@@ -166,10 +166,10 @@ Partial Public Class frmyw_xsdd
                     Hjpd_Ykje += My_Mx(Rec_num).Already_Cksl
                 Next M
                 MyDj.Hjpd_Ykje = Hjpd_Ykje
-                If Ywdj_Add(MyDj, My_Mx) = False Then
+                If Ywdj_Add(MyDj, My_Mx, Nothing) = False Then
                     Return ""
                 Else
-                    If Dj_Operation_History_Add("销售订单", MyDj.Djbh, IIf(Sou_djbh = "", "新增单据", "更改单据"), IIf(Dj_Sh_Flag = True, "正式单", "待审核")) = False Then Return False
+                    If Dj_Operation_History_Add("销售订单", MyDj.Djbh, IIf(Sou_djbh = "", "新增单据", "更改单据"), IIf(Dj_Sh_Flag = True, "正式单", "待审核")) = False Then Return ""
                 End If
 
                 ' Pictures are saved inside the transaction, so a picture failure also rolls back
@@ -181,7 +181,7 @@ Partial Public Class frmyw_xsdd
 
                 ' Approval runs after Commit. If it fails, the order stays saved as pending.
                 If MyDj.Already_SH_Flag = True Then      '保存之后要审核单据
-                    If DJ_SH(MyDj.Djbh) = False Then Return ""
+                    If DJ_SH(MyDj.Djbh, False, False) = False Then Return ""
                 End If
                 ' The document named by wxxcx_in_djbh is deleted only after the order is
                 ' committed.
@@ -255,7 +255,7 @@ Partial Public Class frmyw_xsdd
     End Sub
 
     Private Sub 删除所有空行ToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles 删除所有空行ToolStripMenuItem.Click
-        DGV.YwDjTable.Dgv_Del_ALL_Empty_Row(DGV, "产品编号")
+        DGV.YwDjTable.Dgv_Del_ALL_Empty_Row(DGV, "产品编号", True)
         Re_Cmp_HjVal()
     End Sub
 
@@ -299,7 +299,7 @@ Partial Public Class frmyw_xsdd
                 System.Windows.Forms.Application.DoEvents()
                 ' The import appends a row when it runs past the end. It inserts an empty row when
                 ' the target row already holds a product, so existing lines are never overwritten.
-                If Row_Idx > DGV.Rows.Count - 1 Then DGV.YwDjTable.Dgv_Insert_Empty_Row(DGV)
+                If Row_Idx > DGV.Rows.Count - 1 Then DGV.YwDjTable.Dgv_Insert_Empty_Row(DGV, -1, 1)
                 If DGV.Rows(Row_Idx).Cells("产品编号").Value.ToString <> "" Then DGV.YwDjTable.Dgv_Insert_Empty_Row(DGV, Row_Idx)
                 If DGV.YwDjTable.Add_row(DGV, MyInData.IN_spbh(M), Row_Idx, "销售订单", Uc_kh1.GetBh) = False Then
                     ' A failed record is logged with its source text and 1-based number. Row_Idx

@@ -268,7 +268,7 @@ Public Class frmyw_xsdd_find
     Private Sub BtnPrn_Click(sender As Object, e As EventArgs) Handles BtnPrn.Click
         ' The table name carries the display mode, so print and export use the layout of the
         ' current view.
-        Dim ff As New frmprndgv(Me.DGV, Get_Tab_Dgv_Name(), "销售订单")
+        Dim ff As New frmprndgv(Me.DGV, Get_Tab_Dgv_Name(), "销售订单", "")
         If ff Is Nothing OrElse ff.IsDisposed Then
             Exit Sub
         End If
@@ -516,7 +516,7 @@ Public Class frmyw_xsdd_find
             CLass_Dgv.OC_DT_Add_SumRow("作废", "true", , )
 
             Me.CLass_Dgv.OC_Dt_To_Dgv()
-            CLass_Dgv.Set_Dgv_djzt_ZFDJ_THDJ_Color("作废")
+            CLass_Dgv.Set_Dgv_djzt_ZFDJ_THDJ_Color("作废", "")
 
 
 
@@ -925,7 +925,7 @@ Public Class frmyw_xsdd_find
             CLass_Dgv.OC_DT_Add_SumRow("作废", "true", , )
 
             Me.CLass_Dgv.OC_Dt_To_Dgv()
-            CLass_Dgv.Set_Dgv_djzt_ZFDJ_THDJ_Color("作废")
+            CLass_Dgv.Set_Dgv_djzt_ZFDJ_THDJ_Color("作废", "")
 
             Check_Qx()
 
@@ -1064,8 +1064,8 @@ Public Class frmyw_xsdd_find
         End If
 
         Dim Sel_djbhs() As String = {}
-        If MyProg.Mdl_公共子程序.Select_Dgv_Rows(Me.DGV, "单据编号", Sel_djbhs) Then
-            MyDJ.Mdl_金额_收款单_付款单.Ywdj_Del(Sel_djbhs, "销售订单")
+        If MyProg.Mdl_公共子程序.Select_Dgv_Rows(Me.DGV, "单据编号", Sel_djbhs, False, False, True, False) Then
+            MyDJ.Mdl_金额_收款单_付款单.Ywdj_Del(Sel_djbhs, "销售订单", False, True, True)
 
             ' The grid is renumbered, then reloaded from the database.
             Me.CLass_Dgv.OC_Dgv_XH_rewrite()
@@ -1181,13 +1181,13 @@ Public Class frmyw_xsdd_find
         End If
         Dim Sel_djbhs() As String = {}
 
-        If MyProg.Mdl_公共子程序.Select_Dgv_Rows(Me.DGV, "单据编号", Sel_djbhs) Then
+        If MyProg.Mdl_公共子程序.Select_Dgv_Rows(Me.DGV, "单据编号", Sel_djbhs, False, False, True, False) Then
             For i = 0 To Sel_djbhs.GetUpperBound(0)
                 Dim ff As New frmyw_xsdd(True)
 
                 ' Approval stops at the first order that fails, and later orders are not tried.
                 ' The grid is reloaded either way.
-                If Not ff.DJ_SH(Sel_djbhs(i)) Then
+                If Not ff.DJ_SH(Sel_djbhs(i), True, True) Then
                     Exit For
                 End If
                 ff.Dispose()
@@ -1208,13 +1208,13 @@ Public Class frmyw_xsdd_find
 
         Dim Sel_djbhs() As String = {}
 
-        If MyProg.Mdl_公共子程序.Select_Dgv_Rows(Me.DGV, "单据编号", Sel_djbhs) Then
+        If MyProg.Mdl_公共子程序.Select_Dgv_Rows(Me.DGV, "单据编号", Sel_djbhs, False, False, True, False) Then
             For i = 0 To Sel_djbhs.GetUpperBound(0)
                 Dim ff As New frmyw_xsdd(True)
 
                 ' Same as approval: the first failure stops the loop, and the grid is still
                 ' reloaded.
-                If Not ff.DJ_CxSH(Sel_djbhs(i)) Then
+                If Not ff.DJ_CxSH(Sel_djbhs(i), False) Then
                     Exit For
 
 

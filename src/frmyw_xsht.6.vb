@@ -467,7 +467,7 @@ Partial Public Class frmyw_xsht
                 tmppath = ""
             End If
             ' Single quotes are doubled so the values stay inside the SQL string literals.
-            CNmain.RunSql("update 产品信息 set 图片路径='" & Replace(tmppath, "'", "''") & "' where 产品编号='" & Replace(cpbh, "'", "''") & "'")
+            CNmain.RunSql("update 产品信息 set 图片路径='" & Strings.Replace(tmppath, "'", "''") & "' where 产品编号='" & Strings.Replace(cpbh, "'", "''") & "'")
         Next
         Dim dh As String = Me.TxtDjbh.Text
         Dim xsry As String = Me.CmbJsr.GetXm()

@@ -442,7 +442,7 @@ Public Class frmyw_xtzhd_find
     ''' second-unit rules apply again each time.
     ''' </summary>
     Private Sub Check_Qx()
-        Call Set_DGV_YgQx(Me.DGV, {"成本单价", "成本金额", "合计成本金额", "合计金额"})
+        Call Set_DGV_YgQx(Me.DGV, {"成本单价", "成本金额", "合计成本金额", "合计金额"}, New String() {})
         Call Set_DGV_Hide_Dw2_XLH_PC(Me.DGV, "形态转换单")
     End Sub
 

@@ -303,7 +303,7 @@ Partial Public Class frmyw_zcd
             Dim Is_Has_Cp As Boolean = False
             Dim Cpbh As String
             Dim SL As Decimal
-            Rows = DGV.Rows.GetEnumerator
+            Rows = CType(DGV.Rows, IEnumerable).GetEnumerator
             While Rows.MoveNext
                 With CType(Rows.Current, DataGridViewRow)
                     Cpbh = .Cells("产品编号").Value.ToString

@@ -1,4 +1,0 @@
-' TEMPORARY build scaffold: delete this file when the real class is written.
-Public Class UC_find_windows_gys
-    Inherits UserControl
-End Class

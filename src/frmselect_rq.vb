@@ -1,0 +1,10 @@
+''' <summary>Picks a date.</summary>
+Public Class frmselect_rq
+    Private Sub BtnOk_Click(sender As Object, e As EventArgs) Handles BtnOk.Click
+        Me.DialogResult = DialogResult.OK
+    End Sub
+
+    Private Sub Btnclose_Click(sender As Object, e As EventArgs) Handles Btnclose.Click
+        Me.DialogResult = DialogResult.Cancel
+    End Sub
+End Class

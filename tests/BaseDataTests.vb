@@ -1,0 +1,98 @@
+Imports lanrinia
+
+Namespace lanrinia.Tests
+
+    ''' <summary>
+    ''' Base data jobs (products, assembly lists, customers, suppliers) run through the classes
+    ''' the windows call, each on a fresh copy of the program's empty data file.
+    ''' </summary>
+    Public Class BaseDataTests
+        Implements IDisposable
+
+        Private ReadOnly Dir As String
+        Private ReadOnly Closer As New Timer With {.Interval = 200}
+
+        Public Sub New()
+            Dim Exe_Dir As String = IO.Path.GetDirectoryName(GetType(Class_SP).Assembly.Location)
+            Dir = IO.Path.Combine(IO.Path.GetTempPath(), "lanrinia_base_" & Guid.NewGuid.ToString("N"))
+            IO.Directory.CreateDirectory(Dir)
+            IO.File.Copy(IO.Path.Combine(Exe_Dir, "kcdb_emp.mdb"), IO.Path.Combine(Dir, "kcdb.mdb"))
+            LOC_Str_DbType = "access"
+            CNmain.OpenDb("access", IO.Path.Combine(Dir, "kcdb.mdb"), "", "", "")
+            SysVal_Ck_Info = New String() {"主仓库"}
+            OC_Curr_Gh_Qx = MyYgxx.Mdl_相关函数_员工.Get_ALL_Qx_List()
+            ' The classes report results in message boxes; they are closed as they open.
+            AddHandler Closer.Tick, Sub()
+                                        For Each f As Form In Application.OpenForms
+                                            If f.Modal Then f.Close() : Exit For
+                                        Next
+                                    End Sub
+            Closer.Start()
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            Closer.Stop()
+            CNmain.Close()
+        End Sub
+
+        Private Shared Function Add_Sp(ByVal Bh As String) As Class_SP
+            Dim SP As New Class_SP
+            SP.SP_Init(SP.Spxx)
+            SP.Spxx.Cpbh = Bh : SP.Spxx.Cpmc = "产品" & Bh : SP.Spxx.Dw = "个" : SP.Spxx.Lb = "配件"
+            Assert.True(SP.SP_Add("新增"))
+            Return SP
+        End Function
+
+        <Fact>
+        Public Sub Product_Add_Find_Delete_And_Refuse_When_Stock_Moved()
+            Dim SP = Add_Sp("T1")
+            Add_Sp("T2")
+            Assert.False(SP.SP_Add("新增"))
+            Assert.True(SP.SP_Read("T1", False))
+            Assert.Equal("产品T1", SP.Spxx.Cpmc)
+
+            ' An opening-balance stock document for T2 keeps it from being deleted.
+            Assert.True(SP.SP_Set_QCSL("T2", "主仓库", 5, True))
+            Assert.False(SP.SP_Del(New String() {"T2"}))
+            Assert.True(SP.is_Exist_Spbh("T2"))
+
+            Assert.True(SP.SP_Del(New String() {"T1"}))
+            Assert.False(SP.is_Exist_Spbh("T1"))
+        End Sub
+
+        <Fact>
+        Public Sub Assembly_List_Of_Two_Parts_Is_Saved_And_Marks_The_Kit()
+            Add_Sp("K1") : Add_Sp("P1") : Add_Sp("P2")
+            Using F As New frmDOC_Zzsq("", "K1")
+                F.Add_Parts(New String() {"P1", "P2", "K1", "P1"})
+                Assert.True(F.Save())
+            End Using
+            Dim T As DataTable = frmDOC_Zzsq.Load_Zzqd_Table("K1")
+            Assert.Equal(2, T.Rows.Count)
+            Dim SP As New Class_SP
+            Assert.True(SP.SP_Read("K1", False))
+            Assert.True(SP.Spxx.Zzsp_Flag)
+        End Sub
+
+        <Fact>
+        Public Sub Customer_Add_Find_And_Refuse_Duplicate()
+            Dim Kh As New Class_Kh
+            Kh.Khxx.Khbh = "C1" : Kh.Khxx.Khmc = "客户一"
+            Assert.True(Kh.KH_Add("新增"))
+            Assert.False(Kh.KH_Add("新增"))
+            Dim Kh2 As New Class_Kh
+            Assert.True(Kh2.KH_Read("", "客户一"))
+            Assert.Equal("C1", Kh2.Khxx.Khbh)
+        End Sub
+
+        <Fact>
+        Public Sub Supplier_Add_Find_And_Delete()
+            Dim Gys As New Class_GYS
+            Gys.Gysxx.gysbh = "S1" : Gys.Gysxx.gysmc = "供应商一"
+            Assert.True(Gys.Gys_Add("新增"))
+            Assert.True(Gys.Check_Exist_Gysmc("供应商一"))
+            Assert.True(Gys.Gys_Del(New String() {"S1"}))
+            Assert.False(Gys.Check_Exist_Gysbh("S1"))
+        End Sub
+    End Class
+End Namespace

@@ -1,0 +1,217 @@
+Imports lanrinia
+Imports lanrinia.MyRunTimes
+Imports lanrinia.MyDJ.Mdl_金额_收款单_付款单
+
+Namespace lanrinia.Tests
+
+    ''' <summary>
+    ''' Purchase and sales documents saved through their own windows (the save button, the save-type
+    ''' dialog answered 正式单), on a fresh copy of the program's empty data file with two products,
+    ''' a supplier, a customer and an operator.
+    ''' </summary>
+    Public Class TradeTests
+        Implements IDisposable
+
+        Private ReadOnly Dir As String
+        Private ReadOnly Closer As New Timer With {.Interval = 200}
+
+        Public Sub New()
+            Dim Exe_Dir As String = IO.Path.GetDirectoryName(GetType(frmyw_cgrkd).Assembly.Location)
+            Dir = IO.Path.Combine(IO.Path.GetTempPath(), "lanrinia_trade_" & Guid.NewGuid.ToString("N"))
+            IO.Directory.CreateDirectory(Dir)
+            IO.File.Copy(IO.Path.Combine(Exe_Dir, "kcdb_emp.mdb"), IO.Path.Combine(Dir, "kcdb.mdb"))
+            LOC_Str_DbType = "access"
+            CNmain.OpenDb("access", IO.Path.Combine(Dir, "kcdb.mdb"), "", Mdb_Pass, "")
+            SysVal_Ck_Info = New String() {"主仓库"}
+            OC_Curr_Gh_Ckqx_ALL_Flag = True
+            OC_Curr_Gh_Qx = MyYgxx.Mdl_相关函数_员工.Get_ALL_Qx_List()
+            ' The save-type dialog is answered 正式单 (save and approve); other dialogs are closed.
+            AddHandler Closer.Tick, Sub()
+                                        For Each f As Form In Application.OpenForms
+                                            If TypeOf f Is Frmdjsavetype_select Then
+                                                CType(f, Frmdjsavetype_select).Btnzs.PerformClick() : Exit For
+                                            End If
+                                            If f.Modal Then f.Close() : Exit For
+                                        Next
+                                    End Sub
+            Closer.Start()
+            For Each Bh As String In New String() {"P1", "P2"}
+                Dim SP As New Class_SP
+                SP.SP_Init(SP.Spxx)
+                SP.Spxx.Cpbh = Bh : SP.Spxx.Cpmc = "产品" & Bh : SP.Spxx.Dw = "个" : SP.Spxx.Lb = "配件"
+                Assert.True(SP.SP_Add("新增"))
+            Next
+            ' Opening stock for the sales tests, entered while the books are still open.
+            Assert.True(New Class_SP().SP_Set_QCSL("P2", "主仓库", 10, True))
+            write_sysinfo_simp_para("期初建帐", "0")
+            Dim Gys As New Class_GYS
+            Gys.Gysxx.gysbh = "S1" : Gys.Gysxx.gysmc = "供应商一"
+            Assert.True(Gys.Gys_Add("新增"))
+            Dim Kh As New Class_Kh
+            Kh.Khxx.Khbh = "C1" : Kh.Khxx.Khmc = "客户一"
+            Assert.True(Kh.KH_Add("新增"))
+            MyYgxx.Mdl_相关函数_员工.Yg_Exec("insert into 员工信息 (工号,姓名,用户组,密码,有效) values (?,?,?,?,?)", "T01", "张三", "", "", True)
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            Closer.Stop()
+            CNmain.Close()
+        End Sub
+
+        ''' <summary>Two lines as the import windows hand them to a document.</summary>
+        Private Shared Function Lines(ByVal Sl1 As Decimal, ByVal Dj1 As Decimal, ByVal Sl2 As Decimal, ByVal Dj2 As Decimal) As Class_MyInData
+            Dim D As New Class_MyInData
+            D.IN_spbh = New String() {"P1", "P2"}
+            D.IN_SL = New Decimal() {Sl1, Sl2}
+            D.IN_DJ = New Decimal() {Dj1, Dj2}
+            D.IN_ZK = New Decimal() {1, 1}
+            D.IN_SuiLi = New Decimal() {0, 0}
+            D.IN_Rec_num = 1
+            D.IN_Sou_Text = D.IN_spbh
+            Return D
+        End Function
+
+        Private Shared Function Line1(ByVal Cpbh As String, ByVal Sl As Decimal, ByVal Dj As Decimal) As Class_MyInData
+            Dim D As New Class_MyInData
+            D.IN_spbh = New String() {Cpbh}
+            D.IN_SL = New Decimal() {Sl}
+            D.IN_DJ = New Decimal() {Dj}
+            D.IN_ZK = New Decimal() {1}
+            D.IN_SuiLi = New Decimal() {0}
+            D.IN_Rec_num = 0
+            D.IN_Sou_Text = D.IN_spbh
+            Return D
+        End Function
+
+        Private Shared Function Kcsl(ByVal Cpbh As String) As Decimal
+            Return New Class_SP().Get_SP_KCSL(Cpbh, "主仓库", 0)
+        End Function
+
+        ''' <summary>A purchase receipt (or return) window with two lines; returns the number it saves under.</summary>
+        Private Shared Function Save_Cgrkd(ByVal Th As Boolean, ByVal Gysbh As String, ByVal D As Class_MyInData) As String
+            Dim F As New frmyw_cgrkd(True)
+            F.Dj_TH_Flag = Th
+            Assert.True(F.Set_Window_Work_State(""))
+            F.Show()
+            F.Uc_Gys1.SetBh(Gysbh)
+            F.cmbck.Text = "主仓库"
+            F.CmbJsr.SetGh("T01")
+            F.导入增加行(0, D, False)
+            Dim Djbh As String = F.TxtDjbh.Text
+            F.BtnSave.PerformClick()
+            F.Close()
+            Return Djbh
+        End Function
+
+        <Fact>
+        Public Sub Purchase_Receipt_Raises_Stock_And_Payable_And_Return_Lowers_Them()
+            Dim Gys As New Class_GYS
+            Dim Djbh As String = Save_Cgrkd(False, "S1", Lines(2, 10, 3, 20))
+            Assert.True(Ywdj_Read_State(Djbh, "采购入库单", "已审核"))
+            Assert.Equal(2D, Kcsl("P1"))
+            Assert.Equal(13D, Kcsl("P2"))
+            Assert.Equal(80D, Gys.Get_Gys_Yfk("S1"))
+
+            Save_Cgrkd(True, "S1", Line1("P1", 1, 10))
+            Assert.Equal(1D, Kcsl("P1"))
+            Assert.Equal(70D, Gys.Get_Gys_Yfk("S1"))
+        End Sub
+
+        <Fact>
+        Public Sub Purchase_Receipt_Without_Supplier_Is_Refused()
+            Dim Djbh As String = Save_Cgrkd(False, "", Lines(2, 10, 3, 20))
+            Assert.False(Ywdj_Check_Djbh_Exist(Djbh, "采购入库单"))
+            Assert.Equal(0D, Kcsl("P1"))
+        End Sub
+
+        <Fact>
+        Public Sub Purchase_Order_Is_Saved_Loaded_And_Its_Receipt_Counts_On_It()
+            Dim F As New frmyw_cgdd(True)
+            Assert.True(F.Set_Window_Work_State("新增"))
+            F.Show()
+            F.Uc_Gys1.SetBh("S1")
+            F.CmbJsr.SetGh("T01")
+            F.导入增加行(0, Lines(4, 5, 6, 7), False)
+            Dim Djbh As String = F.TxtDjbh.Text
+            F.BtnSave.PerformClick()
+            F.Close()
+            Assert.True(Ywdj_Read_State(Djbh, "采购订单", "已审核"))
+
+            ' The order opened again exports its lines into a receipt, which is saved and approved.
+            Dim G As New frmyw_cgdd(True)
+            Assert.True(G.Set_Window_Work_State("查看"))
+            G.Show()
+            Assert.True(G.Load_Dj(Djbh, False))
+            Assert.Equal("10.00", CDec(G.LBhjsl.Text).ToString("0.00"))
+            G.导出生成采购入库单ToolStripMenuItem.PerformClick()
+            Dim R As frmyw_cgrkd = Application.OpenForms.OfType(Of frmyw_cgrkd)().Last()
+            R.cmbck.Text = "主仓库"
+            R.CmbJsr.SetGh("T01")
+            R.BtnSave.PerformClick()
+            R.Close()
+            Assert.Equal(4D, Kcsl("P1"))
+
+            Assert.True(G.Load_Dj(Djbh, False))
+            Assert.Equal(4D, CDec(G.DGV.Rows(0).Cells("已采购入库数").Value))
+            Assert.True(G.Dj_ZF(Djbh))
+            Assert.True(Ywdj_Read_State(Djbh, "采购订单", "作废"))
+            G.Close()
+        End Sub
+
+        ''' <summary>A sales delivery (or return) window with the given lines; returns its number.</summary>
+        Private Shared Function Save_Xsckd(ByVal Th As Boolean, ByVal Khbh As String, ByVal D As Class_MyInData) As String
+            Dim F As New frmyw_xsckd(True)
+            F.Dj_TH_Flag = Th
+            Assert.True(F.Set_Window_Work_State(""))
+            F.Show()
+            F.Uc_kh1.SetBh(Khbh)
+            F.cmbck.Text = "主仓库"
+            F.CmbJsr.SetGh("T01")
+            F.导入增加行(0, D, False)
+            Dim Djbh As String = F.TxtDjbh.Text
+            F.BtnSave.PerformClick()
+            F.Close()
+            Return Djbh
+        End Function
+
+        <Fact>
+        Public Sub Sales_Delivery_Lowers_Stock_And_Raises_Receivable_And_Return_Undoes_It()
+            Dim Kh As New Class_Kh
+            Dim Djbh As String = Save_Xsckd(False, "C1", Line1("P2", 4, 25))
+            Assert.True(Ywdj_Read_State(Djbh, "销售出库单", "已审核"))
+            Assert.Equal(6D, Kcsl("P2"))
+            Assert.Equal(100D, Kh.Get_kh_Ysk("C1"))
+
+            Save_Xsckd(True, "C1", Line1("P2", 4, 25))
+            Assert.Equal(10D, Kcsl("P2"))
+            Assert.Equal(0D, Kh.Get_kh_Ysk("C1"))
+        End Sub
+
+        <Fact>
+        Public Sub Sales_Delivery_Without_Customer_Is_Refused()
+            Dim Djbh As String = Save_Xsckd(False, "", Line1("P2", 4, 25))
+            Assert.False(Ywdj_Check_Djbh_Exist(Djbh, "销售出库单"))
+            Assert.Equal(10D, Kcsl("P2"))
+        End Sub
+
+        <Fact>
+        Public Sub Agreement_Template_Is_Saved_And_Handed_To_A_Contract()
+            Using F As New frmhtfb_find
+                F.Show()
+                F.BtnAdd.PerformClick()
+                F.txtmc.Text = "标准条款"
+                F.txtnr.Text = "一、质量按国家标准。"
+                F.BtnSave.PerformClick()
+            End Using
+            Using F As New frmhtfb_find
+                F.BtnSelect.Visible = True
+                F.Show()
+                F.lstfb.SelectedIndex = F.lstfb.Items.IndexOf("标准条款")
+                F.BtnSelect.PerformClick()
+                Assert.Equal(DialogResult.OK, F.DialogResult)
+                Assert.Equal("一、质量按国家标准。", F.Ret_Bz())
+            End Using
+        End Sub
+    End Class
+
+End Namespace
