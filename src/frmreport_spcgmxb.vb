@@ -22,6 +22,11 @@ Public Class frmreport_spcgmxb
     Private Sub btnfind_sp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnfind_sp.Click
         Me.Find_SP_Window_FLag_SetAndRet = Not Find_SP_Window_FLag
     End Sub
+    Private Sub UC_find_windows_sp1_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles UC_find_windows_sp1.Resize
+        If Not Find_SP_Window_FLag Then Exit Sub
+        Pansp.Height = UC_find_windows_sp1.Top + UC_find_windows_sp1.Height
+        Pan_find.Height = Pansp.Height + Pansp.Top
+    End Sub
     Public Property Find_SP_Window_FLag_SetAndRet As Boolean
         Get
             Return Find_SP_Window_FLag

@@ -229,7 +229,7 @@ Partial Public Class frmyw_llckd
     Dim Sou_Dj_TH_Flag As Boolean = False '单据退货状态
 
     '生产任务单  //生产领料单传入的变量
-    Dim wxxcx_in_djbh As String = ""
+    Public wxxcx_in_djbh As String = ""
 #End Region
 
 End Class

@@ -101,7 +101,7 @@ Partial Public Class frmyw_scrkd
     Dim Sou_Dj_Sh_Flag As Boolean = False ' 源单(单据)是否审核
     Dim Sou_Dj_ZF_Flag As Boolean = False 'Sou_Dj_ZF_Flag 源单(单据)是否作废
     Dim Sou_Dj_TH_Flag As Boolean = False '生产入库单_查看单据_退货
-    Dim wxxcx_in_djbh As String = ""
+    Public wxxcx_in_djbh As String = ""
 #End Region
 
     Public Function Set_Window_Work_State(ByVal _Work_State_str As String) As Boolean
