@@ -34,7 +34,14 @@ Public Class FrmSet_SoftUpdate
     Public Shared Function Is_New_Ver(ByVal Ver As String) As Boolean
         Dim v As Version = Nothing
         If Not Version.TryParse(Ver, v) Then Return False
-        Return v > My.Application.Info.Version
+        Return v > Cur_Ver()
+    End Function
+
+    ''' <summary>
+    ''' The program's own version (My.Application's names the host when another program loads it).
+    ''' </summary>
+    Public Shared Function Cur_Ver() As Version
+        Return GetType(FrmSet_SoftUpdate).Assembly.GetName().Version
     End Function
 
     Private Shared Function Ftp_Request(ByVal Url As String) As FtpWebRequest
@@ -77,7 +84,7 @@ Public Class FrmSet_SoftUpdate
     End Function
 
     Private Sub FrmSet_SoftUpdate_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        lbcurver.Text = "当前版本：" & My.Application.Info.Version.ToString
+        lbcurver.Text = "当前版本：" & Cur_Ver().ToString
         Check_Ver()
     End Sub
 

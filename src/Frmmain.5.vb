@@ -22,7 +22,6 @@ Partial Public Class Frmmain
         Dim dlg As frmenter = New frmenter("进入系统")
         If dlg.ShowDialog <> DialogResult.OK Then End
         Lbcurgh.Text = dlg.Cmbgh.GetGh & " | " & dlg.Cmbgh.GetXm
-        Call Mdl_公共子程序.Sysrec_Add(Now, OC_Curr_Gh, "进入系统")
         Call SysVal_read("")
 
         lbver.Text = String.Format(lbver.Text, My.Application.Info.Version.Major, My.Application.Info.Version.Minor)

@@ -1,8 +1,8 @@
 Imports System.Data.OleDb
 
 ''' <summary>
-''' 聊天室: the operators' lines in [聊天记录], newest last; [聊天当前ID] keeps the last line each
-''' operator has seen. The window looks for new lines every few seconds.
+''' 聊天室: the operators' lines in [聊天记录], newest last, each under its operator's name. The
+''' window looks for new lines every few seconds.
 ''' </summary>
 Public Class Frmtalk
     Private Last_ID As Integer = 0
@@ -18,24 +18,13 @@ Public Class Frmtalk
         Dim rd As OleDbDataReader = Nothing
         Try
             CNmain.Get_Oledb(cn)
-            Dim cmd As New OleDbCommand("select id,日期,工号,姓名,内容 from [聊天记录] where id>? order by id", cn)
+            Dim cmd As New OleDbCommand("select id,日期,工号,内容 from [聊天记录] where id>? order by id", cn)
             cmd.Parameters.AddWithValue("@id", Last_ID)
             rd = cmd.ExecuteReader()
             While rd.Read
                 Last_ID = CInt(rd("id"))
-                txtrec.AppendText(rd("姓名").ToString & "(" & rd("工号").ToString & ") " & CDate(rd("日期")).ToString(OC_format_DateTime) & vbCrLf & "    " & rd("内容").ToString & vbCrLf)
+                txtrec.AppendText(MyYgxx.Mdl_相关函数_员工.OC_Get_Ygname_From_Gh(rd("工号").ToString) & "(" & rd("工号").ToString & ") " & CDate(rd("日期")).ToString(OC_format_DateTime) & vbCrLf & "    " & rd("内容").ToString & vbCrLf)
             End While
-            rd.Close()
-            rd = Nothing
-            cmd = New OleDbCommand("update [聊天当前ID] set 当前ID=? where 工号=?", cn)
-            cmd.Parameters.AddWithValue("@id", Last_ID)
-            cmd.Parameters.AddWithValue("@gh", OC_Curr_Gh)
-            If cmd.ExecuteNonQuery() = 0 Then
-                cmd = New OleDbCommand("insert into [聊天当前ID] (工号,当前ID) values (?,?)", cn)
-                cmd.Parameters.AddWithValue("@gh", OC_Curr_Gh)
-                cmd.Parameters.AddWithValue("@id", Last_ID)
-                cmd.ExecuteNonQuery()
-            End If
         Catch ex As Exception
             TimerTalk.Enabled = False
             MessageBox.Show("读取聊天记录失败！" & vbCrLf & ex.Message)
@@ -49,10 +38,9 @@ Public Class Frmtalk
         Dim cn As OleDbConnection = Nothing
         Try
             CNmain.Get_Oledb(cn)
-            Dim cmd As New OleDbCommand("insert into [聊天记录] (日期,工号,姓名,内容) values (?,?,?,?)", cn)
+            Dim cmd As New OleDbCommand("insert into [聊天记录] (日期,工号,内容) values (?,?,?)", cn)
             cmd.Parameters.AddWithValue("@rq", Now)
             cmd.Parameters.AddWithValue("@gh", OC_Curr_Gh)
-            cmd.Parameters.AddWithValue("@xm", MyYgxx.Mdl_相关函数_员工.OC_Get_Ygname_From_Gh(OC_Curr_Gh))
             cmd.Parameters.AddWithValue("@nr", txtinput.Text.Trim)
             cmd.ExecuteNonQuery()
             txtinput.Clear()

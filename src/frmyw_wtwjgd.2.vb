@@ -496,7 +496,7 @@ Partial Public Class frmyw_wtwjgd
     ''' name and remarks pass through unchanged. Whatever happens, the Finally block refreshes the
     ''' order totals.
     ''' </summary>
-    Private Sub DGV_CellEndEdit(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs)
+    Private Sub DGV_CellEndEdit(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles DGV.CellEndEdit
         Try
 
             Dim L_Str As String
@@ -555,8 +555,7 @@ Partial Public Class frmyw_wtwjgd
         End Try
 
     End Sub
-    Private Sub DGV_MouseUp(sender As Object, e As MouseEventArgs)
-
+    Private Sub DGV_MouseUp(sender As Object, e As MouseEventArgs) Handles DGV.MouseUp
         ' The menu opens only while BtnEdit is enabled. If BtnEdit is hidden, every item except
         ' 查看产品 is hidden, leaving a view-only menu.
         If e.Button = MouseButtons.Right And BtnEdit.Enabled = True Then '右键点击

@@ -287,7 +287,7 @@ Partial Public Class frmyw_wtwjgd
     '************************************************************************************
     '* Dgv操作
     '************************************************************************************
-    Private Sub BtnDgvSet_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BtnDgvSet_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDgvSet.Click
         Dim frmMenu As frmDgvMenu = New frmDgvMenu(Me, DGV, "", Nothing, Nothing)
         If frmMenu Is Nothing OrElse frmMenu.IsDisposed Then Exit Sub
         frmMenu.Left = MousePosition.X
@@ -298,11 +298,11 @@ Partial Public Class frmyw_wtwjgd
         Check_Qx()
     End Sub
 
-    Private Sub BtnEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BtnEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnEdit.Click
         ContextMenuStrip_Edit.Show(MousePosition.X, MousePosition.Y)
     End Sub
 
-    Private Sub 查看产品ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub 查看产品ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 查看产品ToolStripMenuItem.Click
         Look_Doc()
     End Sub
 
@@ -316,22 +316,22 @@ Partial Public Class frmyw_wtwjgd
         Sp.OPEN_window_SP_Look(DGV.Rows(DGV.CurrentRow.Index).Cells("产品编号").Value.ToString)
     End Sub
 
-    Private Sub 插入空行ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub 插入空行ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 插入空行ToolStripMenuItem.Click
         DGV.Insert_Empty_Row()
     End Sub
 
-    Private Sub 删除选中行ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub 删除选中行ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 删除选中行ToolStripMenuItem.Click
         DGV.YwDjTable.Dgv_Del_Select_Row(DGV)
         ' Deleting rows changes the totals, so they are recomputed.
         Call Re_Cmp_HjVal()
     End Sub
 
-    Private Sub 删除产品间的空行ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub 删除产品间的空行ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 删除产品间的空行ToolStripMenuItem.Click
         DGV.YwDjTable.Dgv_Del_Cp_Bettwen_Empty_Row(DGV, "产品编号")
         Call Re_Cmp_HjVal()
     End Sub
 
-    Private Sub 删除所有空行ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub 删除所有空行ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 删除所有空行ToolStripMenuItem.Click
         DGV.YwDjTable.Dgv_Del_ALL_Empty_Row(DGV, "产品编号", True)
         Call Re_Cmp_HjVal()
     End Sub
@@ -339,7 +339,7 @@ Partial Public Class frmyw_wtwjgd
     '******************************************************************************************
     '* 单据导入数据处理
     '******************************************************************************************
-    Private Sub 导入ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub 导入ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 导入ToolStripMenuItem.Click
         Dim frm As frmIn_Data
         Dim In_Data As Class_MyInData = New Class_MyInData
         frm = New frmIn_Data("委托外加工单", In_Data)

@@ -119,16 +119,16 @@ Partial Public Class frmyw_wtwjgd
     End Function
 
 #Region "表格菜单--------------------------------------------------------------------"
-    Private Sub 上移ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub 上移ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 上移ToolStripMenuItem.Click
         '上移当前行
         DGV.YwDjTable.Dgv_Row_Move_Up(DGV)
     End Sub
 
-    Private Sub 下移ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub 下移ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 下移ToolStripMenuItem.Click
         '下移当前行
         DGV.YwDjTable.Dgv_Row_Move_Down(DGV)
     End Sub
-    Private Sub 清空表格ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub 清空表格ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 清空表格ToolStripMenuItem.Click
         '清空表格
         If MessageBox.Show("您确认现在要清空表格吗？", "清空", MessageBoxButtons.YesNo) = System.Windows.Forms.DialogResult.No Then Exit Sub
 
@@ -141,7 +141,7 @@ Partial Public Class frmyw_wtwjgd
 
 #Region "单据操作--------------------------------------------------------------------"
 
-    Private Sub BtnDj_Up_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BtnDj_Up_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDj_Up.Click
         '查看上一张单据
         Dim Djbh As String = MyDJ.Mdl_金额_收款单_付款单.Get_Up_Djbh(TxtDjbh.Text, "委托外加工单")
         ' An empty order number means there is no previous order.
@@ -155,7 +155,7 @@ Partial Public Class frmyw_wtwjgd
         End If
     End Sub
 
-    Private Sub BtnDj_down_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BtnDj_down_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDj_Down.Click
         '查看下一张单据
         Dim Djbh As String = MyDJ.Mdl_金额_收款单_付款单.Get_Down_Djbh(TxtDjbh.Text, "委托外加工单")
         ' An empty order number means there is no next order.
@@ -167,7 +167,7 @@ Partial Public Class frmyw_wtwjgd
         End If
     End Sub
 
-    Private Sub BtnRead_htfb_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BtnRead_htfb_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnRead_htfb.Click
         '读取合同附表
         Dim Dg As frmhtfb_find
         Dg = New frmhtfb_find
@@ -178,18 +178,18 @@ Partial Public Class frmyw_wtwjgd
         End If
     End Sub
 
-    Private Sub BtnLook_History_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BtnLook_History_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnLook_History.Click
         '操作记录查看
         Dj_Operation_History_Look("委托外加工单", TxtDjbh.Text)
     End Sub
-    Private Sub me_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub me_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DTPrq.KeyDown, DTPyxrq.KeyDown, cmbdjbz.KeyDown, CmbJsr.KeyDown, cmbDj_State.KeyDown, TxtDjbh.KeyDown, cmbfkfs.KeyDown, cmbjhfs.KeyDown, cmbfzr.KeyDown
         If e.KeyCode = Keys.Enter Then
             ' Enter acts like Tab, moving forward through tab stops into nested controls and
             ' wrapping at the end.
             Me.SelectNextControl(sender, True, True, True, True)
         End If
     End Sub
-    Private Sub 以对话框方式录入便于条形码扫描操作ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub 以对话框方式录入便于条形码扫描操作ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 以对话框方式录入便于条形码扫描操作ToolStripMenuItem.Click
         '录入商品
         Dim FrmIn_Txm As frmInput_txm
         FrmIn_Txm = New frmInput_txm("委托外加工单", Uc_Gys1.GetBh, DGV, "数量", "单价")
@@ -204,7 +204,7 @@ Partial Public Class frmyw_wtwjgd
     End Sub
 #End Region
 
-    Private Sub 相同产品的数量合并为一行ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub 相同产品的数量合并为一行ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 相同产品的数量合并为一行ToolStripMenuItem.Click
         Dim i As Integer
 
         '数量合并
@@ -219,22 +219,21 @@ Partial Public Class frmyw_wtwjgd
         Re_Cmp_HjVal()
     End Sub
 
-    Private Sub BtnHelp_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub BtnHelp_Click(ByVal sender As Object, ByVal e As EventArgs) Handles BtnHelp.Click
         MyProg.Mdl_公共子程序.Show_Help("仓库管理") '显示帮助信息
     End Sub
 
 
-    Private Sub Uc_gys1_LostFocus(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub Uc_gys1_LostFocus(ByVal sender As Object, ByVal e As EventArgs) Handles Uc_Gys1.LostFocus
         ' Keeps the table's unit code equal to the supplier chosen, for the row tools that use it.
         DGV.YwDjTable.Dwbh = Uc_Gys1.GetBh
     End Sub
 
-    Private Sub btnfind_dj_Click(sender As Object, e As EventArgs)
+    Private Sub btnfind_dj_Click(sender As Object, e As EventArgs) Handles btnfind_dj.Click
         MainWindow_Menu.Mdl_MainWindow_Menu.Menu_委托外加工单查询()
     End Sub
 
-    Private Sub lbdispic_LinkClicked(sender As System.Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
-
+    Private Sub lbdispic_LinkClicked(sender As System.Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lbdispic.LinkClicked
         UC_ywdj_pic_list1.Visible = Not UC_ywdj_pic_list1.Visible
         ' The link text follows the new visibility, so it is set after the toggle.
         Call lbdispic_text()
@@ -251,7 +250,7 @@ Partial Public Class frmyw_wtwjgd
 
     End Sub
 
-    Private Sub 查看产品图片ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub 查看产品图片ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 查看产品图片ToolStripMenuItem.Click
         Sp.lookdocpic(DGV, True)
     End Sub
 End Class

@@ -61,6 +61,34 @@ Namespace lanrinia.Tests
         End Sub
 
         <Fact>
+        Public Sub Product_Window_Adds_Then_Changes_Price_And_Keeps_Customer_Price()
+            Mdl_填充.SysVal_read()
+            Dim Kh As New Class_Kh
+            Kh.Khxx.Khbh = "C1" : Kh.Khxx.Khmc = "客户一"
+            Assert.True(Kh.KH_Add("新增"))
+            Using F As New FrmDOC("", False)
+                Assert.True(F.Set_Window_Work_State("新增"))
+                F.Show()
+                F.TxtCpbh.Text = "W1" : F.Txtcpmc.Text = "窗口品" : F.CmbLb.Text = "配件" : F.CmbDw.Text = "个" : F.Txtxsj.Text = "12.5"
+                F.BtnAdd.PerformClick()
+                F.Load_Spxx("W1", True)
+                F.Txtxsj.Text = "15"
+                Dim Khjg As DataTable = CType(F.DGVkhjg.DataSource, DataTable)
+                Dim R As DataRow = Khjg.NewRow
+                R("客户编号") = "C1" : R("客户") = "客户一" : R("单价") = 11D : R("税率") = 0D : R("备注") = ""
+                Khjg.Rows.Add(R)
+                F.Set_Window_Work_State("更改")
+                F.BtnChg.PerformClick()
+            End Using
+            Dim SP As New Class_SP
+            Assert.True(SP.SP_Read("W1", False))
+            Assert.Equal(15D, SP.Spxx.Xsj)
+            Dim Dj As Decimal, Sl As Decimal
+            Assert.True(SP.Get_kh_dj("W1", "C1", Dj, Sl))
+            Assert.Equal(11D, Dj)
+        End Sub
+
+        <Fact>
         Public Sub Assembly_List_Of_Two_Parts_Is_Saved_And_Marks_The_Kit()
             Add_Sp("K1") : Add_Sp("P1") : Add_Sp("P2")
             Using F As New frmDOC_Zzsq("", "K1")

@@ -51,6 +51,8 @@ Namespace lanrinia.Tests
             Kh.Khxx.Khbh = "C1" : Kh.Khxx.Khmc = "客户一"
             Assert.True(Kh.KH_Add("新增"))
             MyYgxx.Mdl_相关函数_员工.Yg_Exec("insert into 员工信息 (工号,姓名,用户组,密码,有效) values (?,?,?,?,?)", "T01", "张三", "", "", True)
+            ' The lists the windows fill their combos from, as the main window reads them at start.
+            Mdl_填充.SysVal_read()
         End Sub
 
         Public Sub Dispose() Implements IDisposable.Dispose

@@ -1,0 +1,163 @@
+''' <summary>
+''' 工序物料流转: good units of a product move from one process step to the next, in the same form.
+''' </summary>
+Public Class frmyw_gxwl_lz
+    Dim SP As New Class_SP
+    Dim Gxwl As New class_gxwl
+
+    Private Sub frm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        clear_val()
+    End Sub
+
+    Private Sub BtnSelect_djbh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnSelect_djbh.Click
+        txtscrwdh.Text = MyProg.Mdl_公共子程序.Select_Djbh("生产任务单")
+    End Sub
+
+    Private Sub BtnSelect_yggh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnSelect_yggh.Click
+        CmbJsr.SetGh(MyYgxx.Mdl_相关函数_员工.Select_gh(CmbJsr.GetGh))
+    End Sub
+
+    Private Sub BtnSelect_gxcpbh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnSelect_gxcpbh.Click
+        If cmbgx.Text = "" Then
+            MessageBox.Show("请先选择工序!")
+            Exit Sub
+        End If
+        Dim li_cpbh As String = Gxwl.Get_gx_cpbh(cmbgx.Text)
+        If li_cpbh <> "" Then TxtCpbh.Text = li_cpbh
+        Disp_Cpinfo()
+    End Sub
+
+    Private Sub TxtCpbh_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtCpbh.LostFocus
+        Disp_Cpinfo()
+    End Sub
+
+    Private Sub cmbgx_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbgx.SelectedValueChanged
+        Disp_Cpinfo()
+    End Sub
+
+    ''' <summary>
+    ''' Shows the product leaving the step and how many good units of it the step holds.
+    ''' </summary>
+    Private Sub Disp_Cpinfo()
+        lbcpinfo.Text = ""
+        lbhgsl.Text = ""
+        If TxtCpbh.Text = "" Then Exit Sub
+        Dim Mc As String = "", Ggxh As String = "", Dw As String = ""
+        If Not SP.Get_Sp_mc_ggxh_dw(TxtCpbh.Text, Mc, Ggxh, Dw) Then Exit Sub
+        lbcpinfo.Text = Mc & "," & Ggxh & "," & Dw
+        If cmbgx.Text <> "" Then
+            Dim Hgsl As Decimal = 0, Bhgsl As Decimal = 0
+            Gxwl.Get_Gx_SL(TxtCpbh.Text, cmbgx.Text, Hgsl, Bhgsl)
+            lbhgsl.Text = Hgsl.ToString(Mdl_全局变量.OC_format_Num)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Writes one movement of the process stock; Sl is signed (negative leaves the step).
+    ''' </summary>
+    Private Function Add_Move(ByVal Ywlx As String, ByVal Gx As String, ByVal Cpbh As String, ByVal Sl As Decimal) As Boolean
+        Gxwl.gxwldtb.ywlx = Ywlx
+        Gxwl.gxwldtb.djbh = ""
+        Gxwl.gxwldtb.rq = DTPrq.Value
+        Gxwl.gxwldtb.zdr = OC_Curr_Gh
+        Gxwl.gxwldtb.jsr = CmbJsr.GetGh
+        Gxwl.gxwldtb.jqbh = OC_Curr_jqbh
+        Gxwl.gxwldtb.gx = Gx
+        Gxwl.gxwldtb.bz = cmbdjbz.Text
+        Gxwl.gxwldtb.cpbh = Cpbh
+        ' Outflows are recorded with a positive quantity (the reports sign them by type); the
+        ' process stock changes by the signed quantity.
+        Gxwl.gxwldtb.hgsl = Math.Abs(Sl)
+        Gxwl.gxwldtb.bhgsl = 0
+        Gxwl.gxwldtb.ChgSL = Sl
+        Gxwl.gxwldtb.Scrw_Djbh = txtscrwdh.Text
+        Return Gxwl.dtb_add(Gxwl.gxwldtb)
+    End Function
+
+    Private Sub BtnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnSave.Click
+        Try
+            BtnSave.Enabled = False
+            If Save_dj() Then
+                MessageBox.Show("保存操作完成！")
+                clear_val()
+            End If
+        Finally
+            BtnSave.Enabled = True
+        End Try
+    End Sub
+
+    Private Sub Btnclose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btnclose.Click
+        Me.Close()
+    End Sub
+
+    Sub New()
+        InitializeComponent()
+        If Not MyYgxx.Mdl_相关函数_员工.OC_Check_Ygqx("工序物料流转", True, "") Then Me.Close()
+    End Sub
+
+    Private Sub clear_val()
+        Mdl_填充.Fill_scgx(cmbgx, False)
+        Mdl_填充.Fill_scgx(cmbgx_in, False)
+        TxtCpbh.Text = ""
+        lbcpinfo.Text = ""
+        lbhgsl.Text = ""
+        txthgsl.Text = ""
+        CmbJsr.Fill_Val(Mdl_填充.SysVal_Yginfo, False)
+        CmbJsr.Text = ""
+        Mdl_填充.Fill_Ywdjbz(cmbdjbz)
+        cmbdjbz.Text = ""
+        txtscrwdh.Text = ""
+        DTPrq.Value = Now
+    End Sub
+
+    ''' <summary>
+    ''' Checks the entry, then books the outflow from the first step and the receipt at the second
+    ''' in one transaction.
+    ''' </summary>
+    Public Function Save_dj() As Boolean
+        Dim Tran As Boolean = False
+        Try
+            If Not MyYgxx.Mdl_相关函数_员工.Check_Gh_Exist(CmbJsr.GetGh) Then
+                MessageBox.Show("经手人工号不存在，请检查！")
+                Return False
+            End If
+            If cmbgx.Text = "" Or cmbgx_in.Text = "" Then
+                MessageBox.Show("流出工序和接收工序都不能为空!")
+                Return False
+            End If
+            If cmbgx.Text = cmbgx_in.Text Then
+                MessageBox.Show("流出工序和接收工序不能相同!")
+                Return False
+            End If
+            Disp_Cpinfo()
+            If lbcpinfo.Text = "" Then
+                MessageBox.Show("产品不存在,或是没有录入!")
+                Return False
+            End If
+            Dim Sl As Decimal = 0
+            If IsNumeric(txthgsl.Text) Then Sl = CDec(txthgsl.Text)
+            If Sl <= 0 Then
+                MessageBox.Show("流转数量要求大于0!")
+                Return False
+            End If
+            Dim Hgsl As Decimal = 0, Bhgsl As Decimal = 0
+            Gxwl.Get_Gx_SL(TxtCpbh.Text, cmbgx.Text, Hgsl, Bhgsl)
+            If Sl > Hgsl Then
+                If MessageBox.Show("流转的数量超出了当前工序里的合格数量,您确认吗?", "提示", MessageBoxButtons.YesNo) = DialogResult.No Then Return False
+            End If
+            CNmain.BeginTransaction()
+            Tran = True
+            If Not Add_Move("工序物料流出_相同形态", cmbgx.Text, TxtCpbh.Text, -Sl) Then Return False
+            If Not Add_Move("工序物料接收_相同形态", cmbgx_in.Text, TxtCpbh.Text, Sl) Then Return False
+            CNmain.Commit()
+            Tran = False
+            Return True
+        Catch ex As Exception
+            MessageBox.Show("工序物料流转失败!" & vbCrLf & vbCrLf & ex.Message)
+            Return False
+        Finally
+            If Tran Then CNmain.Rollback()
+        End Try
+    End Function
+
+End Class
