@@ -176,7 +176,7 @@ Partial Public Class frmyw_scrwd
 #Region "表格"
     Private Sub Dgv_init()
         Try
-            Dim Cols() As String = {"序号", "产品编号", "产品名称", "规格型号", "类别", "单位", "数量", "单位2", "单位2_换算", "数量2", "已生产入库数", "备注", "单品重量", "重量小计", "总库存数", "库存下限", "需求数", "报损数", "货架号", "工艺1", "工艺2", "工艺3", "工艺4", "工艺5", "产地", "品牌", "材质", "其它属性", "建档时间", "最后变更时间", "产品简介", "图片路径"}
+            Dim Cols() As String = {"序号", "产品编号", "产品名称", "规格型号", "类别", "单位", "数量", "单位2", "单位2_换算", "数量2", "已生产入库数", "备注", "单品重量", "重量小计", "总库存数", "库存下限", "需求数", "报损数", "销售价", "进货价", "最后进货价", "成本单价", "货架号", "生产日期", "保质期", "到期日期", "工艺1", "工艺2", "工艺3", "工艺4", "工艺5", "产地", "品牌", "材质", "其它属性", "建档时间", "最后变更时间", "最后进货时间", "产品简介", "图片路径"}
             ReDim DGVCOL_name(Cols.GetUpperBound(0))
             ReDim DGVCOL_Type(Cols.GetUpperBound(0))
             ReDim DGVCOL_DispFlag(Cols.GetUpperBound(0))
@@ -187,7 +187,7 @@ Partial Public Class frmyw_scrwd
                 Select Case Cols(i)
                     Case "序号"
                         DGVCOL_Type(i) = GetType(Integer)
-                    Case "单位2_换算", "已生产入库数", "单品重量", "重量小计", "总库存数", "库存下限", "需求数", "报损数"
+                    Case "单位2_换算", "已生产入库数", "单品重量", "重量小计", "总库存数", "库存下限", "需求数", "报损数", "销售价", "进货价", "最后进货价", "成本单价"
                         DGVCOL_Type(i) = GetType(Decimal)
                     Case Else
                         DGVCOL_Type(i) = GetType(String)

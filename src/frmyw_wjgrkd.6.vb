@@ -326,9 +326,9 @@ Partial Public Class frmyw_wjgrkd
                     MyInData.InData_Err_AddRec(MyInData.IN_Sou_Text(i), i + 1)
                 Else
                     Me.DGV.Rows(tmp_insert_row).Cells("数量").Value = MyInData.IN_SL(i)
-                    If MyInData.IN_DJ(i) <> -987654321 Then Me.DGV.Rows(tmp_insert_row).Cells("加工单价").Value = 0
-                    If MyInData.IN_ZK(i) <> -987654321 Then Me.DGV.Rows(tmp_insert_row).Cells("折扣").Value = 0
-                    If MyInData.IN_SuiLi(i) <> -987654321 Then Me.DGV.Rows(tmp_insert_row).Cells("税率").Value = 0
+                    If MyInData.IN_DJ(i) <> -987654321 Then Me.DGV.Rows(tmp_insert_row).Cells("加工单价").Value = MyInData.IN_DJ(i)
+                    If MyInData.IN_ZK(i) <> -987654321 Then Me.DGV.Rows(tmp_insert_row).Cells("折扣").Value = MyInData.IN_ZK(i)
+                    If MyInData.IN_SuiLi(i) <> -987654321 Then Me.DGV.Rows(tmp_insert_row).Cells("税率").Value = MyInData.IN_SuiLi(i)
                     Call Re_Cmp_RowVal(tmp_insert_row, "数量")
 
                     tmp_insert_row += 1

@@ -9,7 +9,7 @@ Partial Public Class frmzzyl
     ''' </summary>
     Private Sub DGVCp_init()
         Try
-            Dim Cols() As String = {"序号", "产品编号", "产品名称", "规格型号", "类别", "单位", "数量", "单位2", "单位2_换算", "数量2", "总库存数", "库存下限", "需求数", "单品重量", "成本单价", "货架号", "产地", "品牌", "材质", "其它属性", "备注", "产品简介", "图片路径"}
+            Dim Cols() As String = {"序号", "产品编号", "产品名称", "规格型号", "类别", "单位", "数量", "单位2", "单位2_换算", "数量2", "总库存数", "库存下限", "需求数", "报损数", "单品重量", "销售价", "进货价", "最后进货价", "成本单价", "货架号", "产地", "品牌", "材质", "其它属性", "生产日期", "保质期", "到期日期", "建档时间", "最后变更时间", "最后进货时间", "备注", "产品简介", "图片路径"}
             Dim tmp_dt As New DataTable
             ReDim DGVCOL_name(Cols.GetUpperBound(0))
             ReDim DGVCOL_DispFlag(Cols.GetUpperBound(0))
@@ -19,7 +19,7 @@ Partial Public Class frmzzyl
                 Select Case Cols(i)
                     Case "序号"
                         tmp_dt.Columns.Add(Cols(i), GetType(Integer))
-                    Case "总库存数", "库存下限", "需求数", "单品重量", "成本单价", "单位2_换算"
+                    Case "总库存数", "库存下限", "需求数", "报损数", "单品重量", "销售价", "进货价", "最后进货价", "成本单价", "单位2_换算"
                         tmp_dt.Columns.Add(Cols(i), GetType(Decimal))
                     Case Else
                         tmp_dt.Columns.Add(Cols(i), GetType(String))

@@ -11,6 +11,7 @@ Namespace lanrinia.Tests
 
         Private ReadOnly Dir As String
         Private ReadOnly Closer As New Timer With {.Interval = 200}
+        Private Import_File As String = ""
 
         Public Sub New()
             Dim Exe_Dir As String = IO.Path.GetDirectoryName(GetType(Class_SP).Assembly.Location)
@@ -24,6 +25,10 @@ Namespace lanrinia.Tests
             ' The classes report results in message boxes; they are closed as they open.
             AddHandler Closer.Tick, Sub()
                                         For Each f As Form In Application.OpenForms
+                                            If TypeOf f Is FrmFrom_Select_file Then
+                                                CType(f, FrmFrom_Select_file).TxtPath_Filename.Text = Import_File
+                                                CType(f, FrmFrom_Select_file).BtnOk.PerformClick() : Exit For
+                                            End If
                                             If f.Modal Then f.Close() : Exit For
                                         Next
                                     End Sub
@@ -100,6 +105,26 @@ Namespace lanrinia.Tests
             Dim SP As New Class_SP
             Assert.True(SP.SP_Read("K1", False))
             Assert.True(SP.Spxx.Zzsp_Flag)
+        End Sub
+
+        <Fact>
+        Public Sub Assembly_Import_From_Excel_Refuses_A_Missing_Part_And_Takes_A_Good_File()
+            Add_Sp("K1") : Add_Sp("P1") : Add_Sp("P2")
+            Dim T As New DataTable
+            For Each c As String In New String() {"成品产品编号", "配件产品编号", "组装率", "备注"}
+                T.Columns.Add(c)
+            Next
+            T.Rows.Add("K1", "P1", "2", "") : T.Rows.Add("K1", "PX", "1", "")
+            Import_File = IO.Path.Combine(Dir, "bad.xls")
+            ExcelProc.Mdl_npoi.ReadDataTableToExcel(T, "", Import_File)
+            Assert.False(New Class_SP().In_cp_zzgx())
+            Assert.Equal(0, frmDOC_Zzsq.Load_Zzqd_Table("K1").Rows.Count)
+
+            T.Rows(1)("配件产品编号") = "P2"
+            Import_File = IO.Path.Combine(Dir, "good.xls")
+            ExcelProc.Mdl_npoi.ReadDataTableToExcel(T, "", Import_File)
+            Assert.True(New Class_SP().In_cp_zzgx())
+            Assert.Equal(2, frmDOC_Zzsq.Load_Zzqd_Table("K1").Rows.Count)
         End Sub
 
         <Fact>

@@ -14,6 +14,7 @@ Namespace lanrinia.Tests
 
         Private ReadOnly Dir As String
         Private ReadOnly Closer As New Timer With {.Interval = 200}
+        Private ReadOnly Old_Kcbz As Integer = LOA_Int_xskcbztx
 
         Public Sub New()
             Dim Exe_Dir As String = IO.Path.GetDirectoryName(GetType(frmyw_zcd).Assembly.Location)
@@ -43,11 +44,20 @@ Namespace lanrinia.Tests
             Next
             Assert.True(New Class_SP().SP_Set_QCSL("P2", "主仓库", 10, True))
             write_sysinfo_simp_para("期初建帐", "0")
+            Dim Gys As New Class_GYS
+            Gys.Gysxx.gysbh = "S1" : Gys.Gysxx.gysmc = "加工厂一"
+            Assert.True(Gys.Gys_Add("新增"))
+            Dim Kh As New Class_Kh
+            Kh.Khxx.Khbh = "C1" : Kh.Khxx.Khmc = "客户一"
+            Assert.True(Kh.KH_Add("新增"))
             MyYgxx.Mdl_相关函数_员工.Yg_Exec("insert into 员工信息 (工号,姓名,用户组,密码,有效) values (?,?,?,?,?)", "T01", "张三", "", "", True)
             Mdl_填充.SysVal_read()
+            ' The warehouse list is set after the lists are read, as the program's settings would hold it.
+            SysVal_Ck_Info = New String() {"主仓库", "分仓库"}
         End Sub
 
         Public Sub Dispose() Implements IDisposable.Dispose
+            LOA_Int_xskcbztx = Old_Kcbz
             Closer.Stop()
             CNmain.Close()
         End Sub
@@ -57,6 +67,8 @@ Namespace lanrinia.Tests
             D.IN_spbh = New String() {Cpbh}
             D.IN_SL = New Decimal() {Sl}
             D.IN_DJ = New Decimal() {Dj}
+            D.IN_ZK = New Decimal() {1}
+            D.IN_SuiLi = New Decimal() {0}
             D.IN_Rec_num = 0
             D.IN_Sou_Text = D.IN_spbh
             Return D
@@ -146,12 +158,16 @@ Namespace lanrinia.Tests
 
         <Fact>
         Public Sub Other_Issue_Lowers_Stock_And_Is_Refused_Beyond_Stock()
+            ' The setting that forbids issuing more than the warehouse holds.
+            LOA_Int_xskcbztx = 3
             For Each Sl As Decimal In New Decimal() {2, 50}
                 Dim F As New frmyw_qtcrk("其它出库", True)
                 Assert.True(F.Set_Window_Work_State("新增"))
                 F.Show()
                 F.cmbck.Text = "主仓库"
-                F.cmbcrktype.Text = "其它出库"
+                ' The issue kind is picked from the kinds the program's settings list.
+                F.cmbcrktype.Items.Add("领用")
+                F.cmbcrktype.Text = "领用"
                 F.CmbJsr.SetGh("T01")
                 F.导入增加行(0, Line("P2", Sl), False)
                 F.BtnSave.PerformClick()
@@ -171,6 +187,51 @@ Namespace lanrinia.Tests
             F.Close()
             Assert.Contains("P1", Listed)
             Assert.Contains("P2", Listed)
+        End Sub
+
+        <Fact>
+        Public Sub Production_Task_Is_Approved_And_Materials_Are_Issued_Against_It()
+            Dim F As New frmyw_scrwd(True)
+            Assert.True(F.Set_Window_Work_State("新增"))
+            F.Show()
+            F.Uc_kh1.SetBh("C1")
+            F.CmbJsr.SetGh("T01")
+            F.导入增加行(0, Line("P1", 5), False)
+            Dim Rwd As String = F.TxtDjbh.Text
+            F.BtnSave.PerformClick()
+            F.Close()
+            Assert.True(Ywdj_Read_State(Rwd, "生产任务单", "已审核"))
+
+            Dim L As New frmyw_llckd(True)
+            Assert.True(L.Set_Window_Work_State("新增"))
+            L.Show()
+            L.cmbck.Text = "主仓库"
+            L.CmbJsr.SetGh("T01")
+            L.cmbllr.SetGh("T01")
+            L.txtscrwdh.Text = Rwd
+            L.导入增加行(0, Line("P2", 4), False)
+            Dim Lld As String = L.TxtDjbh.Text
+            L.BtnSave.PerformClick()
+            L.Close()
+            Assert.True(Ywdj_Read_State(Lld, "领料出库单", "已审核"))
+            Assert.Equal(6D, Kcsl("P2"))
+        End Sub
+
+        <Fact>
+        Public Sub Outsourced_Receipt_Raises_Stock_And_The_Workers_Payable()
+            Dim F As New frmyw_wjgrkd(True)
+            Assert.True(F.Set_Window_Work_State("新增"))
+            F.Show()
+            F.Uc_Gys1.SetBh("S1")
+            F.cmbck.Text = "主仓库"
+            F.CmbJsr.SetGh("T01")
+            F.导入增加行(0, Line("P1", 3, 2), False)
+            Dim Djbh As String = F.TxtDjbh.Text
+            F.BtnSave.PerformClick()
+            F.Close()
+            Assert.True(Ywdj_Read_State(Djbh, "外加工入库单", "已审核"))
+            Assert.Equal(3D, Kcsl("P1"))
+            Assert.Equal(6D, New Class_GYS().Get_Gys_Yfk("S1"))
         End Sub
 
     End Class

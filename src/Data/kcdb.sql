@@ -944,6 +944,19 @@ insert into [单据编号定义] (序号,单据类型,前缀,中间,流水号位
 insert into [新系统设置] (参数名,值) values
   ('期初建帐','1');
 
+-- the servers the program reaches (help pages, software update over FTP, the mini-program's web
+-- service) are on this machine; the values are stored encrypted with Str_EncryptData, as
+-- Write_sysinfo stores them: 127.0.0.1, ftp://127.0.0.1:2121/ (user and password: update),
+-- http://127.0.0.1/xcx/userlist.ashx, http://127.0.0.1/xcx_img/, http://127.0.0.1/xcx/wximg.ashx
+insert into [新系统设置] (参数名,值) values
+  ('OCEAN_http_url','08A/zP8qJsUONzLmYwzhp+76hgamNPdH'),
+  ('OCEAN_ftp_ftppath','eb6hlCP9fkBsgkXM2uc8Swf3uCm9/KCT8v+hhocdj9SBjlfM26nE/3g/TqdiTZ3H'),
+  ('OCEAN_ftp_userID','dc/KZsz7fQWCZy0YI9Zoww=='),
+  ('OCEAN_ftp_ftppw','dc/KZsz7fQWCZy0YI9Zoww=='),
+  ('LOA_Str_userlist','lfI0XdWhX2V5p2gM+nGTNeDXBuaThPX/4yTwUq+QHY1Iahhif7sVI+z+kZTPR/uT3jolEfrWlT5pBp+eWGqW/otrtsgR8u2C'),
+  ('LOA_Str_IMGlist_url_look_first','lfI0XdWhX2V5p2gM+nGTNeDXBuaThPX/4yTwUq+QHY1Iahhif7sVI0tvRUp3tnBwbONtYIeLG3w='),
+  ('LOA_Str_IMGlist_url_upload','lfI0XdWhX2V5p2gM+nGTNeDXBuaThPX/4yTwUq+QHY1Iahhif7sVI7p27tPTbiSQx3F2K3GObjwsl+L9uNL+gQ==');
+
 -- the administrator, its user group with every right (less the four that restrict: 禁看所有单价金额,
 -- 登录时隐藏此工号, 更改商品_仅限...) and its scope (所有 = every customer, supplier and warehouse)
 insert into [员工信息] (工号,姓名,密码,用户组,有效,学历,联系电话,入职日期,简介) values
