@@ -109,7 +109,7 @@ Public Class FrmSet_SoftUpdate
     Private Sub BtnUpdate_Click(sender As Object, e As EventArgs) Handles BtnUpdate.Click
         Dim errmsg As String = ""
         If Ftp_Down_Files(New_Files, errmsg) Then
-            lbmsg.Text = "新版本 " & New_Ver & " 已下载到 " & OCEAN_ftp_updatepath & "，重新启动软件后生效。"
+            lbmsg.Text = "新版本 " & New_Ver & " 的文件已下载到 " & OCEAN_ftp_updatepath & "。"
             BtnUpdate.Enabled = False
         Else
             lbmsg.Text = "下载失败：" & errmsg

@@ -176,6 +176,7 @@ Partial Class frmSet_db_select_SQL
         Me.Controls.Add(Me.btnok)
         Me.Controls.Add(Me.btnaccess)
         Me.Controls.Add(Me.btnclose)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "frmSet_db_select_SQL"

@@ -11,7 +11,7 @@ Public Class frmreport_cpjqstjb
 
     Public Sub New()
         InitializeComponent()
-        If Not MyYgxx.OC_Check_Ygqx("报表_产品借取数统计表", True, "") Then
+        If Not MyYgxx.OC_Check_Ygqx("查看商品库存", True, "") Then
             Me.Close()
             Exit Sub
         End If

@@ -413,7 +413,7 @@ Partial Class frmreport_gxwl_hzb
         Me.ClientSize = New System.Drawing.Size(809, 513)
         Me.Controls.Add(Me.Panel4)
         Me.Margin = New System.Windows.Forms.Padding(2, 2, 2, 2)
-        Me.Name = "frmreport_gxwl_mxb"
+        Me.Name = "frmreport_gxwl_hzb"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "工序物料汇总表"
         Me.WindowState = System.Windows.Forms.FormWindowState.Maximized

@@ -10,7 +10,7 @@ Public Class frmreport_spkc
 
     Public Sub New()
         InitializeComponent()
-        If Not MyYgxx.OC_Check_Ygqx("报表_库存查询", True, "") Then
+        If Not MyYgxx.OC_Check_Ygqx("查看商品库存", True, "") Then
             Me.Close()
             Exit Sub
         End If

@@ -411,7 +411,7 @@ Partial Class frmreport_wjgcpmxb
         Me.ClientSize = New System.Drawing.Size(894, 558)
         Me.Controls.Add(Me.Panel4)
         Me.Margin = New System.Windows.Forms.Padding(2)
-        Me.Name = "frmreport_wjgcptjb"
+        Me.Name = "frmreport_wjgcpmxb"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "外加工产品明细表"
         Me.WindowState = System.Windows.Forms.FormWindowState.Maximized

@@ -57,12 +57,12 @@ Partial Class frmset_db_select_Mdb
         '
         Me.txtdbpath.Location = New System.Drawing.Point(12, 38)
         Me.txtdbpath.Name = "txtdbpath"
-        Me.txtdbpath.Size = New System.Drawing.Size(400, 21)
+        Me.txtdbpath.Size = New System.Drawing.Size(340, 21)
         Me.txtdbpath.TabIndex = 1
         '
         'btnselect
         '
-        Me.btnselect.Location = New System.Drawing.Point(418, 36)
+        Me.btnselect.Location = New System.Drawing.Point(358, 36)
         Me.btnselect.Name = "btnselect"
         Me.btnselect.Size = New System.Drawing.Size(75, 25)
         Me.btnselect.TabIndex = 2
@@ -91,7 +91,7 @@ Partial Class frmset_db_select_Mdb
         '
         Me.btnsql.Location = New System.Drawing.Point(264, 72)
         Me.btnsql.Name = "btnsql"
-        Me.btnsql.Size = New System.Drawing.Size(148, 28)
+        Me.btnsql.Size = New System.Drawing.Size(156, 28)
         Me.btnsql.TabIndex = 5
         Me.btnsql.Text = "改用SQL Server数据库..."
         Me.btnsql.UseVisualStyleBackColor = True
@@ -99,7 +99,7 @@ Partial Class frmset_db_select_Mdb
         'btnclose
         '
         Me.btnclose.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        Me.btnclose.Location = New System.Drawing.Point(418, 72)
+        Me.btnclose.Location = New System.Drawing.Point(12, 110)
         Me.btnclose.Name = "btnclose"
         Me.btnclose.Size = New System.Drawing.Size(75, 28)
         Me.btnclose.TabIndex = 6
@@ -122,9 +122,9 @@ Partial Class frmset_db_select_Mdb
         Me.panbak.Controls.Add(Me.btnsavebak)
         Me.panbak.Controls.Add(Me.btnbak)
         Me.panbak.Controls.Add(Me.btnrestore)
-        Me.panbak.Location = New System.Drawing.Point(12, 150)
+        Me.panbak.Location = New System.Drawing.Point(12, 180)
         Me.panbak.Name = "panbak"
-        Me.panbak.Size = New System.Drawing.Size(481, 170)
+        Me.panbak.Size = New System.Drawing.Size(421, 170)
         Me.panbak.TabIndex = 7
         '
         'lbbakpath
@@ -140,12 +140,12 @@ Partial Class frmset_db_select_Mdb
         '
         Me.txtbakpath.Location = New System.Drawing.Point(8, 28)
         Me.txtbakpath.Name = "txtbakpath"
-        Me.txtbakpath.Size = New System.Drawing.Size(380, 21)
+        Me.txtbakpath.Size = New System.Drawing.Size(320, 21)
         Me.txtbakpath.TabIndex = 1
         '
         'btnselectbak
         '
-        Me.btnselectbak.Location = New System.Drawing.Point(394, 26)
+        Me.btnselectbak.Location = New System.Drawing.Point(334, 26)
         Me.btnselectbak.Name = "btnselectbak"
         Me.btnselectbak.Size = New System.Drawing.Size(75, 25)
         Me.btnselectbak.TabIndex = 2
@@ -242,7 +242,7 @@ Partial Class frmset_db_select_Mdb
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.CancelButton = Me.btnclose
-        Me.ClientSize = New System.Drawing.Size(505, 332)
+        Me.ClientSize = New System.Drawing.Size(445, 362)
         Me.Controls.Add(Me.lbdbpath)
         Me.Controls.Add(Me.txtdbpath)
         Me.Controls.Add(Me.btnselect)
@@ -251,6 +251,7 @@ Partial Class frmset_db_select_Mdb
         Me.Controls.Add(Me.btnsql)
         Me.Controls.Add(Me.btnclose)
         Me.Controls.Add(Me.panbak)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "frmset_db_select_Mdb"

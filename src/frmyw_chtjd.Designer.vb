@@ -1012,7 +1012,7 @@ Partial Class frmyw_chtjd
         Me.Controls.Add(Me.Panel1)
         Me.KeyPreview = True
         Me.Margin = New System.Windows.Forms.Padding(2)
-        Me.Name = "frmyw_bfd"
+        Me.Name = "frmyw_chtjd"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "存货调价单"
         Me.WindowState = System.Windows.Forms.FormWindowState.Maximized

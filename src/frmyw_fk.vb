@@ -571,7 +571,7 @@ jsdj_errs:
             Txtdjbh.Text = thisdj.Djbh
             cmbdjbz.Text = thisdj.Bz
             cmbjsfs.Text = thisdj.Jsfs
-            DTPrq.Text = thisdj.Rq
+            DTPrq.Value = thisdj.Rq
             txtgh.Text = thisdj.Jsr
             ' This is the cash part stored on the voucher, not the full amount settled.
             txthjsk.Text = thisdj.Je.ToString(LOA_Str_dj_xsd)

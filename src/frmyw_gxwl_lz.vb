@@ -92,7 +92,7 @@ Public Class frmyw_gxwl_lz
 
     Sub New()
         InitializeComponent()
-        If Not MyYgxx.Mdl_相关函数_员工.OC_Check_Ygqx("工序物料流转", True, "") Then Me.Close()
+        If Not MyYgxx.Mdl_相关函数_员工.OC_Check_Ygqx("工序物料数量增加", True, "") Then Me.Close()
     End Sub
 
     Private Sub clear_val()

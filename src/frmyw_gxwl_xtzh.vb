@@ -93,7 +93,7 @@ Public Class frmyw_gxwl_xtzh
 
     Sub New()
         InitializeComponent()
-        If Not MyYgxx.Mdl_相关函数_员工.OC_Check_Ygqx("工序物料形态转换", True, "") Then Me.Close()
+        If Not MyYgxx.Mdl_相关函数_员工.OC_Check_Ygqx("工序物料数量增加", True, "") Then Me.Close()
     End Sub
 
     Private Sub clear_val()

@@ -29,7 +29,7 @@ Partial Public Class frmyw_scrkdhd
             Dim Mdjls() As MyDJ.Mdl_金额_收款单_付款单._DJStruct_Ywdj_MX
             Dim Mdjls_num As Integer = -1
 
-            If MyProg.Mdl_公共子程序.END_QCJZ(False) = True Then
+            If MyProg.Mdl_公共子程序.END_QCJZ(False) = False Then
                 Return ""
             End If
 

@@ -501,7 +501,7 @@ Public Class frmyw_sk
                 End If
             End If
             ''客户冲减预收款,增加已欠款部份 结束
-            If ywdj_pic.ywdj_pic.ywdj_save(“预收款单”, Txtdjbh.Text, Me.UC_ywdj_pic_list1) = False Then
+            If ywdj_pic.ywdj_pic.ywdj_save(“收款单”, Txtdjbh.Text, Me.UC_ywdj_pic_list1) = False Then
                 GoTo Err_Rtn
             End If
             Mdl_数据库相关.CNmain.Commit()
@@ -541,7 +541,7 @@ Err_Rtn:
                 Txtdjbh.Text = dj.Djbh
                 cmbdjbz.Text = dj.Bz
                 cmbjsfs.Text = dj.Jsfs
-                DTPrq.Text = dj.Rq
+                DTPrq.Value = dj.Rq
                 txtgh.Text = dj.Jsr
                 txthjsk.Text = dj.Je.ToString(LOA_Str_dj_xsd)
 

@@ -5,9 +5,10 @@ Imports lanrinia.MyDJ.Mdl_金额_收款单_付款单
 Namespace lanrinia.Tests
 
     ''' <summary>
-    ''' Warehouse documents saved through their own windows (the save button, the save-type dialog
-    ''' answered 正式单), on a fresh copy of the program's empty data file with two products, two
-    ''' warehouses and an operator; P2 starts with 10 in 主仓库.
+    ''' Warehouse, production and outsourcing documents saved through their own windows (the save
+    ''' button, the save-type dialog answered 正式单), on a fresh copy of the program's empty data file
+    ''' with two products, two warehouses, an outside worker, a customer and an operator; P2 starts
+    ''' with 10 in 主仓库.
     ''' </summary>
     Public Class StockTests
         Implements IDisposable
@@ -30,6 +31,11 @@ Namespace lanrinia.Tests
                                         For Each f As Form In Application.OpenForms
                                             If TypeOf f Is Frmdjsavetype_select Then
                                                 CType(f, Frmdjsavetype_select).Btnzs.PerformClick() : Exit For
+                                            End If
+                                            ' The assembly dialog: parts and kits in 主仓库, documents saved approved.
+                                            If TypeOf f Is frmzzyl_select_kh_ck Then
+                                                Dim S As frmzzyl_select_kh_ck = f
+                                                S.cmbck.Text = "主仓库" : S.optsave_sh.Checked = True : S.BtnSave.PerformClick() : Exit For
                                             End If
                                             If f.Modal Then f.Close() : Exit For
                                         Next
@@ -232,6 +238,34 @@ Namespace lanrinia.Tests
             Assert.True(Ywdj_Read_State(Djbh, "外加工入库单", "已审核"))
             Assert.Equal(3D, Kcsl("P1"))
             Assert.Equal(6D, New Class_GYS().Get_Gys_Yfk("S1"))
+        End Sub
+
+        <Fact>
+        Public Sub Assembly_Preview_Shows_The_Shortage_And_Assembling_Uses_The_Parts()
+            Dim SP As New Class_SP
+            SP.SP_Init(SP.Spxx)
+            SP.Spxx.Cpbh = "K1" : SP.Spxx.Cpmc = "套件" : SP.Spxx.Dw = "套" : SP.Spxx.Lb = "成品"
+            Assert.True(SP.SP_Add("新增"))
+            Using Z As New frmDOC_Zzsq("", "K1")
+                Z.Add_Parts(New String() {"P2"})
+                Assert.True(Z.Save())
+            End Using
+            Dim F As New frmzzyl
+            F.Show()
+            F.导入增加行(0, Line("K1", 12), False)
+            F.Btnyl.PerformClick()
+            Dim Row As DataGridViewRow = F.DGVkcyl.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("产品编号").Value.ToString = "P2")
+            Assert.Equal(2D, CDec(Row.Cells("欠缺量").Value))
+
+            F.DGVCP.Rows(0).Cells("数量").Value = 3D
+            F.Btnyl.PerformClick()
+            For Each R As DataGridViewRow In F.DGVkcyl.Rows
+                R.Cells("进出仓库名称").Value = "主仓库"
+            Next
+            F.Btnzzcp.PerformClick()
+            F.Close()
+            Assert.Equal(3D, Kcsl("K1"))
+            Assert.Equal(7D, Kcsl("P2"))
         End Sub
 
     End Class

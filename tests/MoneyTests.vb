@@ -1,0 +1,289 @@
+Imports lanrinia
+Imports lanrinia.MyRunTimes
+Imports lanrinia.MyDJ.Mdl_金额_收款单_付款单
+
+Namespace lanrinia.Tests
+
+    ''' <summary>
+    ''' Money, opening balances, closing and wages through their own windows, on a fresh copy of the
+    ''' program's empty data file with two products, a customer, a supplier and an operator; message
+    ''' boxes are answered Yes (or OK), the save-type dialog 正式单, other dialogs closed.
+    ''' </summary>
+    Public Class MoneyTests
+        Implements IDisposable
+
+        Private ReadOnly Dir As String
+        Private ReadOnly Closer As New Timer With {.Interval = 200}
+
+        Public Sub New()
+            Dim Exe_Dir As String = IO.Path.GetDirectoryName(GetType(frmyw_sk).Assembly.Location)
+            Dir = IO.Path.Combine(IO.Path.GetTempPath(), "lanrinia_money_" & Guid.NewGuid.ToString("N"))
+            IO.Directory.CreateDirectory(Dir)
+            IO.File.Copy(IO.Path.Combine(Exe_Dir, "kcdb_emp.mdb"), IO.Path.Combine(Dir, "kcdb.mdb"))
+            LOC_Str_DbType = "access"
+            CNmain.OpenDb("access", IO.Path.Combine(Dir, "kcdb.mdb"), "", Mdb_Pass, "")
+            SysVal_Ck_Info = New String() {"主仓库"}
+            OC_Curr_Gh = "T01"
+            OC_Curr_Gh_Ckqx_ALL_Flag = True
+            OC_Curr_Gh_Qx = MyYgxx.Mdl_相关函数_员工.Get_ALL_Qx_List()
+            AddHandler Closer.Tick, AddressOf Answer_Dialogs
+            Closer.Start()
+            For Each Bh As String In New String() {"P1", "P2"}
+                Dim SP As New Class_SP
+                SP.SP_Init(SP.Spxx)
+                SP.Spxx.Cpbh = Bh : SP.Spxx.Cpmc = "产品" & Bh : SP.Spxx.Dw = "个" : SP.Spxx.Lb = "配件"
+                Assert.True(SP.SP_Add("新增"))
+            Next
+            Dim Gys As New Class_GYS
+            Gys.Gysxx.gysbh = "S1" : Gys.Gysxx.gysmc = "供应商一"
+            Assert.True(Gys.Gys_Add("新增"))
+            Dim Kh As New Class_Kh
+            Kh.Khxx.Khbh = "C1" : Kh.Khxx.Khmc = "客户一"
+            Assert.True(Kh.KH_Add("新增"))
+            MyYgxx.Mdl_相关函数_员工.Yg_Exec("insert into 员工信息 (工号,姓名,用户组,密码,有效) values (?,?,?,?,?)", "T01", "张三", "", "", True)
+            Mdl_填充.SysVal_read()
+            SysVal_Ck_Info = New String() {"主仓库"}
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            Closer.Stop()
+            For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray
+                f.Close()
+            Next
+            CNmain.Close()
+        End Sub
+
+        Private Shared Sub Answer_Dialogs(sender As Object, e As EventArgs)
+            For Each f As Form In Application.OpenForms
+                If Not f.Modal Then Continue For
+                IO.File.AppendAllText("/tmp/money_dlg.log", f.GetType.Name & ": " & f.Text & " | " & CStr(If(f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(f), "")) & " | " & String.Join(" / ", f.Controls.Cast(Of Control).Select(Function(c) c.Text)) & vbLf)
+                If TypeOf f Is Frmdjsavetype_select Then CType(f, Frmdjsavetype_select).Btnzs.PerformClick() : Exit For
+                Dim Btn As Button = f.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Yes" OrElse b.Text.Replace("&", "") = "OK")
+                If Btn IsNot Nothing Then Btn.PerformClick() Else f.Close()
+                Exit For
+            Next
+        End Sub
+
+        Private Shared Function Val(ByVal Sql As String) As Object
+            Dim Ds As DataSet = Nothing
+            CNmain.RunSql(Sql, Ds)
+            Return Ds.Tables(0).Rows(0)(0)
+        End Function
+
+        Private Shared Function Cash() As Decimal
+            Return CDec(Val("select 金额 from 结算方式 where 名称='现金'"))
+        End Function
+
+        Private Shared Sub End_Opening()
+            write_sysinfo_simp_para("期初建帐", "0")
+            LOA_Int_qcjz_flag = 0
+        End Sub
+
+        ''' <summary>A sales delivery (or purchase receipt) of one line, saved and approved through its window.</summary>
+        Private Shared Function Sell_Or_Buy(ByVal Sell As Boolean, ByVal Sl As Decimal, ByVal Dj As Decimal) As String
+            Dim D As New Class_MyInData
+            D.IN_spbh = New String() {"P1"}
+            D.IN_SL = New Decimal() {Sl}
+            D.IN_DJ = New Decimal() {Dj}
+            D.IN_ZK = New Decimal() {1}
+            D.IN_SuiLi = New Decimal() {0}
+            D.IN_Rec_num = 0
+            D.IN_Sou_Text = D.IN_spbh
+            Dim Djbh As String
+            If Sell Then
+                Dim F As New frmyw_xsckd(True)
+                Assert.True(F.Set_Window_Work_State(""))
+                F.Show()
+                F.Uc_kh1.SetBh("C1")
+                F.cmbck.Text = "主仓库"
+                F.CmbJsr.SetGh("T01")
+                F.导入增加行(0, D, False)
+                Djbh = F.TxtDjbh.Text
+                F.BtnSave.PerformClick()
+                F.Close()
+            Else
+                Dim F As New frmyw_cgrkd(True)
+                Assert.True(F.Set_Window_Work_State(""))
+                F.Show()
+                F.Uc_Gys1.SetBh("S1")
+                F.cmbck.Text = "主仓库"
+                F.CmbJsr.SetGh("T01")
+                F.导入增加行(0, D, False)
+                Djbh = F.TxtDjbh.Text
+                F.BtnSave.PerformClick()
+                F.Close()
+            End If
+            Return Djbh
+        End Function
+
+        ''' <summary>An advance receipt (客户) or advance payment (供应商) through its window.</summary>
+        Private Shared Sub Advance(ByVal Kh As Boolean, ByVal Je As Decimal)
+            If Kh Then
+                Dim F As New frmyw_yskd(True)
+                F.Show()
+                F.Uc_kh1.SetBh("C1")
+                F.CmbJsr.SetGh("T01")
+                F.cmbjsfs.Text = "现金"
+                F.txtje.Text = Je.ToString
+                F.BtnSave.PerformClick()
+                F.Close()
+            Else
+                Dim F As New frmyw_yfkd(True)
+                F.Show()
+                F.Uc_Gys1.SetBh("S1")
+                F.CmbJsr.SetGh("T01")
+                F.cmbjsfs.Text = "现金"
+                F.txtje.Text = Je.ToString
+                F.BtnSave.PerformClick()
+                F.Close()
+            End If
+        End Sub
+
+        <Fact>
+        Public Sub Receipt_Settles_The_Ticked_Sales_And_Clears_The_Receivable()
+            End_Opening()
+            Dim Xs As String = Sell_Or_Buy(True, 4, 25)
+            Dim Kh As New Class_Kh
+            Assert.Equal(100D, Kh.Get_kh_Ysk("C1"))
+            Dim F As New frmyw_sk
+            F.Show()
+            F.Uc_kh1.SetBh("C1")
+            F.btndisp.PerformClick()
+            Assert.Equal(1, F.DGV.Rows.Count)
+            F.选取所有行ToolStripMenuItem1.PerformClick()
+            Assert.Equal(100D, CDec(F.txthjsk.Text))
+            F.cmbjsfs.Text = "现金"
+            Dim Skd As String = F.Txtdjbh.Text
+            F.BtnSave.PerformClick()
+            F.Close()
+            Assert.Equal(0D, Kh.Get_kh_Ysk("C1"))
+            Assert.Equal(100D, Cash())
+            Assert.Equal("True", Val("select 结款 from 业务单据明细 where 单据编号='" & Xs & "'").ToString)
+
+            Dim G As New frmyw_sk
+            G.Show()
+            Assert.True(G.Load_Dj(Skd))
+            Assert.Equal(1, G.DGV.Rows.Count)
+            G.Close()
+        End Sub
+
+        <Fact>
+        Public Sub Receipt_Over_The_Prepayment_Takes_The_Prepayment_First()
+            End_Opening()
+            Advance(True, 150)
+            Dim Kh As New Class_Kh
+            Assert.Equal(-150D, Kh.Get_kh_Ysk("C1"))
+            Assert.Equal(150D, Cash())
+            Sell_Or_Buy(True, 4, 25)
+            Assert.Equal(-50D, Kh.Get_kh_Ysk("C1"))
+            Dim F As New frmyw_sk
+            F.Show()
+            F.Uc_kh1.SetBh("C1")
+            F.btndisp.PerformClick()
+            F.选取所有行ToolStripMenuItem1.PerformClick()
+            F.cmbjsfs.Text = "现金"
+            F.BtnSave.PerformClick()
+            F.Close()
+            ' The 100 settled comes out of the 150 prepaid: no cash moves, 50 stays prepaid.
+            Assert.Equal(150D, Cash())
+            Assert.Equal(-50D, Kh.Get_kh_Ysk("C1"))
+            Dim Zje, Sk, Ys, Qk As Decimal
+            Kh.Get_kh_Je("C1", Zje, Sk, Ys, Qk)
+            Assert.Equal(50D, Ys)
+        End Sub
+
+        <Fact>
+        Public Sub Payment_Settles_The_Purchases_And_An_Advance_Payment_Lowers_The_Payable()
+            End_Opening()
+            Sell_Or_Buy(False, 2, 30)
+            Dim Gys As New Class_GYS
+            Assert.Equal(60D, Gys.Get_Gys_Yfk("S1"))
+            Dim F As New frmyw_fk
+            F.Show()
+            F.Uc_Gys1.SetBh("S1")
+            F.btndisp.PerformClick()
+            F.选取所有行ToolStripMenuItem1.PerformClick()
+            F.cmbjsfs.Text = "现金"
+            F.BtnSave.PerformClick()
+            F.Close()
+            Assert.Equal(0D, Gys.Get_Gys_Yfk("S1"))
+            Assert.Equal(-60D, Cash())
+            Advance(False, 40)
+            Assert.Equal(-40D, Gys.Get_Gys_Yfk("S1"))
+            Assert.Equal(-100D, Cash())
+        End Sub
+
+        <Fact>
+        Public Sub Opening_Balances_Are_Entered_And_Locked_After_Ending_The_Opening()
+            Dim D As New Class_MyInData
+            D.IN_spbh = New String() {"P1"} : D.IN_SL = New Decimal() {5} : D.IN_DJ = New Decimal() {8}
+            D.IN_ZK = New Decimal() {1} : D.IN_SuiLi = New Decimal() {0} : D.IN_Rec_num = 0 : D.IN_Sou_Text = D.IN_spbh
+            Using F As New frmsys_qc_sp
+                F.Show()
+                F.cmbck.Text = "主仓库"
+                F.导入增加行(0, D, False)
+                F.BtnSave.PerformClick()
+            End Using
+            Assert.Equal(5D, New Class_SP().Get_SP_KCSL("P1", "主仓库", 0))
+            Assert.Equal(8D, New Class_SP().Get_Sp_Dj("P1", "成本单价"))
+            Using F As New frmsys_qc_kh
+                F.Show()
+                F.DGV.Rows(0).Cells(2).Value = 50D
+                F.BtnSave.PerformClick()
+            End Using
+            Using F As New frmsys_qc_gys
+                F.Show()
+                F.DGV.Rows(0).Cells(2).Value = 70D
+                F.BtnSave.PerformClick()
+            End Using
+            Assert.Equal(50D, New Class_Kh().Get_kh_Ysk("C1"))
+            Assert.Equal(70D, New Class_GYS().Get_Gys_Yfk("S1"))
+
+            Assert.True(MyProg.Mdl_公共子程序.END_QCJZ(True))
+            Assert.Equal("0", Read_sysinfo_simp_para("期初建帐"))
+            Assert.True(New frmsys_qc_kh().IsDisposed)
+            Assert.True(New frmsys_qc_gys().IsDisposed)
+            Assert.True(New frmsys_qc_sp().IsDisposed)
+        End Sub
+
+        <Fact>
+        Public Sub Ledgers_Show_Opening_Sales_Receipts_And_Purchases()
+            Using F As New frmsys_qc_kh
+                F.Show()
+                F.DGV.Rows(0).Cells(2).Value = 50D
+                F.BtnSave.PerformClick()
+            End Using
+            End_Opening()
+            Sell_Or_Buy(True, 4, 25)
+            Advance(True, 30)
+            Using F As New frmreport_khyszb
+                F.Show()
+                F.Uc_kh1.SetBh("C1")
+                F.BtnFind.PerformClick()
+                Assert.Equal(120D, CDec(F.DGV.Rows(0).Cells("期末应收").Value))
+            End Using
+            Using F As New frmreport_khysmx
+                F.Show()
+                F.Uc_kh1.SetBh("C1")
+                F.BtnFind.PerformClick()
+                Dim Last As DataGridViewRow = F.DGV.Rows(F.DGV.Rows.Count - 2)
+                Assert.Equal(120D, CDec(Last.Cells("应收款").Value))
+            End Using
+            Sell_Or_Buy(False, 2, 30)
+            Advance(False, 20)
+            Using F As New frmreport_gysyfzb
+                F.Show()
+                F.Uc_Gys1.SetBh("S1")
+                F.BtnFind.PerformClick()
+                Assert.Equal(40D, CDec(F.DGV.Rows(0).Cells("期末应付").Value))
+            End Using
+            Using F As New frmreport_gysyfmx
+                F.Show()
+                F.Uc_Gys1.SetBh("S1")
+                F.BtnFind.PerformClick()
+                Assert.Equal(40D, CDec(F.DGV.Rows(F.DGV.Rows.Count - 2).Cells("应付款").Value))
+            End Using
+        End Sub
+    End Class
+
+End Namespace
