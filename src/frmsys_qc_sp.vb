@@ -575,8 +575,8 @@ Public Class frmsys_qc_sp
                 Next
                 If Frm.Visible = True Then Frm.Close()
                 ' This keeps the current cell on an existing row when the import stopped past the
-                ' end of the grid.
-                If iRow > DGV.Rows.Count - 1 Then
+                ' end of the grid (a grid filled from empty has no current cell to keep).
+                If iRow > DGV.Rows.Count - 1 AndAlso Not IsNothing(DGV.CurrentCell) Then
                     iRow = DGV.Rows.Count - 1
                     DGV.CurrentCell = DGV.Rows(iRow).Cells(DGV.Columns(DGV.CurrentCell.ColumnIndex).Name)
                 End If

@@ -177,8 +177,8 @@ Public Class frmyw_yg_report_yggz
                 For j As Integer = 0 To SysVal_GzjsItem.GetUpperBound(0)
                     ' 小计 is summed here, before the Procmode -1 columns are negated further down,
                     ' so it adds those items as stored. Moving the negation above this loop would
-                    ' change every subtotal.
-                    R.Cells("小计").Value += OC_DbFiledVal_Ret_DecimalVal(R.Cells(SysVal_GzjsItem(j).Name).Value)
+                    ' change every subtotal. Record-only items (Procmode 0) add nothing.
+                    R.Cells("小计").Value += Math.Abs(SysVal_GzjsItem(j).Procmode) * OC_DbFiledVal_Ret_DecimalVal(R.Cells(SysVal_GzjsItem(j).Name).Value)
                 Next
                 R.Cells("小计").Value += OC_DbFiledVal_Ret_DecimalVal(R.Cells("计件工资").Value)
             Next

@@ -25,7 +25,7 @@ Namespace lanrinia.Tests
             SysVal_Ck_Info = New String() {"主仓库"}
             OC_Curr_Gh = "T01"
             OC_Curr_Gh_Ckqx_ALL_Flag = True
-            OC_Curr_Gh_Qx = MyYgxx.Mdl_相关函数_员工.Get_ALL_Qx_List()
+            OC_Curr_Gh_Qx = MyYgxx.Mdl_相关函数_员工.Get_QX_From_usergroupName("管理员")
             AddHandler Closer.Tick, AddressOf Answer_Dialogs
             Closer.Start()
             For Each Bh As String In New String() {"P1", "P2"}
@@ -64,23 +64,23 @@ Namespace lanrinia.Tests
             Next
         End Sub
 
-        Private Shared Function Val(ByVal Sql As String) As Object
+        Protected Shared Function Val(ByVal Sql As String) As Object
             Dim Ds As DataSet = Nothing
             CNmain.RunSql(Sql, Ds)
             Return Ds.Tables(0).Rows(0)(0)
         End Function
 
-        Private Shared Function Cash() As Decimal
+        Protected Shared Function Cash() As Decimal
             Return CDec(Val("select 金额 from 结算方式 where 名称='现金'"))
         End Function
 
-        Private Shared Sub End_Opening()
+        Protected Shared Sub End_Opening()
             write_sysinfo_simp_para("期初建帐", "0")
             LOA_Int_qcjz_flag = 0
         End Sub
 
         ''' <summary>A sales delivery (or purchase receipt) of one line, saved and approved through its window.</summary>
-        Private Shared Function Sell_Or_Buy(ByVal Sell As Boolean, ByVal Sl As Decimal, ByVal Dj As Decimal) As String
+        Protected Shared Function Sell_Or_Buy(ByVal Sell As Boolean, ByVal Sl As Decimal, ByVal Dj As Decimal) As String
             Dim D As New Class_MyInData
             D.IN_spbh = New String() {"P1"}
             D.IN_SL = New Decimal() {Sl}
@@ -117,7 +117,7 @@ Namespace lanrinia.Tests
         End Function
 
         ''' <summary>An advance receipt (客户) or advance payment (供应商) through its window.</summary>
-        Private Shared Sub Advance(ByVal Kh As Boolean, ByVal Je As Decimal)
+        Protected Shared Sub Advance(ByVal Kh As Boolean, ByVal Je As Decimal)
             If Kh Then
                 Dim F As New frmyw_yskd(True)
                 F.Show()
@@ -160,6 +160,11 @@ Namespace lanrinia.Tests
             Assert.Equal(100D, Cash())
             Assert.Equal("True", Val("select 结款 from 业务单据明细 where 单据编号='" & Xs & "'").ToString)
 
+            Using Q As New frmyw_skd_find
+                Q.Show()
+                Q.BtnFind.PerformClick()
+                Assert.Equal(Skd, Q.DGV.Rows(0).Cells("单据编号").Value.ToString)
+            End Using
             Dim G As New frmyw_sk
             G.Show()
             Assert.True(G.Load_Dj(Skd))
@@ -204,10 +209,20 @@ Namespace lanrinia.Tests
             F.btndisp.PerformClick()
             F.选取所有行ToolStripMenuItem1.PerformClick()
             F.cmbjsfs.Text = "现金"
+            Dim Fkd As String = F.Txtdjbh.Text
             F.BtnSave.PerformClick()
             F.Close()
             Assert.Equal(0D, Gys.Get_Gys_Yfk("S1"))
             Assert.Equal(-60D, Cash())
+            Using Q As New frmyw_fkd_find
+                Q.Show()
+                Q.BtnFind.PerformClick()
+                Assert.Equal(Fkd, Q.DGV.Rows(0).Cells("单据编号").Value.ToString)
+            End Using
+            Dim G As New frmyw_fk
+            G.Show()
+            Assert.True(G.Load_Dj(Fkd))
+            G.Close()
             Advance(False, 40)
             Assert.Equal(-40D, Gys.Get_Gys_Yfk("S1"))
             Assert.Equal(-100D, Cash())
@@ -282,6 +297,179 @@ Namespace lanrinia.Tests
                 F.Uc_Gys1.SetBh("S1")
                 F.BtnFind.PerformClick()
                 Assert.Equal(40D, CDec(F.DGV.Rows(F.DGV.Rows.Count - 2).Cells("应付款").Value))
+            End Using
+        End Sub
+        ''' <summary>A company expense or income with two kinds, saved as 正式单 through its window; returns its number.</summary>
+        Protected Shared Function Fee_Or_Income(ByVal F As Form, ByVal Col As String, ByVal Kinds() As String, ByVal Je() As Decimal) As String
+            F.Show()
+            Dim Ctl = Function(n As String) F.Controls.Find(n, True)(0)
+            Dim Dgv As DataGridView = Ctl("DGV")
+            CType(Ctl("cmbjsfs"), ComboBox).Text = "现金"
+            CType(Ctl("cmbjsr"), comboboxYG).SetGh("T01")
+            For i As Integer = 0 To Kinds.Length - 1
+                Dgv.Rows(i).Cells(Col).Value = Kinds(i)
+                Dgv.Rows(i).Cells("金额").Value = Je(i)
+            Next
+            Ctl("txthjje").Text = Je.Sum.ToString
+            CType(Ctl("BtnSave"), Button).PerformClick()
+            Return Val("select max(单据编号) from 收入费用 where 业务类型='" & IIf(Col = "费用类别", "费用支出", "其它收入") & "'").ToString
+        End Function
+
+        <Fact>
+        Public Sub Company_Expense_And_Income_Move_The_Cash_And_Show_In_The_Company_Reports()
+            End_Opening()
+            Dim Zc As String = Fee_Or_Income(New frmyw_fyzc(True), "费用类别", {"办公费", "运输费"}, {30D, 20D})
+            Assert.Equal(-50D, Cash())
+            Dim Sr As String = Fee_Or_Income(New frmyw_qtsr(True), "收入类别", {"其它收入"}, {80D})
+            Assert.Equal(30D, Cash())
+
+            Using F As New frmyw_fyzc_find
+                F.Show()
+                F.BtnFind.PerformClick()
+                Assert.Equal(Zc, F.DGV.Rows(0).Cells("单据编号").Value.ToString)
+            End Using
+            Using F As New frmyw_qtsr_find
+                F.Show()
+                F.BtnFind.PerformClick()
+                Assert.Equal(Sr, F.DGV.Rows(0).Cells("单据编号").Value.ToString)
+            End Using
+            Using F As New frmyw_fyzc(True)
+                F.Show()
+                Assert.True(F.Load_Dj(Zc))
+                Assert.Equal("运输费", F.DGV.Rows(1).Cells("费用类别").Value.ToString)
+            End Using
+            Using F As New frmreport_gsszmxb
+                F.Show()
+                F.BtnFind.PerformClick()
+                Dim Sum As DataGridViewRow = F.DGV.Rows(F.DGV.Rows.Count - 1)
+                Assert.Equal(80D, CDec(Sum.Cells("现金_收入").Value))
+                Assert.Equal(50D, CDec(Sum.Cells("现金_支出").Value))
+            End Using
+            Using F As New frmreport_xjyhszb
+                F.Show()
+                F.BtnFind.PerformClick()
+                Dim Xj As DataGridViewRow = F.DGV.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("帐号").Value.ToString = "现金")
+                Assert.Equal(80D, CDec(Xj.Cells("本期入").Value))
+                Assert.Equal(50D, CDec(Xj.Cells("本期出").Value))
+                Assert.Equal(30D, CDec(Xj.Cells("结余").Value))
+            End Using
+            Using F As New frmreport_xjyhszmx
+                F.Show()
+                F.cmbjsfs.Text = "现金"
+                F.BtnFind.PerformClick()
+                Assert.True(F.DGV.Rows.Count >= 2)
+            End Using
+        End Sub
+        <Fact>
+        Public Sub Closing_A_Month_Refuses_Documents_Dated_In_It()
+            End_Opening()
+            Sell_Or_Buy(True, 4, 25)
+            ' The window offers the current month first; closing it takes in today's sale.
+            Dim Last As Date = Today.AddDays(1 - Today.Day).AddMonths(1).AddDays(-1)
+            Using F As New frmjz(True)
+                F.Show()
+                F.BtnJz.PerformClick()
+                Assert.False(F.NudMonth.Enabled)
+            End Using
+            Assert.Equal(Last.Date.AddDays(1).AddSeconds(-1), MyProg.Mdl_公共子程序.Get_Up_Jz_Date())
+            Assert.Equal(100D, CDec(Val("select 结余金额 from 结帐表_客户 where 客户编号='C1'")))
+
+            Dim Y As New frmyw_yskd(True)
+            Y.Show()
+            Y.Uc_kh1.SetBh("C1")
+            Y.CmbJsr.SetGh("T01")
+            Y.cmbjsfs.Text = "现金"
+            Y.txtje.Text = "40"
+            Y.BtnSave.PerformClick()
+            Y.Close()
+            Assert.Equal(0D, Cash())
+            Assert.Equal(100D, New Class_Kh().Get_kh_Ysk("C1"))
+        End Sub
+
+        <Fact>
+        Public Sub Settlement_Methods_And_Invoice_Kinds_Are_Kept_In_Their_Lists()
+            Using F As New frmjsfs
+                F.Show()
+                F.DGV.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("名称").Value.ToString = "").Cells("名称").Value = "承兑汇票"
+                F.BtnSave.PerformClick()
+            End Using
+            Assert.Equal(1, CInt(Val("select count(*) from 结算方式 where 名称='承兑汇票'")))
+            Using F As New frmfplx
+                F.Show()
+                F.DGV.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("名称").Value.ToString = "").Cells("名称").Value = "电子普票"
+                F.BtnSave.PerformClick()
+            End Using
+            Assert.Equal(1, CInt(Val("select count(*) from 发票类型 where 名称='电子普票'")))
+        End Sub
+        <Fact>
+        Public Sub Piece_Rates_Pay_Sheet_And_Wage_Statistics()
+            Using F As New Frminfo
+                F.Set_Item_Type = "增加工资的项目"
+                F.Show()
+                F.txtname.Text = "绩效"
+                F.btnadd.PerformClick()
+            End Using
+            Assert.Contains(SysVal_GzjsItem, Function(i) i.Name = "绩效" AndAlso i.Procmode = 1)
+
+            Using F As New frmyw_yg_gxdjb(True)
+                F.Show()
+                F.txtcpbh.Text = "P1"
+                GetType(frmyw_yg_gxdjb).GetMethod("Load_Gxdj", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(F, Nothing)
+                F.DGV.Rows.Add("加工", 2.5D, "")
+                F.BtnSave.PerformClick()
+            End Using
+            Assert.Equal(2.5D, MyProg.Mdl_公共子程序.Get_jjgz_dj_From_scgxANDcpbh("加工", "P1"))
+
+            Dim Jj As New frmyw_yg_jjgzd(True)
+            Assert.True(Jj.Set_Window_Work_State("新增"))
+            Jj.Show()
+            Jj.txtcpbh.Text = "P1"
+            Dim R As DataGridViewRow = Jj.DGV.Rows(0)
+            R.Cells("工号").Value = "T01"
+            R.Cells("数量").Value = 10D
+            R.Cells("生产工序").Value = "加工"
+            ' Leaving the process cell fetches its unit price from 工序单价表.
+            GetType(frmyw_yg_jjgzd).GetMethod("DGV_CellEndEdit", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Jj, {Jj.DGV, New DataGridViewCellEventArgs(R.Cells("生产工序").ColumnIndex, 0)})
+            Assert.Equal(25D, CDec(R.Cells("金额").Value))
+            Jj.BtnSave.PerformClick()
+            Dim Jjdh As String = Jj.TxtDjbh.Text
+            Jj.Close()
+            Using F As New frmyw_yg_jjgzd_find
+                F.Show()
+                F.BtnFind.PerformClick()
+                Assert.Equal(Jjdh, F.DGV.Rows(0).Cells("单据编号").Value.ToString)
+            End Using
+
+            Dim G As New frmyw_yg_gzd(True)
+            Assert.True(G.Set_Window_Work_State("新增"))
+            G.Show()
+            Dim T01 = Function(D As DataGridView) D.Rows.Cast(Of DataGridViewRow).First(Function(x) x.Cells("工号").Value.ToString = "T01")
+            T01(G.DGV).Cells("基本工资").Value = 3000D
+            T01(G.DGV).Cells("绩效").Value = 500D
+            T01(G.DGV).Cells("社保").Value = 300D
+            T01(G.DGV).Cells("工作时间").Value = 22D
+            G.BtnSave.PerformClick()
+            G.Close()
+            Dim Ny As String = Today.ToString("yyyy年MM月")
+            Assert.Equal(3200D, CDec(Val("select 合计金额 from 工资单总表 where 年月='" & Ny & "'")))
+            Using F As New frmyw_yg_gzd(True)
+                F.Show()
+                Assert.True(F.Load_Dj(Ny))
+                Assert.Equal(300D, CDec(T01(F.DGV).Cells("社保").Value))
+            End Using
+            Using F As New frmyw_yg_gzd_find
+                F.Show()
+                F.BtnFind.PerformClick()
+                Assert.Equal(Ny, F.DGV.Rows(0).Cells("年月").Value.ToString)
+            End Using
+            Using F As New frmyw_yg_report_yggz
+                F.Show()
+                F.BtnFind.PerformClick()
+                Dim Yg As DataGridViewRow = T01(F.DGV)
+                Assert.Equal(25D, CDec(Yg.Cells("计件工资").Value))
+                Assert.Equal(300D, CDec(Yg.Cells("社保").Value))
+                ' Hours worked are only recorded: the subtotal is 3000 + 500 - 300 + 25.
+                Assert.Equal(3225D, CDec(Yg.Cells("小计").Value))
             End Using
         End Sub
     End Class
