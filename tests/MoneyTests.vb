@@ -56,7 +56,6 @@ Namespace lanrinia.Tests
         Private Shared Sub Answer_Dialogs(sender As Object, e As EventArgs)
             For Each f As Form In Application.OpenForms
                 If Not f.Modal Then Continue For
-                IO.File.AppendAllText("/tmp/money_dlg.log", f.GetType.Name & ": " & f.Text & " | " & CStr(If(f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(f), "")) & " | " & String.Join(" / ", f.Controls.Cast(Of Control).Select(Function(c) c.Text)) & vbLf)
                 If TypeOf f Is Frmdjsavetype_select Then CType(f, Frmdjsavetype_select).Btnzs.PerformClick() : Exit For
                 Dim Btn As Button = f.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Yes" OrElse b.Text.Replace("&", "") = "OK")
                 If Btn IsNot Nothing Then Btn.PerformClick() Else f.Close()
@@ -64,23 +63,23 @@ Namespace lanrinia.Tests
             Next
         End Sub
 
-        Protected Shared Function Val(ByVal Sql As String) As Object
+        Private Shared Function Val(ByVal Sql As String) As Object
             Dim Ds As DataSet = Nothing
             CNmain.RunSql(Sql, Ds)
             Return Ds.Tables(0).Rows(0)(0)
         End Function
 
-        Protected Shared Function Cash() As Decimal
+        Private Shared Function Cash() As Decimal
             Return CDec(Val("select 金额 from 结算方式 where 名称='现金'"))
         End Function
 
-        Protected Shared Sub End_Opening()
+        Private Shared Sub End_Opening()
             write_sysinfo_simp_para("期初建帐", "0")
             LOA_Int_qcjz_flag = 0
         End Sub
 
         ''' <summary>A sales delivery (or purchase receipt) of one line, saved and approved through its window.</summary>
-        Protected Shared Function Sell_Or_Buy(ByVal Sell As Boolean, ByVal Sl As Decimal, ByVal Dj As Decimal) As String
+        Private Shared Function Sell_Or_Buy(ByVal Sell As Boolean, ByVal Sl As Decimal, ByVal Dj As Decimal) As String
             Dim D As New Class_MyInData
             D.IN_spbh = New String() {"P1"}
             D.IN_SL = New Decimal() {Sl}
@@ -117,7 +116,7 @@ Namespace lanrinia.Tests
         End Function
 
         ''' <summary>An advance receipt (客户) or advance payment (供应商) through its window.</summary>
-        Protected Shared Sub Advance(ByVal Kh As Boolean, ByVal Je As Decimal)
+        Private Shared Sub Advance(ByVal Kh As Boolean, ByVal Je As Decimal)
             If Kh Then
                 Dim F As New frmyw_yskd(True)
                 F.Show()
@@ -173,7 +172,7 @@ Namespace lanrinia.Tests
         End Sub
 
         <Fact>
-        Public Sub Receipt_Over_The_Prepayment_Takes_The_Prepayment_First()
+        Public Sub Receipt_Over_The_Balance_Is_Kept_As_Prepayment_And_Settles_A_Later_Sale()
             End_Opening()
             Advance(True, 150)
             Dim Kh As New Class_Kh
@@ -300,7 +299,7 @@ Namespace lanrinia.Tests
             End Using
         End Sub
         ''' <summary>A company expense or income with two kinds, saved as 正式单 through its window; returns its number.</summary>
-        Protected Shared Function Fee_Or_Income(ByVal F As Form, ByVal Col As String, ByVal Kinds() As String, ByVal Je() As Decimal) As String
+        Private Shared Function Fee_Or_Income(ByVal F As Form, ByVal Col As String, ByVal Kinds() As String, ByVal Je() As Decimal) As String
             F.Show()
             Dim Ctl = Function(n As String) F.Controls.Find(n, True)(0)
             Dim Dgv As DataGridView = Ctl("DGV")
