@@ -90,7 +90,7 @@ Public Class frmyw_scrwd_admin
 
         Dim f As frmyw_scrwd = Menu_生产任务()
 
-        If Not IsNothing(False) Then
+        If Not IsNothing(f) Then
             If md_in.IN_Ret_Dwlx = "客户" Then f.Uc_kh1.SetBh(md_in.IN_Ret_Dwbh)
             f.导入增加行(0, md_in, False)
             If Djlx = "销售订单" Then f.txtxsdddh.Text = md_in.IN_Ret_Djbh

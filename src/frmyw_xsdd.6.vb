@@ -411,7 +411,7 @@ Partial Public Class frmyw_xsdd
 
         mfrmyw_xsckd = MainWindow_Menu.Mdl_MainWindow_Menu.Menu_销售出库()
 
-        If IsNothing(False) = False Then
+        If IsNothing(mfrmyw_xsckd) = False Then
             ' The header fields are copied after the lines are imported into the new delivery
             ' note.
             mfrmyw_xsckd.Uc_kh1.SetBh(Uc_kh1.GetBh)

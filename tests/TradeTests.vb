@@ -128,15 +128,7 @@ Namespace lanrinia.Tests
 
         <Fact>
         Public Sub Purchase_Order_Is_Saved_Loaded_And_Its_Receipt_Counts_On_It()
-            Dim F As New frmyw_cgdd(True)
-            Assert.True(F.Set_Window_Work_State("新增"))
-            F.Show()
-            F.Uc_Gys1.SetBh("S1")
-            F.CmbJsr.SetGh("T01")
-            F.导入增加行(0, Lines(4, 5, 6, 7), False)
-            Dim Djbh As String = F.TxtDjbh.Text
-            F.BtnSave.PerformClick()
-            F.Close()
+            Dim Djbh As String = Save_New(New frmyw_cgdd(True), "S1", Lines(4, 5, 6, 7))
             Assert.True(Ywdj_Read_State(Djbh, "采购订单", "已审核"))
 
             ' The order opened again exports its lines into a receipt, which is saved and approved.
@@ -194,6 +186,94 @@ Namespace lanrinia.Tests
             Dim Djbh As String = Save_Xsckd(False, "", Line1("P2", 4, 25))
             Assert.False(Ywdj_Check_Djbh_Exist(Djbh, "销售出库单"))
             Assert.Equal(10D, Kcsl("P2"))
+        End Sub
+
+        ''' <summary>A new document of window F for unit Dw with lines D, saved through its save button; returns its number.</summary>
+        Private Shared Function Save_New(ByVal F As Form, ByVal Dw As String, ByVal D As Class_MyInData) As String
+            Dim C = Function(Name As String) F.Controls.Find(Name, True).FirstOrDefault()
+            Assert.True(CallByName(F, "Set_Window_Work_State", CallType.Method, "新增"))
+            F.Show()
+            CallByName(If(C("Uc_Gys1"), C("Uc_kh1")), "SetBh", CallType.Method, Dw)
+            CallByName(C("CmbJsr"), "SetGh", CallType.Method, "T01")
+            CallByName(F, "导入增加行", CallType.Method, 0, D, False)
+            Dim Djbh As String = C("TxtDjbh").Text
+            CType(C("BtnSave"), Button).PerformClick()
+            F.Close()
+            Return Djbh
+        End Function
+
+        ''' <summary>The saved document is approved, opens again with its quantity total Hjsl, and is voided.</summary>
+        Private Shared Sub Found_And_Voided(ByVal Djbh As String, ByVal Ywlx As String, ByVal Hjsl As Decimal)
+            Assert.True(Ywdj_Read_State(Djbh, Ywlx, "已审核"))
+            Dim G As Form = Ywdj_Look_DJ(Djbh, Ywlx)
+            Assert.Equal(Hjsl, CDec(G.Controls.Find("LBhjsl", True)(0).Text))
+            Assert.True(CallByName(G, "Dj_ZF", CallType.Method, Djbh))
+            Assert.True(Ywdj_Read_State(Djbh, Ywlx, "作废"))
+            G.Close()
+        End Sub
+
+        <Fact>
+        Public Sub Purchase_Inquiry_Is_Saved_Found_And_Voided()
+            Found_And_Voided(Save_New(New frmyw_cgxj(True), "S1", Lines(4, 5, 6, 7)), "采购询价", 10)
+        End Sub
+
+        <Fact>
+        Public Sub Purchase_Contract_Is_Saved_Found_And_Voided()
+            Found_And_Voided(Save_New(New frmyw_cght(True), "S1", Lines(4, 5, 6, 7)), "采购合同", 10)
+        End Sub
+
+        <Fact>
+        Public Sub Purchase_Arrival_Imported_From_An_Order_Is_Saved_Found_And_Voided()
+            Dim D As New Class_MyInData
+            Assert.True(D.InData_From_Djbh("采购到货单", "采购订单", Save_New(New frmyw_cgdd(True), "S1", Lines(4, 5, 6, 7))))
+            Found_And_Voided(Save_New(New frmyw_cgdhd(True), "S1", D), "采购到货单", 10)
+        End Sub
+
+        <Fact>
+        Public Sub Purchase_Inspection_Imported_From_An_Arrival_Is_Saved_Found_And_Voided()
+            Dim D As New Class_MyInData
+            Assert.True(D.InData_From_Djbh("采购验收", "采购到货单", Save_New(New frmyw_cgdhd(True), "S1", Lines(4, 5, 6, 7))))
+            Found_And_Voided(Save_New(New frmyw_cgys(True), "S1", D), "采购验收", 10)
+        End Sub
+
+        <Fact>
+        Public Sub Sales_Quotation_Is_Saved_Found_And_Voided()
+            Found_And_Voided(Save_New(New frmyw_xsbj(True), "C1", Lines(4, 5, 6, 7)), "销售报价", 10)
+        End Sub
+
+        <Fact>
+        Public Sub Sales_Contract_Is_Saved_Found_And_Voided()
+            Found_And_Voided(Save_New(New frmyw_xsht(True), "C1", Lines(4, 5, 6, 7)), "销售合同", 10)
+        End Sub
+
+        <Fact>
+        Public Sub Sales_Order_Is_Saved_Found_And_Turned_Into_A_Delivery()
+            Dim Djbh As String = Save_New(New frmyw_xsdd(True), "C1", Lines(1, 5, 3, 7))
+            Dim G As frmyw_xsdd = Ywdj_Look_DJ(Djbh, "销售订单")
+            Assert.Equal(4D, CDec(G.LBhjsl.Text))
+            G.btncreat_xsckd.PerformClick()
+            Dim R As frmyw_xsckd = Application.OpenForms.OfType(Of frmyw_xsckd)().Last()
+            Assert.Equal("C1", R.Uc_kh1.GetBh())
+            R.cmbck.Text = "主仓库"
+            R.CmbJsr.SetGh("T01")
+            R.BtnSave.PerformClick()
+            R.Close()
+            Assert.Equal(7D, Kcsl("P2"))
+            Assert.True(G.Dj_ZF(Djbh))
+            G.Close()
+        End Sub
+
+        <Fact>
+        Public Sub Sales_Delivery_Over_The_Stock_Is_Refused_When_The_Setting_Says_So()
+            Dim Old As Integer = Mdl_全局变量.LOA_Int_xskcbztx
+            Mdl_全局变量.LOA_Int_xskcbztx = 3
+            Try
+                Dim Djbh As String = Save_Xsckd(False, "C1", Line1("P2", 11, 25))
+                Assert.False(Ywdj_Check_Djbh_Exist(Djbh, "销售出库单"))
+                Assert.Equal(10D, Kcsl("P2"))
+            Finally
+                Mdl_全局变量.LOA_Int_xskcbztx = Old
+            End Try
         End Sub
 
         <Fact>
