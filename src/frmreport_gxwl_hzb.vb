@@ -115,13 +115,13 @@ Public Class frmreport_gxwl_hzb
         Dim rd As OleDb.OleDbDataReader = Nothing
         Me.Cursor = Cursors.WaitCursor
         Try
-            ' Outflows and losses are stored with positive quantities, so they are signed here by
-            ' their business type, as the detail report does.
+            ' Outflows and losses are stored as negative quantities; they are told apart by their
+            ' business type, as the detail report does, and shown positive.
             Dim Out_Types As String = "'工序物料流出_相同形态','工序物料流出_物料形态转换','生产入库单','工序物料损耗'"
             Dim strSql As String = "select 工序物料动态表.工序,工序物料动态表.产品编号,产品名称,[规格型号],[类别],产品信息.单位" &
                 ",sum(iif(工序物料动态表.业务类型 in (" & Out_Types & "),0,工序物料动态表.合格数量)) as 流入合格数量" &
-                ",sum(iif(工序物料动态表.业务类型 in (" & Out_Types & ") and 工序物料动态表.业务类型<>'工序物料损耗',工序物料动态表.合格数量,0)) as 流出合格数量" &
-                ",sum(iif(工序物料动态表.业务类型='工序物料损耗',工序物料动态表.合格数量,0)) as 损耗数量" &
+                ",-sum(iif(工序物料动态表.业务类型 in (" & Out_Types & ") and 工序物料动态表.业务类型<>'工序物料损耗',工序物料动态表.合格数量,0)) as 流出合格数量" &
+                ",-sum(iif(工序物料动态表.业务类型='工序物料损耗',工序物料动态表.合格数量,0)) as 损耗数量" &
                 ",sum(工序物料动态表.不合格数量) as 不合格数量" &
                 " from 工序物料动态表 left join 产品信息 on 工序物料动态表.产品编号=产品信息.产品编号" &
                 " where 工序物料动态表.[日期] between ###" & DTPrq1.Value.ToString(OC_format_DateTime) & "### and ###" & DTPrq2.Value.ToString(OC_format_DateTime) & "###"

@@ -51,7 +51,7 @@ Public Class frmreport_scrwd_zb
                 rd = Nothing
                 For Each r As DataRow In Dt.Rows
                     Dim Djbh As String = OC_DbFiledVal_Ret_StrVal(r("单据编号"))
-                    r(Cols(k, 0)) = IIf(Sums.ContainsKey(Djbh), Sums(Djbh), 0D)
+                    r(Cols(k, 0)) = If(Sums.ContainsKey(Djbh), Sums(Djbh), 0D)
                 Next
             Next
             For Each r As DataRow In Dt.Rows

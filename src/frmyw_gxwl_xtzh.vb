@@ -66,9 +66,8 @@ Public Class frmyw_gxwl_xtzh
         Gxwl.gxwldtb.gx = Gx
         Gxwl.gxwldtb.bz = cmbdjbz.Text
         Gxwl.gxwldtb.cpbh = Cpbh
-        ' Outflows are recorded with a positive quantity (the reports sign them by type); the
-        ' process stock changes by the signed quantity.
-        Gxwl.gxwldtb.hgsl = Math.Abs(Sl)
+        ' Recorded signed, as the loss and material-issue movements are: an outflow is negative.
+        Gxwl.gxwldtb.hgsl = Sl
         Gxwl.gxwldtb.bhgsl = 0
         Gxwl.gxwldtb.ChgSL = Sl
         Gxwl.gxwldtb.Scrw_Djbh = txtscrwdh.Text

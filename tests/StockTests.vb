@@ -60,6 +60,8 @@ Namespace lanrinia.Tests
             Mdl_填充.SysVal_read()
             ' The warehouse list is set after the lists are read, as the program's settings would hold it.
             SysVal_Ck_Info = New String() {"主仓库", "分仓库"}
+            ' Issues beyond stock are let through (the setting's 0) unless a test asks otherwise.
+            LOA_Int_xskcbztx = 0
         End Sub
 
         Public Sub Dispose() Implements IDisposable.Dispose
@@ -78,6 +80,51 @@ Namespace lanrinia.Tests
             D.IN_Rec_num = 0
             D.IN_Sou_Text = D.IN_spbh
             Return D
+        End Function
+
+        ''' <summary>Two lines: P1 and P2.</summary>
+        Private Shared Function Two(ByVal Sl1 As Decimal, ByVal Sl2 As Decimal, Optional ByVal Dj As Decimal = 0) As Class_MyInData
+            Dim D As Class_MyInData = Line("P1", Sl1, Dj)
+            D.IN_spbh = New String() {"P1", "P2"} : D.IN_SL = New Decimal() {Sl1, Sl2} : D.IN_DJ = New Decimal() {Dj, Dj}
+            D.IN_ZK = New Decimal() {1, 1} : D.IN_SuiLi = New Decimal() {0, 0} : D.IN_Rec_num = 1 : D.IN_Sou_Text = D.IN_spbh
+            Return D
+        End Function
+
+        ''' <summary>
+        ''' A new document in window F (warehouse 主仓库 where it has one, operator T01), Fill setting
+        ''' its own fields, the lines imported and the save button pressed; returns its number.
+        ''' </summary>
+        Private Shared Function Save(ByVal F As Object, ByVal Data As Class_MyInData, Optional ByVal Fill As Action = Nothing) As String
+            Assert.True(F.Set_Window_Work_State("新增"))
+            F.Show()
+            If C(F, "cmbck") IsNot Nothing Then C(F, "cmbck").Text = "主仓库"
+            CType(C(F, "CmbJsr"), comboboxYG).SetGh("T01")
+            If C(F, "Uc_Gys1") IsNot Nothing Then CType(C(F, "Uc_Gys1"), Uc_Gys).SetBh("S1")
+            If Fill IsNot Nothing Then Fill()
+            F.导入增加行(0, Data, False)
+            Dim Djbh As String = C(F, "TxtDjbh").Text
+            CType(C(F, "BtnSave"), Button).PerformClick()
+            F.Close()
+            Return Djbh
+        End Function
+
+        ''' <summary>The find window Q lists Djbh after its find button.</summary>
+        Private Shared Sub Found(ByVal Q As Form, ByVal Djbh As String)
+            Q.Show()
+            CType(C(Q, "BtnFind"), Button).PerformClick()
+            Dim G As DataGridView = C(Q, "DGV")
+            Assert.Contains(Djbh, G.Rows.Cast(Of DataGridViewRow).Select(Function(r) "" & r.Cells("单据编号").Value.ToString))
+            Q.Close()
+        End Sub
+
+        ''' <summary>A window's control by name (the designer's fields are not public).</summary>
+        Private Shared Function C(ByVal F As Form, ByVal Name As String) As Control
+            Return F.Controls.Find(Name, True).FirstOrDefault
+        End Function
+
+        ''' <summary>The grid row whose column Col holds Val.</summary>
+        Private Shared Function Row_Of(ByVal G As DataGridView, ByVal Col As String, ByVal Val As String) As DataGridViewRow
+            Return G.Rows.Cast(Of DataGridViewRow).First(Function(r) "" & r.Cells(Col).Value.ToString = Val)
         End Function
 
         Private Shared Function Kcsl(ByVal Cpbh As String, Optional ByVal Ck As String = "主仓库", Optional ByVal Val_Type As Integer = 0) As Decimal
@@ -221,6 +268,16 @@ Namespace lanrinia.Tests
             L.Close()
             Assert.True(Ywdj_Read_State(Lld, "领料出库单", "已审核"))
             Assert.Equal(6D, Kcsl("P2"))
+            ' The task analysis and its details show the issue against the task.
+            Dim Zb As New frmreport_scrwd_zb
+            Zb.Show() : Zb.Find_sp()
+            Assert.Equal(4D, CDec(Row_Of(Zb.DGV, "单据编号", Rwd).Cells("已领料数量").Value))
+            Assert.Equal(5D, CDec(Row_Of(Zb.DGV, "单据编号", Rwd).Cells("未完成数量").Value))
+            Zb.Close()
+            Dim Mx As New frmreport_scrwd_mx
+            Mx.Show() : Mx.Find_sp()
+            Assert.Equal(4D, CDec(Row_Of(Mx.DGV, "单据编号", Lld).Cells("数量").Value))
+            Mx.Close()
         End Sub
 
         <Fact>
@@ -266,6 +323,196 @@ Namespace lanrinia.Tests
             F.Close()
             Assert.Equal(3D, Kcsl("K1"))
             Assert.Equal(7D, Kcsl("P2"))
+        End Sub
+
+        <Fact>
+        Public Sub Other_Receipt_Of_Its_Kind_Raises_Stock_And_Is_Found()
+            Dim F As New frmyw_qtcrk("其它入库", True)
+            Dim Djbh As String = Save(F, Two(3, 2), Sub()
+                                                         F.cmbcrktype.Items.Add("赠品")
+                                                         F.cmbcrktype.Text = "赠品"
+                                                     End Sub)
+            Assert.True(Ywdj_Read_State(Djbh, "其它入库", "已审核"))
+            Assert.Equal(3D, Kcsl("P1"))
+            Assert.Equal(12D, Kcsl("P2"))
+            Found(New frmyw_qtcrk_find("其它入库"), Djbh)
+        End Sub
+
+        <Fact>
+        Public Sub Stocktake_Books_The_Counted_Quantity_Against_The_Book()
+            Dim Djbh As String = Save(New frmyw_pdd(True), Two(4, 7))
+            Assert.True(Ywdj_Read_State(Djbh, "盘点单", "已审核"))
+            Assert.Equal(4D, Kcsl("P1"))
+            Assert.Equal(7D, Kcsl("P2"))
+            Assert.Equal(0D, Kcsl("P2", "分仓库"))
+            Found(New frmyw_pdd_find, Djbh)
+        End Sub
+
+        <Fact>
+        Public Sub Scrap_Lowers_Stock_And_Is_Found()
+            Dim Djbh As String = Save(New frmyw_bfd(True), Two(1, 3))
+            Assert.True(Ywdj_Read_State(Djbh, "报废单", "已审核"))
+            Assert.Equal(-1D, Kcsl("P1"))
+            Assert.Equal(7D, Kcsl("P2"))
+            Found(New frmyw_bfd_find, Djbh)
+        End Sub
+
+        <Fact>
+        Public Sub Lending_And_Its_Give_Back_Move_Stock_And_Are_Counted()
+            Dim F As New frmyw_jq("借出", True)
+            Dim Jc As String = Save(F, Two(1, 4), Sub() F.cmbjqr.Text = "C1")
+            Assert.True(Ywdj_Read_State(Jc, "借出", "已审核"))
+            Assert.Equal(6D, Kcsl("P2"))
+            Dim H As New frmyw_jq("借出还回", True)
+            Dim Hh As String = Save(H, Two(1, 3), Sub() H.cmbjqr.Text = "C1")
+            Assert.True(Ywdj_Read_State(Hh, "借出还回", "已审核"))
+            Assert.Equal(0D, Kcsl("P1"))
+            Assert.Equal(9D, Kcsl("P2"))
+            Found(New frmyw_jq_find, Hh)
+            Dim T As New frmreport_cpjqstjb
+            T.Show()
+            T.Find_sp()
+            Assert.Equal(1D, CDec(Row_Of(T.DGV, "产品编号", "P2").Cells("未还借出数量").Value))
+            T.Close()
+        End Sub
+
+        <Fact>
+        Public Sub Production_Receipt_And_Its_Return_Move_Stock()
+            Dim F As New frmyw_scrkd(True)
+            Dim Rk As String = Save(F, Two(2, 3), Sub()
+                                                          F.Dj_TH_Flag = False
+                                                          F.cmbrkr.SetGh("T01")
+                                                      End Sub)
+            Assert.True(Ywdj_Read_State(Rk, "生产入库单", "已审核"))
+            Assert.Equal(2D, Kcsl("P1"))
+            Assert.Equal(13D, Kcsl("P2"))
+            Dim T As New frmyw_scrkd(True)
+            Dim Th As String = Save(T, Two(1, 1), Sub()
+                                                          T.Dj_TH_Flag = True
+                                                          T.cmbrkr.SetGh("T01")
+                                                      End Sub)
+            Assert.True(Ywdj_Read_State(Th, "生产入库单", "已审核"))
+            Assert.Equal(1D, Kcsl("P1"))
+            Assert.Equal(12D, Kcsl("P2"))
+            Found(New frmyw_scrkd_find, Th)
+        End Sub
+
+        <Fact>
+        Public Sub Production_Arrival_And_Inspection_Are_Saved_And_Found()
+            Dim Dh As String = Save(New frmyw_scrkdhd(True), Two(2, 3))
+            Assert.True(Ywdj_Read_State(Dh, "生产到货单", "已审核"))
+            Found(New frmyw_scrkdhd_find, Dh)
+            Dim Ys As String = Save(New frmyw_scrkys(True), Two(2, 3))
+            Assert.True(Ywdj_Read_State(Ys, "生产验收单", "已审核"))
+            Found(New frmyw_scrkys_find, Ys)
+            Assert.Equal(10D, Kcsl("P2"))
+        End Sub
+
+        <Fact>
+        Public Sub Outsourcing_Order_Is_Saved_And_Found()
+            Dim Djbh As String = Save(New frmyw_wtwjgd(True), Two(2, 3, 5))
+            Assert.True(Ywdj_Read_State(Djbh, "委托外加工单", "已审核"))
+            Found(New frmyw_wtwjgd_find, Djbh)
+        End Sub
+
+        <Fact>
+        Public Sub Outsourced_Issue_And_Its_Return_Move_Stock_To_The_Worker_And_Back()
+            Dim F As New frmyw_wjgckd(True)
+            Dim Ck As String = Save(F, Two(1, 4), Sub() F.Dj_TH_Flag = False)
+            Assert.True(Ywdj_Read_State(Ck, "外加工出库单", "已审核"))
+            Assert.Equal(-1D, Kcsl("P1"))
+            Assert.Equal(6D, Kcsl("P2"))
+            Dim T As New frmyw_wjgckd(True)
+            Dim Th As String = Save(T, Two(1, 3), Sub() T.Dj_TH_Flag = True)
+            Assert.True(Ywdj_Read_State(Th, "外加工出库单", "已审核"))
+            Assert.Equal(0D, Kcsl("P1"))
+            Assert.Equal(9D, Kcsl("P2"))
+            Found(New frmyw_wjgckd_find, Th)
+            ' Out 4, back 3: one P2 stays with the worker.
+            Dim Tj As New frmreport_wjgcptjb
+            Tj.Show() : Tj.Find_sp()
+            Assert.Equal(1D, CDec(Row_Of(Tj.DGV, "产品编号", "P2").Cells("本期出库数量").Value))
+            Assert.Equal(-1D, CDec(Row_Of(Tj.DGV, "产品编号", "P2").Cells("本期结存数量").Value))
+            Tj.Close()
+            Dim Mx As New frmreport_wjgcpmxb
+            Mx.Show() : Mx.Find_sp()
+            Assert.Equal(4, Mx.DGV.Rows.Cast(Of DataGridViewRow).Count(Function(r) "" & r.Cells("单据编号").Value.ToString <> ""))
+            Mx.Close()
+        End Sub
+
+        <Fact>
+        Public Sub Outsourced_Arrival_And_Inspection_Are_Saved_And_Found()
+            Dim Dh As String = Save(New frmyw_wjgdhd(True), Two(2, 3))
+            Assert.True(Ywdj_Read_State(Dh, "外加工到货单", "已审核"))
+            Found(New frmyw_wjgdhd_find, Dh)
+            Dim Ys As String = Save(New frmyw_wjgys(True), Two(2, 3))
+            Assert.True(Ywdj_Read_State(Ys, "外加工验收单", "已审核"))
+            Found(New frmyw_wjgys_find, Ys)
+            Assert.Equal(10D, Kcsl("P2"))
+        End Sub
+
+        <Fact>
+        Public Sub Stock_Query_Lists_Each_Product_In_Its_Warehouse()
+            Dim F As New frmreport_spkc
+            F.Show()
+            F.cmbck.Text = "主仓库"
+            F.Find_sp()
+            Dim R As DataGridViewRow = Row_Of(F.DGV, "产品编号", "P2")
+            Assert.Equal("主仓库", R.Cells("仓库").Value.ToString)
+            Assert.Equal(10D, CDec(R.Cells("库存数量").Value))
+            F.Close()
+        End Sub
+
+        <Fact>
+        Public Sub Production_Flow_With_Two_Steps_Is_Saved_And_Found()
+            Dim F As New frmyw_sclcb(True)
+            F.Show()
+            F.txtcpbh.Text = "P1"
+            F.txtscsl.Text = "5"
+            F.Cmbjsr.SetGh("T01")
+            F.DGV.Rows(0).Cells("生产工序").Value = "裁剪"
+            F.DGV.Rows(1).Cells("生产工序").Value = "缝制"
+            Dim Djbh As String = F.TxtDjbh.Text
+            F.BtnSave.PerformClick()
+            F.Close()
+            Assert.True(Ywdj_Read_State(Djbh, "生产流程表", "已审核"))
+            Found(New frmyw_sclcb_find, Djbh)
+        End Sub
+
+        <Fact>
+        Public Sub Process_Materials_Are_Added_Lost_Moved_And_Converted_And_Totalled()
+            SysVal_scgx_name = New String() {"裁剪", "缝制"}
+            Dim A As New frmyw_gxwl_add
+            A.Show() : A.TxtCpbh.Text = "P1" : A.cmbgx.Text = "裁剪" : A.txthgsl.Text = "10" : A.CmbJsr.SetGh("T01") : A.BtnSave.PerformClick() : A.Close()
+            Dim S As New frmyw_gxwl_sh
+            S.Show() : S.TxtCpbh.Text = "P1" : S.cmbgx.Text = "裁剪" : S.txtbhgsl.Text = "2" : S.CmbJsr.SetGh("T01") : S.BtnSave.PerformClick() : S.Close()
+            Dim L As New frmyw_gxwl_lz
+            L.Show() : L.TxtCpbh.Text = "P1" : L.cmbgx.Text = "裁剪" : L.cmbgx_in.Text = "缝制" : L.txthgsl.Text = "3" : L.CmbJsr.SetGh("T01") : L.BtnSave.PerformClick() : L.Close()
+            Dim X As New frmyw_gxwl_xtzh
+            X.Show() : X.TxtCpbh.Text = "P1" : X.cmbgx.Text = "缝制" : X.txthgsl.Text = "1" : X.TxtCpbh_in.Text = "P2" : X.cmbgx_in.Text = "缝制" : X.txthgsl_in.Text = "2"
+            X.CmbJsr.SetGh("T01") : X.BtnSave.PerformClick() : X.Close()
+            Dim Hg, Bhg As Decimal
+            Dim G As New class_gxwl
+            G.Get_Gx_SL("P1", "裁剪", Hg, Bhg) : Assert.Equal(5D, Hg)
+            G.Get_Gx_SL("P1", "缝制", Hg, Bhg) : Assert.Equal(2D, Hg)
+            G.Get_Gx_SL("P2", "缝制", Hg, Bhg) : Assert.Equal(2D, Hg)
+
+            Dim Hz As New frmreport_gxwl_hzb
+            Hz.Show() : Hz.Find_sp()
+            Dim R As DataGridViewRow = Row_Of(Hz.DGV, "工序", "裁剪")
+            Assert.Equal(10D, CDec(R.Cells("流入合格数量").Value))
+            Assert.Equal(3D, CDec(R.Cells("流出合格数量").Value))
+            Assert.Equal(2D, CDec(R.Cells("损耗数量").Value))
+            Assert.Equal(5D, CDec(R.Cells("结存数量").Value))
+            Hz.Close()
+            Dim Mx As New frmreport_gxwl_mxb
+            Mx.Show() : Mx.Find_sp()
+            Assert.Equal(9D, CDec(Mx.DGV.Rows(Mx.DGV.Rows.Count - 1).Cells("合格数量").Value))
+            Mx.Close()
+            Dim Q As New frmreport_gxwl_find
+            Q.Show() : Q.BtnFind.PerformClick()
+            Assert.Equal(7D, CDec(Row_Of(Q.DGV, "产品编号", "P1").Cells("总计合格数").Value))
+            Q.Close()
         End Sub
 
     End Class
