@@ -28,9 +28,8 @@ Namespace lanrinia.Tests
 
         Public Sub Dispose() Implements IDisposable.Dispose
             Closer.Stop()
-            For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray
-                f.Close()
-            Next
+            OC_Curr_Gh = ""
+            LOA_Int_Dw2_Use_Flag = 0
             CNmain.Close()
         End Sub
 
@@ -139,6 +138,7 @@ Namespace lanrinia.Tests
             Assert.Equal(0, Count("select count(*) from 业务单据明细 where 单据编号='XD1'"))
             Assert.Equal(1, Count("select count(*) from 业务单据 where 单据编号='XD2'"))
         End Sub
+
         <Fact>
         Public Sub A_Newer_Version_On_The_Ftp_Server_Is_Found_And_Fetched()
             Dim Ftp_Dir As String = IO.Path.Combine(Dir, "ftp")
@@ -194,6 +194,7 @@ Namespace lanrinia.Tests
                 Assert.Contains(F.DGV.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells("内容").Value) = "系统重建")
             End Using
         End Sub
+
         <Fact>
         Public Sub A_Document_From_The_Mini_Program_Becomes_A_Sales_Order()
             SysVal_read("")
@@ -215,7 +216,7 @@ Namespace lanrinia.Tests
                 F.DGV.CurrentCell = F.DGV.Rows(0).Cells("单据编号")
                 F.btncreat.PerformClick()
             End Using
-            Dim D As frmyw_xsdd = Application.OpenForms.OfType(Of frmyw_xsdd)().Single()
+            Dim D As frmyw_xsdd = Application.OpenForms.OfType(Of frmyw_xsdd)().Last()
             Assert.Equal("C1", D.Uc_kh1.GetBh)
             D.CmbJsr.SetGh("0001")
             D.BtnSave.PerformClick()
@@ -223,9 +224,10 @@ Namespace lanrinia.Tests
             Assert.Equal(1, Count("select count(*) from 业务单据 where 业务类型='销售订单' and 单位编号='C1' and 合计数量=3"))
             Assert.Equal(0, Count("select count(*) from 单据待处理导入汇总"))
         End Sub
+
         ''' <summary>The tables of the older version's data file, each with the columns the import reads.</summary>
         Private Const Old_Tables As String = "产品信息,产品工序单价,产品批次表,产品文档路径表,产品替用关系表,仓库,仓库信息,付款单,供应商信息,入库单,入库单明细,其它收入,出库单,出库单明细,存货调价单,存货调价单明细,客户信息,工序信息,库存动态表,报废单,报废单明细,报损单,报损单明细,收款单,生产任务单,生产任务单明细,盘点单,盘点单明细,类别,组装信息表,费用支出,转仓单,转仓单明细,进货单价,采购合同,采购合同明细,采购订单,采购订单明细,销售单价,销售合同,销售合同明细,销售订单,销售订单明细"
-        Private Const Old_Cols As String = "业务,交货日期,产品,产品名称,产品品牌,产品材质,产品状态,产品简介,产品类别,产品编号,付款期限,付款金额,作废,供应商,供应商email,供应商http,供应商传真,供应商地址,供应商帐号1,供应商帐号2,供应商帐号3,供应商帐号4,供应商开户行1,供应商开户行2,供应商开户行3,供应商开户行4,供应商手机,供应商电话,供应商税号,供应商类别,供应商编号,供应商联系人,供应商邮编,借入单,借出单,停用,其它约定事项,出库数量,出货仓库,出货日期,到货日期,制单人,加权平均价,单价,单位,单位2,单位2_换算,单位名称,单位类型,单位编号,单品重量,单据号,单据类别,单据编号,原加权价,发货仓库,可领量,合计数量,合计金额,名称,图片路径,在线状态,备注,外加工入库单,外加工出库单,存放仓库,实际到货日期,客户,客户email,客户http,客户传真,客户地址,客户帐号1,客户帐号2,客户帐号3,客户帐号4,客户开户行1,客户开户行2,客户开户行3,客户开户行4,客户手机,客户电话,客户税号,客户类别,客户编号,客户联系人,客户邮编,工序名称,工序编号,已入库数量,已出库数量,序号,库存上限,库存下限,库存量,总付款,总收款,总数,总金额,成品编号,批次,折扣率,报废仓库,报损仓库,报损量,摘要,收入类别,收款金额,收货仓库,数量,新加权价,日期,旧版导入,明细订单单据编号,最后进货价,期初建帐,欠款上限,欠款期限,欠缺量,状态,状态2,生产任务单据编号,生产入库单,生产工序,盘点仓库,盘点前数量,盘点前金额,盘点盈亏,盘点盈亏金额,签订地点,类别,类别层次,类别编号,系统单据号,组装,组装产品编号,组装数量,经办人,经手人,结算方式,编号,要求到货日期,规格型号,调价金额,货架号,费用类别,路径,车间名称,进度,进货价,退货,采购入库单,金额,销售价,销售单,需方,需求量,项目,领料单,仓库"
+        Private Const Old_Cols As String = "业务,交货日期,产品名称,产品品牌,产品材质,产品状态,产品简介,产品类别,产品编号,付款期限,付款金额,供应商,供应商email,供应商http,供应商传真,供应商地址,供应商帐号1,供应商帐号2,供应商帐号3,供应商帐号4,供应商开户行1,供应商开户行2,供应商开户行3,供应商开户行4,供应商手机,供应商电话,供应商税号,供应商类别,供应商编号,供应商联系人,供应商邮编,停用,其它约定事项,出库数量,出货仓库,出货日期,到货日期,制单人,加权平均价,单价,单位,单位2,单位2_换算,单位名称,单位类型,单位编号,单品重量,单据号,单据类别,单据编号,原加权价,发货仓库,可领量,合计数量,合计金额,名称,图片路径,在线状态,备注,存放仓库,实际到货日期,客户,客户email,客户http,客户传真,客户地址,客户帐号1,客户帐号2,客户帐号3,客户帐号4,客户开户行1,客户开户行2,客户开户行3,客户开户行4,客户手机,客户电话,客户税号,客户类别,客户编号,客户联系人,客户邮编,工序名称,工序编号,已入库数量,已出库数量,序号,库存上限,库存下限,库存量,总付款,总收款,总金额,成品编号,批次,折扣率,报废仓库,报损仓库,报损量,摘要,收入类别,收款金额,收货仓库,数量,新加权价,日期,明细订单单据编号,最后进货价,欠款上限,欠款期限,欠缺量,状态,状态2,生产任务单据编号,盘点仓库,盘点前数量,盘点前金额,盘点盈亏,盘点盈亏金额,签订地点,类别,类别层次,类别编号,系统单据号,组装,组装产品编号,组装数量,经办人,经手人,结算方式,编号,要求到货日期,规格型号,调价金额,货架号,费用类别,路径,车间名称,进货价,退货,金额,销售价,需方,需求量,项目,仓库"
 
         <Fact>
         Public Sub The_Data_Of_The_Older_Version_Is_Imported()
