@@ -1,8 +1,8 @@
 ' Stand-in for the FastReport report engine (not served by any registry): only the members the
 ' program calls. A Report keeps the layout file it loads and the data registered with it; Print,
-' Show, Design, Prepare and Export write that data out as a readable text listing (and Excel2007Export
-' as an .xlsx workbook through NPOI), so what a print job produces is computed from the document.
-' Printing writes the listing under the program folder's 打印输出 folder; no printer is driven.
+' Show and Design write that data out as a readable text listing, and Export with Excel2007Export as
+' an .xlsx workbook through NPOI, so what a print job produces is computed from the document.
+' Printing writes the listing under the 打印输出 folder beside the exe; no printer is driven.
 Imports System.IO
 Imports System.Text
 Imports System.Windows.Forms
@@ -44,14 +44,14 @@ Namespace Global.FastReport
         Public Property Title As String = ""
         ''' <summary>The listing made by the last Prepare.</summary>
         Public Property PreparedText As String = ""
-        ''' <summary>The file the last Print, Show or Export wrote.</summary>
-        Public Property OutputFile As String = ""
         Private ReadOnly Tables As New List(Of DataTable)
-        Private ReadOnly Params As New Dictionary(Of String, Object)
 
         Public Sub New()
             Pages.Add(New ReportPage With {.Name = "Page1"})
         End Sub
+
+        ''' <summary>The folder of the program (lanrinia.exe), where the layouts ship.</summary>
+        Friend Shared ReadOnly Property ExeDir As String = Path.GetDirectoryName(GetType(Report).Assembly.Location)
 
         Friend Shared Function LocalPath(ByVal p As String) As String
             If Path.DirectorySeparatorChar <> "\"c Then p = p.Replace("\"c, Path.DirectorySeparatorChar)
@@ -60,11 +60,11 @@ Namespace Global.FastReport
 
         ''' <summary>
         ''' Reads a layout (.frx, an XML document with a Report root); its ReportInfo.Name titles the
-        ''' listing. A relative name is looked for in the program folder.
+        ''' listing. A relative name, or one missing from the start folder, is looked for in the program folder.
         ''' </summary>
         Public Sub Load(ByVal fileName As String)
             fileName = LocalPath(fileName)
-            If Not Path.IsPathRooted(fileName) Then fileName = Path.Combine(Application.StartupPath, fileName)
+            If Not Path.IsPathRooted(fileName) OrElse Not File.Exists(fileName) Then fileName = Path.Combine(ExeDir, Path.GetFileName(fileName))
             If Not File.Exists(fileName) Then Throw New FileNotFoundException("找不到打印格式文件: " & fileName, fileName)
             Dim root = Xml.Linq.XDocument.Load(fileName).Root
             If root.Name.LocalName <> "Report" Then Throw New InvalidDataException("不是打印格式文件: " & fileName)
@@ -84,10 +84,6 @@ Namespace Global.FastReport
             Tables.Add(data)
         End Sub
 
-        Public Sub SetParameterValue(ByVal name As String, ByVal value As Object)
-            Params(name) = value
-        End Sub
-
         Public Function Prepare() As Boolean
             Dim sb As New StringBuilder
             Dim pg = TryCast(Pages(0), ReportPage)
@@ -96,9 +92,6 @@ Namespace Global.FastReport
             sb.AppendLine("打印格式: " & Path.GetFileName(FileName))
             sb.AppendLine("打印机: " & PrintSettings.Printer & "    份数: " & PrintSettings.Copies)
             If pg IsNot Nothing Then sb.AppendLine("纸张: " & pg.PaperWidth & " x " & pg.PaperHeight & IIf(pg.Landscape, " 横向", " 纵向").ToString)
-            For Each kv In Params
-                sb.AppendLine(kv.Key & ": " & Convert.ToString(kv.Value))
-            Next
             For Each t In Tables
                 sb.AppendLine()
                 sb.AppendLine("== " & t.TableName & " ==")
@@ -122,13 +115,12 @@ Namespace Global.FastReport
             Prepare()
             Directory.CreateDirectory(Path.GetDirectoryName(fn))
             File.WriteAllText(fn, PreparedText, Encoding.UTF8)
-            OutputFile = fn
         End Sub
 
         Private Function Print_File_Name() As String
             Dim nm = Path.GetFileNameWithoutExtension(FileName)
             If nm = "" Then nm = "打印"
-            Return Path.Combine(Application.StartupPath, "打印输出", nm & "_" & Now.ToString("yyyyMMdd_HHmmss_fff") & ".txt")
+            Return Path.Combine(ExeDir, "打印输出", nm & "_" & Now.ToString("yyyyMMdd_HHmmss_fff") & ".txt")
         End Function
 
         Public Sub Print()
@@ -160,7 +152,6 @@ Namespace Global.FastReport
         Public Sub Export(ByVal export As Global.FastReport.Export.ExportBase, ByVal fileName As String)
             Prepare()
             export.Write(Me, Tables, LocalPath(fileName))
-            OutputFile = LocalPath(fileName)
         End Sub
 
         Public Sub Dispose() Implements IDisposable.Dispose
@@ -172,16 +163,6 @@ End Namespace
 Namespace Global.FastReport.Export
     Public MustInherit Class ExportBase
         Friend MustOverride Sub Write(ByVal rpt As Report, ByVal tables As List(Of DataTable), ByVal fileName As String)
-    End Class
-End Namespace
-
-Namespace Global.FastReport.Export.Pdf
-    ''' <summary>No PDF writer is at hand: the listing is written next to the requested file.</summary>
-    Public Class PDFExport
-        Inherits ExportBase
-        Friend Overrides Sub Write(ByVal rpt As Report, ByVal tables As List(Of DataTable), ByVal fileName As String)
-            File.WriteAllText(fileName & ".txt", rpt.PreparedText, Encoding.UTF8)
-        End Sub
     End Class
 End Namespace
 

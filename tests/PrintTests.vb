@@ -17,10 +17,11 @@ Namespace lanrinia.Tests
 
         Private ReadOnly Dir As String
         Private ReadOnly Closer As New Timer With {.Interval = 200}
-        Private ReadOnly Out_Dir As String = IO.Path.Combine(Application.StartupPath, "打印输出")
+        Private ReadOnly Out_Dir As String
 
         Public Sub New()
             Dim Exe_Dir As String = IO.Path.GetDirectoryName(GetType(frmprndj).Assembly.Location)
+            Out_Dir = IO.Path.Combine(Exe_Dir, "打印输出")
             Dir = IO.Path.Combine(IO.Path.GetTempPath(), "lanrinia_print_" & Guid.NewGuid.ToString("N"))
             IO.Directory.CreateDirectory(Dir)
             IO.File.Copy(IO.Path.Combine(Exe_Dir, "kcdb_emp.mdb"), IO.Path.Combine(Dir, "kcdb.mdb"))
@@ -55,8 +56,9 @@ Namespace lanrinia.Tests
             CNsys.Close()
         End Sub
 
-        ''' <summary>Save_As names the file a save dialog is answered with.</summary>
+        ''' <summary>Save_As names the file a save dialog is answered with; Grid_Export asks the grid print window for its Excel export.</summary>
         Private Save_As As String = ""
+        Private Grid_Export As Boolean = False
 
         Private Sub Answer_Dialog(ByVal sender As Object, ByVal e As EventArgs)
             Dim f As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal)
@@ -65,8 +67,10 @@ Namespace lanrinia.Tests
                 CType(f, Frmdjsavetype_select).Btnzs.PerformClick()
             ElseIf TypeOf f Is frmprndj Then
                 CType(f, frmprndj).BtnPrn.PerformClick()
-            ElseIf TypeOf f Is frmprndgv AndAlso Save_As <> "" Then
-                CType(f, frmprndgv).Excel快速导出.PerformClick()
+            ElseIf TypeOf f Is frmprndgv AndAlso Grid_Export Then
+                ' Posted, so that its save dialog opens after this tick: the timer does not tick inside its own handler.
+                Grid_Export = False
+                f.BeginInvoke(New MethodInvoker(AddressOf CType(f, frmprndgv).Excel快速导出.PerformClick))
             ElseIf f.GetType.Name = "DialogForm" Then
                 ' Mono's file dialog: its file name box and its save button.
                 Dim Dlg As Object = f.GetType.GetField("owner", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)
@@ -158,7 +162,7 @@ Namespace lanrinia.Tests
             Using F As New frmprn_report_dgv
                 F.Show()
                 F.DGV.DataSource = Dt
-                Save_As = Fn
+                Save_As = Fn : Grid_Export = True
                 F.BtnPrn.PerformClick()
             End Using
             Using Fs As New IO.FileStream(Fn, IO.FileMode.Open, IO.FileAccess.Read)
