@@ -14,6 +14,8 @@ Namespace lanrinia.Tests
         Private Import_File As String = ""
 
         Public Sub New()
+
+            TestUi.Guard()
             Dim Exe_Dir As String = IO.Path.GetDirectoryName(GetType(Class_SP).Assembly.Location)
             Dir = IO.Path.Combine(IO.Path.GetTempPath(), "lanrinia_base_" & Guid.NewGuid.ToString("N"))
             IO.Directory.CreateDirectory(Dir)
@@ -36,6 +38,8 @@ Namespace lanrinia.Tests
         End Sub
 
         Public Sub Dispose() Implements IDisposable.Dispose
+
+            TestUi.Close_Forms()
             Closer.Stop()
             CNmain.Close()
         End Sub

@@ -13,6 +13,8 @@ Namespace lanrinia.Tests
         Private ReadOnly Dir As String
 
         Public Sub New()
+
+            TestUi.Guard()
             Dim Exe_Dir As String = AppDomain.CurrentDomain.BaseDirectory
             Dir = IO.Path.Combine(IO.Path.GetTempPath(), "lanrinia_ctl_" & Guid.NewGuid.ToString("N"))
             IO.Directory.CreateDirectory(Dir)
@@ -25,6 +27,8 @@ Namespace lanrinia.Tests
         End Sub
 
         Public Sub Dispose() Implements IDisposable.Dispose
+
+            TestUi.Close_Forms()
             CNmain.Close()
         End Sub
 

@@ -8,6 +8,7 @@ Public Class DataEngineTests
     Private ReadOnly Db As New MyDB
 
     Public Sub New()
+
         File.Create(Fn).Close()   ' an empty file is an empty SQLite database
         Db.OpenDb("access", Fn.Replace("/", "\"), "", "", "")
         Db.RunSql("create table [单据] (id  autoincrement(1,1) primary key, 编号 nvarchar(255) NULL, 日期 datetime, 作废 yesno, 金额 currency, 数量 numeric(20,6), 行数 long)")
@@ -16,6 +17,7 @@ Public Class DataEngineTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+
         Db.Close()
         File.Delete(Fn)
     End Sub

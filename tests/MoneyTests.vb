@@ -16,6 +16,8 @@ Namespace lanrinia.Tests
         Private ReadOnly Closer As New Timer With {.Interval = 200}
 
         Public Sub New()
+
+            TestUi.Guard()
             Dim Exe_Dir As String = IO.Path.GetDirectoryName(GetType(frmyw_sk).Assembly.Location)
             Dir = IO.Path.Combine(IO.Path.GetTempPath(), "lanrinia_money_" & Guid.NewGuid.ToString("N"))
             IO.Directory.CreateDirectory(Dir)
@@ -46,6 +48,8 @@ Namespace lanrinia.Tests
         End Sub
 
         Public Sub Dispose() Implements IDisposable.Dispose
+
+            TestUi.Close_Forms()
             Closer.Stop()
             For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray
                 f.Close()

@@ -20,6 +20,8 @@ Namespace lanrinia.Tests
         Private ReadOnly Out_Dir As String
 
         Public Sub New()
+
+            TestUi.Guard()
             Dim Exe_Dir As String = IO.Path.GetDirectoryName(GetType(frmprndj).Assembly.Location)
             Out_Dir = IO.Path.Combine(Exe_Dir, "打印输出")
             Dir = IO.Path.Combine(IO.Path.GetTempPath(), "lanrinia_print_" & Guid.NewGuid.ToString("N"))
@@ -51,6 +53,8 @@ Namespace lanrinia.Tests
         End Sub
 
         Public Sub Dispose() Implements IDisposable.Dispose
+
+            TestUi.Close_Forms()
             Closer.Stop()
             CNmain.Close()
             CNsys.Close()

@@ -14,6 +14,8 @@ Namespace lanrinia.Tests
         Private ReadOnly Dir As String
 
         Public Sub New()
+
+            TestUi.Guard()
             Dim Exe_Dir As String = IO.Path.GetDirectoryName(GetType(frmenter).Assembly.Location)
             Dir = IO.Path.Combine(IO.Path.GetTempPath(), "lanrinia_staff_" & Guid.NewGuid.ToString("N"))
             IO.Directory.CreateDirectory(Dir)
@@ -31,6 +33,8 @@ Namespace lanrinia.Tests
         End Sub
 
         Public Sub Dispose() Implements IDisposable.Dispose
+
+            TestUi.Close_Forms()
             OC_Curr_Gh = ""
             OC_Curr_Gh_Qx = Nothing
             CNmain.Close()

@@ -18,6 +18,8 @@ Namespace lanrinia.Tests
         Private ReadOnly Old_Kcbz As Integer = LOA_Int_xskcbztx
 
         Public Sub New()
+
+            TestUi.Guard()
             Dim Exe_Dir As String = IO.Path.GetDirectoryName(GetType(frmyw_zcd).Assembly.Location)
             Dir = IO.Path.Combine(IO.Path.GetTempPath(), "lanrinia_stock_" & Guid.NewGuid.ToString("N"))
             IO.Directory.CreateDirectory(Dir)
@@ -65,6 +67,8 @@ Namespace lanrinia.Tests
         End Sub
 
         Public Sub Dispose() Implements IDisposable.Dispose
+
+            TestUi.Close_Forms()
             LOA_Int_xskcbztx = Old_Kcbz
             Closer.Stop()
             CNmain.Close()

@@ -14,6 +14,8 @@ Namespace lanrinia.Tests
         Private ReadOnly Closer As New Timer With {.Interval = 200}
 
         Public Sub New()
+
+            TestUi.Guard()
             Dim Exe_Dir As String = IO.Path.GetDirectoryName(GetType(frmset).Assembly.Location)
             Dir = IO.Path.Combine(IO.Path.GetTempPath(), "lanrinia_system_" & Guid.NewGuid.ToString("N"))
             IO.Directory.CreateDirectory(Dir)
@@ -27,6 +29,8 @@ Namespace lanrinia.Tests
         End Sub
 
         Public Sub Dispose() Implements IDisposable.Dispose
+
+            TestUi.Close_Forms()
             Closer.Stop()
             OC_Curr_Gh = ""
             LOA_Int_Dw2_Use_Flag = 0
