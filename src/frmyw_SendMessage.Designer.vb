@@ -30,6 +30,7 @@ Partial Class frmyw_SendMessage
         Me.lbjs = New System.Windows.Forms.Label()
         Me.BtnSave = New System.Windows.Forms.Button()
         Me.Btnclose = New System.Windows.Forms.Button()
+        Me.btnfind_dj = New System.Windows.Forms.Button()
         Me.SuspendLayout()
         '
         'Label1
@@ -120,6 +121,13 @@ Partial Class frmyw_SendMessage
         Me.Btnclose.Size = New System.Drawing.Size(80, 28)
         Me.Btnclose.Text = "关闭"
         '
+        'btnfind_dj
+        '
+        Me.btnfind_dj.Location = New System.Drawing.Point(230, 250)
+        Me.btnfind_dj.Name = "btnfind_dj"
+        Me.btnfind_dj.Size = New System.Drawing.Size(80, 28)
+        Me.btnfind_dj.Text = "F5 查找"
+        '
         'frmyw_SendMessage
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
@@ -138,6 +146,7 @@ Partial Class frmyw_SendMessage
         Me.Controls.Add(Me.lbjs)
         Me.Controls.Add(Me.BtnSave)
         Me.Controls.Add(Me.Btnclose)
+        Me.Controls.Add(Me.btnfind_dj)
         Me.Name = "frmyw_SendMessage"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "推送消息"
@@ -158,4 +167,5 @@ Partial Class frmyw_SendMessage
     Friend WithEvents lbjs As System.Windows.Forms.Label
     Friend WithEvents BtnSave As System.Windows.Forms.Button
     Friend WithEvents Btnclose As System.Windows.Forms.Button
+    Friend WithEvents btnfind_dj As System.Windows.Forms.Button
 End Class

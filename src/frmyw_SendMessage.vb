@@ -75,6 +75,10 @@ Public Class frmyw_SendMessage
         MessageBox.Show("已推送。")
     End Sub
 
+    Private Sub btnfind_dj_Click(sender As Object, e As EventArgs) Handles btnfind_dj.Click
+        MainWindow_Menu.Mdl_MainWindow_Menu.Menu_推送消息查询()
+    End Sub
+
     Private Sub Btnclose_Click(sender As Object, e As EventArgs) Handles Btnclose.Click
         Me.Close()
     End Sub
