@@ -1,5 +1,6 @@
 Imports lanrinia
 Imports lanrinia.MyRunTimes
+Imports lanrinia.MyVal
 
 Namespace lanrinia.Tests
 
@@ -258,5 +259,21 @@ Namespace lanrinia.Tests
             Assert.Equal(1, Count("select count(*) from 仓库 where 产品编号='P1' and 仓库='主仓库' and 数量=5"))
             Assert.Equal(1, Count("select count(*) from 客户信息 where 客户编号='C1' and 类别='批发'"))
         End Sub
+
+        <Fact>
+        Public Sub A_Backup_Holds_Both_Data_Files_As_They_Were()
+            IO.File.Copy(IO.Path.Combine(IO.Path.GetDirectoryName(GetType(frmset).Assembly.Location), "kcsys.mdb"), IO.Path.Combine(Dir, "kcsys.mdb"))
+            Sys_Mdb_PathFilename = IO.Path.Combine(Dir, "kcsys.mdb")
+            LOC_Str_dbpath = Dir
+            LOC_Str_bak_mode = "覆盖"
+            MyProg.Mdl_公共子程序.Sysrec_Add(Now, "0001", "备份前")
+            Assert.True(Mdb_Bak.mdb_bak.Bak_Db(IO.Path.Combine(Dir, "bak")))
+            Dim Bak As New MyDB
+            Bak.OpenDb("access", IO.Path.Combine(Dir, "bak", Main_Bak_FileName), "", Mdb_Pass, "")
+            Assert.Equal(1, CInt(Bak.GetOneData("select count(*) from [系统日志] where 内容='备份前'")))
+            Bak.Close()
+            Assert.True(IO.File.Exists(IO.Path.Combine(Dir, "bak", Sys_Bak_FileName)))
+        End Sub
+
     End Class
 End Namespace
