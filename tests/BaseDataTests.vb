@@ -16,12 +16,7 @@ Namespace lanrinia.Tests
         Public Sub New()
 
             TestUi.Guard()
-            Dim Exe_Dir As String = IO.Path.GetDirectoryName(GetType(Class_SP).Assembly.Location)
-            Dir = IO.Path.Combine(IO.Path.GetTempPath(), "lanrinia_base_" & Guid.NewGuid.ToString("N"))
-            IO.Directory.CreateDirectory(Dir)
-            IO.File.Copy(IO.Path.Combine(Exe_Dir, "kcdb_emp.mdb"), IO.Path.Combine(Dir, "kcdb.mdb"))
-            LOC_Str_DbType = "access"
-            CNmain.OpenDb("access", IO.Path.Combine(Dir, "kcdb.mdb"), "", "", "")
+            Dir = TestUi.Fresh_Data("base")
             SysVal_Ck_Info = New String() {"主仓库"}
             OC_Curr_Gh_Qx = MyYgxx.Mdl_相关函数_员工.Get_ALL_Qx_List()
             ' The classes report results in message boxes; they are closed as they open.

@@ -15,12 +15,7 @@ Namespace lanrinia.Tests
         Public Sub New()
 
             TestUi.Guard()
-            Dim Exe_Dir As String = IO.Path.GetDirectoryName(GetType(Class_MyInData).Assembly.Location)
-            Dir = IO.Path.Combine(IO.Path.GetTempPath(), "lanrinia_dlg_" & Guid.NewGuid.ToString("N"))
-            IO.Directory.CreateDirectory(Dir)
-            IO.File.Copy(IO.Path.Combine(Exe_Dir, "kcdb_emp.mdb"), IO.Path.Combine(Dir, "kcdb.mdb"))
-            LOC_Str_DbType = "access"
-            CNmain.OpenDb("access", IO.Path.Combine(Dir, "kcdb.mdb"), "", MyRunTimes.Mdb_Pass, "")
+            Dir = TestUi.Fresh_Data("dlg")
         End Sub
 
         Public Sub Dispose() Implements IDisposable.Dispose

@@ -16,12 +16,7 @@ Namespace lanrinia.Tests
         Public Sub New()
 
             TestUi.Guard()
-            Dim Exe_Dir As String = IO.Path.GetDirectoryName(GetType(frmreport_spcghzb).Assembly.Location)
-            Dir = IO.Path.Combine(IO.Path.GetTempPath(), "lanrinia_report_" & Guid.NewGuid.ToString("N"))
-            IO.Directory.CreateDirectory(Dir)
-            IO.File.Copy(IO.Path.Combine(Exe_Dir, "kcdb_emp.mdb"), IO.Path.Combine(Dir, "kcdb.mdb"))
-            LOC_Str_DbType = "access"
-            CNmain.OpenDb("access", IO.Path.Combine(Dir, "kcdb.mdb"), "", Mdb_Pass, "")
+            Dir = TestUi.Fresh_Data("report")
             SysVal_read()
             SysVal_Ck_Info = New String() {"主仓库"}
             OC_Curr_Gh_Ckqx_ALL_Flag = True

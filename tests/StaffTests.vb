@@ -16,12 +16,7 @@ Namespace lanrinia.Tests
         Public Sub New()
 
             TestUi.Guard()
-            Dim Exe_Dir As String = IO.Path.GetDirectoryName(GetType(frmenter).Assembly.Location)
-            Dir = IO.Path.Combine(IO.Path.GetTempPath(), "lanrinia_staff_" & Guid.NewGuid.ToString("N"))
-            IO.Directory.CreateDirectory(Dir)
-            IO.File.Copy(IO.Path.Combine(Exe_Dir, "kcdb_emp.mdb"), IO.Path.Combine(Dir, "kcdb.mdb"))
-            LOC_Str_DbType = "access"
-            CNmain.OpenDb("access", IO.Path.Combine(Dir, "kcdb.mdb"), "", Mdb_Pass, "")
+            Dir = TestUi.Fresh_Data("staff")
             ' The group is saved the way frmYgUserGroup saves it: 查看客户 ticked, 系统设置 not.
             Using G As New frmYgUserGroup
                 G.Load_UserGroup("", True)

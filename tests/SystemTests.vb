@@ -17,12 +17,7 @@ Namespace lanrinia.Tests
         Public Sub New()
 
             TestUi.Guard()
-            Dim Exe_Dir As String = IO.Path.GetDirectoryName(GetType(frmset).Assembly.Location)
-            Dir = IO.Path.Combine(IO.Path.GetTempPath(), "lanrinia_system_" & Guid.NewGuid.ToString("N"))
-            IO.Directory.CreateDirectory(Dir)
-            IO.File.Copy(IO.Path.Combine(Exe_Dir, "kcdb_emp.mdb"), IO.Path.Combine(Dir, "kcdb.mdb"))
-            LOC_Str_DbType = "access"
-            CNmain.OpenDb("access", IO.Path.Combine(Dir, "kcdb.mdb"), "", Mdb_Pass, "")
+            Dir = TestUi.Fresh_Data("system")
             OC_Curr_Gh = "0001"
             OC_Curr_Gh_Qx = MyYgxx.Mdl_相关函数_员工.Get_ALL_Qx_List()
             AddHandler Closer.Tick, AddressOf Answer_Dialogs

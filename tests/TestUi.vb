@@ -27,6 +27,18 @@ Namespace lanrinia.Tests
             End Try
         End Sub
 
+        ''' <summary>
+        ''' A fresh folder holding a copy of the program's empty data file, opened as the main database.
+        ''' </summary>
+        Public Function Fresh_Data(ByVal Tag As String) As String
+            Dim Dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "lanrinia_" & Tag & "_" & Guid.NewGuid.ToString("N"))
+            IO.Directory.CreateDirectory(Dir)
+            IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "kcdb_emp.mdb"), IO.Path.Combine(Dir, "kcdb.mdb"))
+            LOC_Str_DbType = "access"
+            CNmain.OpenDb("access", IO.Path.Combine(Dir, "kcdb.mdb"), "", MyRunTimes.Mdb_Pass, "")
+            Return Dir
+        End Function
+
         Public Sub Close_Forms()
             For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray
                 If TypeOf f Is Frmmain Then Continue For
