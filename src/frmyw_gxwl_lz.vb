@@ -55,7 +55,7 @@ Public Class frmyw_gxwl_lz
     ''' <summary>
     ''' Writes one movement of the process stock; Sl is signed (negative leaves the step).
     ''' </summary>
-    Private Function Add_Move(ByVal Ywlx As String, ByVal Gx As String, ByVal Cpbh As String, ByVal Sl As Decimal) As Boolean
+    Private Function Add_Gxwl_Move(ByVal Ywlx As String, ByVal Gx As String, ByVal Cpbh As String, ByVal Sl As Decimal) As Boolean
         Gxwl.gxwldtb.ywlx = Ywlx
         Gxwl.gxwldtb.djbh = ""
         Gxwl.gxwldtb.rq = DTPrq.Value
@@ -146,8 +146,8 @@ Public Class frmyw_gxwl_lz
             End If
             CNmain.BeginTransaction()
             Tran = True
-            If Not Add_Move("工序物料流出_相同形态", cmbgx.Text, TxtCpbh.Text, -Sl) Then Return False
-            If Not Add_Move("工序物料接收_相同形态", cmbgx_in.Text, TxtCpbh.Text, Sl) Then Return False
+            If Not Add_Gxwl_Move("工序物料流出_相同形态", cmbgx.Text, TxtCpbh.Text, -Sl) Then Return False
+            If Not Add_Gxwl_Move("工序物料接收_相同形态", cmbgx_in.Text, TxtCpbh.Text, Sl) Then Return False
             CNmain.Commit()
             Tran = False
             Return True

@@ -56,7 +56,7 @@ Public Class frmyw_gxwl_xtzh
     ''' <summary>
     ''' Writes one movement of the process stock; Sl is signed (negative leaves the step).
     ''' </summary>
-    Private Function Add_Move(ByVal Ywlx As String, ByVal Gx As String, ByVal Cpbh As String, ByVal Sl As Decimal) As Boolean
+    Private Function Add_Gxwl_Move(ByVal Ywlx As String, ByVal Gx As String, ByVal Cpbh As String, ByVal Sl As Decimal) As Boolean
         Gxwl.gxwldtb.ywlx = Ywlx
         Gxwl.gxwldtb.djbh = ""
         Gxwl.gxwldtb.rq = DTPrq.Value
@@ -169,8 +169,8 @@ Public Class frmyw_gxwl_xtzh
             End If
             CNmain.BeginTransaction()
             Tran = True
-            If Not Add_Move("工序物料流出_物料形态转换", cmbgx.Text, TxtCpbh.Text, -Sl) Then Return False
-            If Not Add_Move("工序物料接收_物料形态转换", cmbgx_in.Text, TxtCpbh_in.Text, Sl_In) Then Return False
+            If Not Add_Gxwl_Move("工序物料流出_物料形态转换", cmbgx.Text, TxtCpbh.Text, -Sl) Then Return False
+            If Not Add_Gxwl_Move("工序物料接收_物料形态转换", cmbgx_in.Text, TxtCpbh_in.Text, Sl_In) Then Return False
             CNmain.Commit()
             Tran = False
             Return True
