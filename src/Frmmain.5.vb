@@ -37,6 +37,8 @@ Partial Public Class Frmmain
         TimerSoft_update.Enabled = True
         Call MainWindow_Menu.Mdl_MainWindow_Menu.Disp_tx_dsh(True)
         Call MainWindow_Menu.Mdl_MainWindow_Menu.Disp_tx_jhrq_ywdj(True)
+        Call MainWindow_Menu.Mdl_MainWindow_Menu.Disp_tx_jhrq_cp(True)
+        Call Mdl_公共子程序.TX_Kcbj()
     End Sub
 
     ''' <summary>
