@@ -177,7 +177,7 @@ Public Class frmjz
             Command_Str = Command_Str & " group by 单位类型_单位编号"
 
             '客户金额
-            Sql_Str = "select kh.客户编号,(kh.总金额-kh.已收款) as 当前应收, skd.收款金额 " & _
+            Sql_Str = "select kh.客户编号,(kh.总金额-kh.已收款-kh.预收款) as 当前应收, skd.收款金额 " & _
                 " from 客户信息 kh" & _
                 " left join (" & Command_Str & ") skd" & _
                 " on kh.客户编号=skd.客户编号"
@@ -189,7 +189,7 @@ Public Class frmjz
                 ReDim Preserve KH_BH(Kh_Upb), KH_Amount(Kh_Upb)
 
                 KH_BH(Kh_Upb) = ckxx_drDynamic("客户编号")
-                ' Receivable at the closing date is 总金额 − 已收款 less the 金额 entries after the date.
+                ' Receivable at the closing date is 总金额 − 已收款 − 预收款 less the 金额 entries after the date.
                 ' Every customer gets a row, zero balances included, because of the left join.
                 KH_Amount(Kh_Upb) = OC_DbFiledVal_Ret_DecimalVal(ckxx_drDynamic("当前应收")) - OC_DbFiledVal_Ret_DecimalVal(ckxx_drDynamic("收款金额"))
             Loop
@@ -202,7 +202,7 @@ Public Class frmjz
             Command_Str = Command_Str & " group by 单位类型_单位编号"
 
             '供应商金额
-            Sql_Str = "select kh.供应商编号,(kh.总金额-kh.已付款) as 当前应付, skd.付款金额 " & _
+            Sql_Str = "select kh.供应商编号,(kh.总金额-kh.已付款-kh.预付款) as 当前应付, skd.付款金额 " & _
                 " from 供应商信息 kh" & _
                 " left join (" & Command_Str & ") skd" & _
                 " on kh.供应商编号=skd.供应商编号"
@@ -214,7 +214,7 @@ Public Class frmjz
                 ReDim Preserve GYS_BH(Gys_Upb), GYS_Amount(Gys_Upb)
 
                 GYS_BH(Gys_Upb) = ckxx_drDynamic("供应商编号")
-                ' Same rule as customers, using 总金额 − 已付款 and supplier entries.
+                ' Same rule as customers, using 总金额 − 已付款 − 预付款 and supplier entries.
                 GYS_Amount(Gys_Upb) = OC_DbFiledVal_Ret_DecimalVal(ckxx_drDynamic("当前应付")) - OC_DbFiledVal_Ret_DecimalVal(ckxx_drDynamic("付款金额"))
             Loop
 

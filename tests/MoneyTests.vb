@@ -385,6 +385,23 @@ Namespace lanrinia.Tests
         End Sub
 
         <Fact>
+        Public Sub Closing_Keeps_The_Balances_Less_Their_Prepayments()
+            End_Opening()
+            Sell_Or_Buy(True, 4, 25)
+            Sell_Or_Buy(False, 3, 10)
+            Advance(True, 30)
+            Advance(False, 20)
+            Assert.Equal(70D, New Class_Kh().Get_kh_Ysk("C1"))
+            Assert.Equal(10D, New Class_GYS().Get_Gys_Yfk("S1"))
+            Using F As New frmjz(True)
+                F.Show()
+                F.BtnJz.PerformClick()
+            End Using
+            Assert.Equal(70D, CDec(Val("select 结余金额 from 结帐表_客户 where 客户编号='C1'")))
+            Assert.Equal(10D, CDec(Val("select 结余金额 from 结帐表_供应商 where 供应商编号='S1'")))
+        End Sub
+
+        <Fact>
         Public Sub Settlement_Methods_And_Invoice_Kinds_Are_Kept_In_Their_Lists()
             Using F As New frmjsfs
                 F.Show()
