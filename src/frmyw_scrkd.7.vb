@@ -28,10 +28,12 @@ Partial Public Class frmyw_scrkd
             If Frm_From_djbh_In.Ret_Scrwd_Djbh <> "" And Check_FKC_Flag = True And LOA_Int_ywdj_SH_Check_DD_State = 1 Then
                 If Mdl_金额_收款单_付款单.Check_xsDd_cgdd_scrwd_Allow_Use(Frm_From_djbh_In.Ret_Scrwd_Djbh, "生产任务单") = False Then Return False
             End If
+            Dim Ls_sl(Frm_From_djbh_In.Rec_num) As Decimal
             For i As Integer = 0 To Frm_From_djbh_In.Rec_num
                 ' A receipt (not a return) stores a positive quantity and amount, and a return
                 ' stores a negative one; e.g. returning 5 gives Sl = -5.
                 Dim Sl As Decimal = Frm_From_djbh_In.sl(i) * IIf(Frm_From_djbh_In.Ret_TH_Flag = False, 1, -1)
+                Ls_sl(i) = Sl
                 Dim Je As Decimal = Frm_From_djbh_In.Je(i) * IIf(Frm_From_djbh_In.Ret_TH_Flag = False, 1, -1)
                 Sp.Kcdtb_Arr(i).Ywlx = "生产入库单"
                 Sp.Kcdtb_Arr(i).Djbh = djbh
@@ -68,7 +70,7 @@ Partial Public Class frmyw_scrkd
                     If Mdl_金额_收款单_付款单.Xql_Add(Xql) = False Then Return False
                 End If
             Next
-            Mdl_金额_收款单_付款单.Ywdj_State_get_and_update("生产入库单", djbh, "sh", Nothing, Nothing, Nothing, Nothing, Nothing, Me.txtscrwdh.Text, Nothing)
+            Mdl_金额_收款单_付款单.Ywdj_State_get_and_update("生产入库单", djbh, "sh", Frm_From_djbh_In.Spbh, Ls_sl, Nothing, Nothing, Nothing, Me.txtscrwdh.Text, Nothing)
             Return True
         Catch myerr As System.Exception
             MessageBox.Show("【" & djbh & "】 的DO操作失败！" & vbCrLf & myerr.Message)

@@ -397,6 +397,20 @@ Namespace lanrinia.Tests
         End Sub
 
         <Fact>
+        Public Sub Production_Receipt_Against_A_Task_Counts_On_The_Task()
+            Dim W As New frmyw_scrwd(True)
+            Dim Rwd As String = Save(W, Line("P1", 5), Sub() W.Uc_kh1.SetBh("C1"))
+            Dim F As New frmyw_scrkd(True)
+            Save(F, Line("P1", 4), Sub()
+                                       F.Dj_TH_Flag = False
+                                       F.cmbrkr.SetGh("T01")
+                                       F.txtscrwdh.Text = Rwd
+                                   End Sub)
+            Assert.Equal(4D, Kcsl("P1"))
+            Assert.Equal(4D, Get_Dj_cpsl("生产任务单", Rwd, "P1", "已入库数量"))
+        End Sub
+
+        <Fact>
         Public Sub Production_Arrival_And_Inspection_Are_Saved_And_Found()
             Dim Dh As String = Save(New frmyw_scrkdhd(True), Two(2, 3))
             Assert.True(Ywdj_Read_State(Dh, "生产到货单", "已审核"))
