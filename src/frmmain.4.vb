@@ -500,6 +500,10 @@ Partial Public Class Frmmain
         Call MainWindow_Menu.Mdl_MainWindow_Menu.Disp_tx_jhrq_ywdj(False)
     End Sub
 
+    Private Sub 单据中产品的到货日期提醒ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 单据中产品的到货日期提醒ToolStripMenuItem.Click
+        Call MainWindow_Menu.Mdl_MainWindow_Menu.Disp_tx_jhrq_cp(False)
+    End Sub
+
     Private Sub lbhttp_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lbhttp.LinkClicked
         Call Process.Start("http://" & MyVal.Mdl_全局常量.OCEAN_http_url)
     End Sub
