@@ -320,8 +320,9 @@ Public Class frmreport_wxxcx
                             .IN_spbh(l_int_i) = DJinfo.djmx(l_int_i).cpbh
                             .IN_SL(l_int_i) = DJinfo.djmx(l_int_i).sl
                         Next
+                        .IN_Sou_Text = .IN_spbh
                     End With
-                    frm.导入增加行(0, fk_InData, False)
+                    frm.导入增加行(0, fk_InData, True)
 
 
                 Case "销售单"
@@ -365,8 +366,9 @@ Public Class frmreport_wxxcx
                                     .IN_ZK(l_int_i) = -987654321
                                     .IN_SuiLi(l_int_i) = DJinfo.djmx(l_int_i).suili
                                 Next
+                                .IN_Sou_Text = .IN_spbh
                             End With
-                            frm.导入增加行(0, fk_InData, False)
+                            frm.导入增加行(0, fk_InData, True)
                         Case Windows.Forms.DialogResult.No
                             Dim frm As New frmyw_xsckd(True)
 
@@ -402,8 +404,9 @@ Public Class frmreport_wxxcx
                                     .IN_ZK(l_int_i) = -987654321
                                     .IN_SuiLi(l_int_i) = DJinfo.djmx(l_int_i).suili
                                 Next
+                                .IN_Sou_Text = .IN_spbh
                             End With
-                            frm.导入增加行(0, fk_InData, False)
+                            frm.导入增加行(0, fk_InData, True)
                         Case Else
                             Exit Sub
                     End Select
@@ -440,8 +443,9 @@ Public Class frmreport_wxxcx
                                     .IN_ZK(l_int_i) = -987654321
                                     .IN_SuiLi(l_int_i) = DJinfo.djmx(l_int_i).suili
                                 Next
+                                .IN_Sou_Text = .IN_spbh
                             End With
-                            frm.导入增加行(0, fk_InData, False)
+                            frm.导入增加行(0, fk_InData, True)
                         Case Windows.Forms.DialogResult.No
                             Dim frm As New frmyw_cgrkd(True)
                             frm.Dj_TH_Flag = False
@@ -469,8 +473,9 @@ Public Class frmreport_wxxcx
                                     .IN_ZK(l_int_i) = -987654321
                                     .IN_SuiLi(l_int_i) = DJinfo.djmx(l_int_i).suili
                                 Next
+                                .IN_Sou_Text = .IN_spbh
                             End With
-                            frm.导入增加行(0, fk_InData, False)
+                            frm.导入增加行(0, fk_InData, True)
                         Case Else
                             Exit Sub
                     End Select

@@ -33,9 +33,14 @@ Namespace lanrinia.Tests
             CNmain.Close()
         End Sub
 
+        ''' <summary>The texts of the message boxes answered (Mono's message box keeps its text in msgbox_text).</summary>
+        Private Shared ReadOnly Told As New List(Of String)
+
         Private Shared Sub Answer_Dialogs(sender As Object, e As EventArgs)
             For Each f As Form In Application.OpenForms
                 If Not f.Modal Then Continue For
+                Dim Msg = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                If Msg IsNot Nothing Then Told.Add(CStr(Msg.GetValue(f)))
                 If TypeOf f Is frmreport_wxxcx_select_ywlx Then CType(f, frmreport_wxxcx_select_ywlx).btnxsdd.PerformClick() : Exit For
                 If TypeOf f Is Frmdjsavetype_select Then CType(f, Frmdjsavetype_select).Btnzs.PerformClick() : Exit For
                 Dim Btn As Button = f.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Yes" OrElse b.Text.Replace("&", "") = "OK")
@@ -195,8 +200,8 @@ Namespace lanrinia.Tests
             End Using
         End Sub
 
-        <Fact>
-        Public Sub A_Document_From_The_Mini_Program_Becomes_A_Sales_Order()
+        ''' <summary>Product P1 and customer C1; the mini-program's 销售单 WX1 (3 pieces, 30) with the detail rows given, imported as a sales order.</summary>
+        Private Shared Function Wx_Sales_Order(ByVal ParamArray Mx As String()) As frmyw_xsdd
             SysVal_read("")
             OC_Curr_Gh_Ckqx_ALL_Flag = True
             LOC_Int_TX_Dsh_auto_refert_minute = 10
@@ -208,7 +213,9 @@ Namespace lanrinia.Tests
             Kh.Khxx.Khbh = "C1" : Kh.Khxx.Khmc = "客户一"
             Assert.True(Kh.KH_Add("新增"))
             CNmain.RunSql("insert into 单据待处理导入汇总 (传入时间,业务类型,单据编号,合计数量,合计金额,日期,单位编号,传入帐号) values ('2024-03-05 10:00:00','销售单','WX1',3,30,'2024-03-05','C1','wx')")
-            CNmain.RunSql("insert into 单据待处理导入明细 (业务类型,单据编号,产品编号,数量,单价,金额) values ('销售单','WX1','P1',3,10,30)")
+            For Each R As String In Mx
+                CNmain.RunSql("insert into 单据待处理导入明细 (业务类型,单据编号,产品编号,数量,单价,金额) values " & R)
+            Next
             Using F As New frmreport_wxxcx
                 F.Show()
                 Application.DoEvents()
@@ -216,13 +223,26 @@ Namespace lanrinia.Tests
                 F.DGV.CurrentCell = F.DGV.Rows(0).Cells("单据编号")
                 F.btncreat.PerformClick()
             End Using
-            Dim D As frmyw_xsdd = Application.OpenForms.OfType(Of frmyw_xsdd)().Last()
+            Return Application.OpenForms.OfType(Of frmyw_xsdd)().Last()
+        End Function
+
+        <Fact>
+        Public Sub A_Document_From_The_Mini_Program_Becomes_A_Sales_Order()
+            Dim D As frmyw_xsdd = Wx_Sales_Order("('销售单','WX1','P1',3,10,30)")
             Assert.Equal("C1", D.Uc_kh1.GetBh)
             D.CmbJsr.SetGh("0001")
             D.BtnSave.PerformClick()
             D.Close()
             Assert.Equal(1, Count("select count(*) from 业务单据 where 业务类型='销售订单' and 单位编号='C1' and 合计数量=3"))
             Assert.Equal(0, Count("select count(*) from 单据待处理导入汇总"))
+        End Sub
+
+        <Fact>
+        Public Sub A_Mini_Program_Line_Of_An_Unknown_Product_Is_Reported_And_The_Rest_Imported()
+            Told.Clear()
+            Dim D As frmyw_xsdd = Wx_Sales_Order("('销售单','WX1','P1',1,10,10)", "('销售单','WX1','P2',2,10,20)")
+            Assert.Equal("P1", CStr(D.DGV.Rows(0).Cells("产品编号").Value))
+            Assert.Contains(Told, Function(t) t.Contains("第2条: P2"))
         End Sub
 
         ''' <summary>The tables of the older version's data file, each with the columns the import reads.</summary>
