@@ -1064,13 +1064,13 @@ Public Class Class_Ywdj_Table
         Try
             ' The grid is disabled while rows are removed, and then renumbered.
             DGV.Enabled = False
-            ' The loop runs backwards so RemoveAt does not skip the row that moves up into the
-            ' freed index.
+            Dim Dels As New List(Of DataGridViewRow)
             For I As Integer = DGV.Rows.Count - 1 To 0 Step -1
                 If DGV.Rows(I).Cells(Empty_Val_Col_Name).Value.ToString = "" Then
-                    DGV.Rows.RemoveAt(I)
+                    Dels.Add(DGV.Rows(I))
                 End If
             Next
+            Dgv_Remove_Rows(DGV, Dels)
             DGV.Enabled = True
             Dgv_XH_rewrite(DGV)
             Return True
@@ -1172,6 +1172,20 @@ Public Class Class_Ywdj_Table
             Return Nothing
         End Try
     End Function
+    ''' <summary>
+    ''' Removes Rows from DGV. Where the grid is bound to a table, the rows go from the table while
+    ''' no cell is current and the grid's view shows no rows, so that Mono's grid moves no cell (nor
+    ''' raises its cell events) over rows that no longer match the table.
+    ''' </summary>
+    Private Sub Dgv_Remove_Rows(ByVal DGV As DataGridView, ByVal Rows As List(Of DataGridViewRow))
+        Dim Drvs As List(Of DataRowView) = Rows.Select(Function(R) TryCast(R.DataBoundItem, DataRowView)).ToList
+        If Drvs.Count = 0 OrElse Drvs.Contains(Nothing) Then Rows.ForEach(AddressOf DGV.Rows.Remove) : Exit Sub
+        DGV.CurrentCell = Nothing
+        Dim View As DataView = Drvs(0).DataView, State As DataViewRowState = View.RowStateFilter
+        View.RowStateFilter = DataViewRowState.None
+        Drvs.ForEach(Sub(D) D.Row.Delete())
+        View.RowStateFilter = State
+    End Sub
     '删除所有选中的行，
     Public Function Dgv_Del_Select_Row(ByRef DGV As DataGridView) As Boolean
         If MessageBox.Show("您确认要删除产品吗？", "删除提示", MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.No Then
@@ -1179,22 +1193,22 @@ Public Class Class_Ywdj_Table
         End If
         Try
             Dim Selectflag As Boolean = False
-            ' The loop runs backwards so removals do not shift the selected rows still to be
-            ' visited.
+            Dim Dels As New List(Of DataGridViewRow)
             For i = DGV.Rows.Count - 1 To 0 Step -1
                 If DGV.Rows(i).Selected = True Then
-                    DGV.Rows.RemoveAt(i)
+                    Dels.Add(DGV.Rows(i))
                     Selectflag = True
                 End If
             Next
             ' With nothing selected, the current row is deleted instead.
             If Selectflag = False Then
                 If DGV.CurrentRow Is Nothing = False Then
-                    DGV.Rows.Remove(DGV.CurrentRow)
+                    Dels.Add(DGV.CurrentRow)
                     Selectflag = True
                 End If
 
             End If
+            Dgv_Remove_Rows(DGV, Dels)
             If Selectflag = True Then
                 Dgv_XH_rewrite(DGV)
                 Return True
@@ -1229,12 +1243,13 @@ Public Class Class_Ywdj_Table
                 Return False
             Else
                 DGV.Enabled = False
-                ' The loop runs backwards so that each removal only shifts rows already visited.
+                Dim Dels As New List(Of DataGridViewRow)
                 For i As Integer = Start_Row_Index To 0 Step -1
                     If DGV.Rows(i).Cells(Empty_Val_Col_Name).Value.ToString = "" Then
-                        DGV.Rows.RemoveAt(i)
+                        Dels.Add(DGV.Rows(i))
                     End If
                 Next
+                Dgv_Remove_Rows(DGV, Dels)
                 DGV.Enabled = True
                 Dgv_XH_rewrite(DGV)
                 Return True
@@ -1654,6 +1669,8 @@ Public Class Class_Ywdj_Table
             Dim Dt As New DataTable
             Dim dr As DataRow
             Dt = DGV.DataSource
+            ' Mono's grid would keep its current cell on a cleared row, and the next CurrentCell throws.
+            DGV.CurrentCell = Nothing
             Dt.Rows.Clear()
             For a As Integer = 1 To iCount
                 ' NewRow is used here rather than Dt_New_Dr, so cells keep the table's column

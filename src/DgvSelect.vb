@@ -62,7 +62,8 @@ Namespace DgvSelect
             If Prompt_Flag AndAlso MessageBox.Show("共选取了 " & Keep.Count & " 个" & Item_Name & "，要继续操作吗？", "提示", MessageBoxButtons.YesNo) <> DialogResult.Yes Then Return False
             For I As Integer = DGV.Rows.Count - 1 To 0 Step -1
                 Dim Row As DataGridViewRow = DGV.Rows(I)
-                If Not Row.IsNewRow AndAlso Not Keep.Contains(Row) Then DGV.Rows.RemoveAt(I)
+                If Row.IsNewRow OrElse Keep.Contains(Row) Then Continue For
+                If TypeOf Row.DataBoundItem Is DataRowView Then CType(Row.DataBoundItem, DataRowView).Delete() Else DGV.Rows.RemoveAt(I)
             Next
             Return True
         End Function

@@ -45,8 +45,8 @@ Public Class frmlb
 
     Public ReadOnly Property Get_SelectNode_Text As String
         Get
-            If TV.SelectedNode Is Nothing Then Return ""
-            Return TV.SelectedNode.Text
+            If select_nodes Is Nothing Then Return ""
+            Return select_nodes(0).node_path(0)
         End Get
     End Property
 

@@ -135,5 +135,25 @@ Namespace lanrinia.Tests
             Assert.Equal(Levels, Lv)
             Assert.Contains("螺钉", SysVal_Splb_name)
         End Sub
+
+        <Fact>
+        Public Sub Frmlb_NodePickedAtOk_LandsInTheProductsClass()
+            Assert.True(frmlb.Save_List("产品类别", New List(Of String) From {"五金", "螺钉"}, New List(Of Integer) From {1, 2}))
+            Mdl_填充.SysVal_read()
+            ' No restricted product right, which would lock the class box.
+            OC_Curr_Gh_Qx = New String() {}
+            Using T As New Timer With {.Interval = 200}, F As New FrmDOC("", False)
+                AddHandler T.Tick, Sub()
+                                       For Each L As frmlb In Application.OpenForms.OfType(Of frmlb)().ToArray
+                                           L.TV.SelectedNode = L.TV.Nodes(0).Nodes(0)
+                                           L.BtnOk.PerformClick()
+                                       Next
+                                   End Sub
+                T.Start()
+                F.Show()
+                F.BtnLb_GEt.PerformClick()
+                Assert.Equal("螺钉", F.CmbLb.Text)
+            End Using
+        End Sub
     End Class
 End Namespace

@@ -14,6 +14,7 @@ Namespace lanrinia.Tests
 
         Private ReadOnly Dir As String
         Private ReadOnly Closer As New Timer With {.Interval = 200}
+        Private Pending As Boolean
 
         Public Sub New()
 
@@ -22,11 +23,12 @@ Namespace lanrinia.Tests
             SysVal_Ck_Info = New String() {"主仓库"}
             OC_Curr_Gh_Ckqx_ALL_Flag = True
             OC_Curr_Gh_Qx = MyYgxx.Mdl_相关函数_员工.Get_ALL_Qx_List()
-            ' The save-type dialog is answered 正式单 (save and approve); other dialogs are closed.
+            ' The save-type dialog is answered 正式单 (save and approve), or 待审核 while Pending; other
+            ' dialogs are closed.
             AddHandler Closer.Tick, Sub()
                                         For Each f As Form In Application.OpenForms
                                             If TypeOf f Is Frmdjsavetype_select Then
-                                                CType(f, Frmdjsavetype_select).Btnzs.PerformClick() : Exit For
+                                                With CType(f, Frmdjsavetype_select) : Call If(Pending, .btnyd, .Btnzs).PerformClick() : End With : Exit For
                                             End If
                                             If f.Modal Then f.Close() : Exit For
                                         Next
@@ -260,6 +262,40 @@ Namespace lanrinia.Tests
             Assert.Equal(7D, Kcsl("P2"))
             Assert.True(G.Dj_ZF(Djbh))
             G.Close()
+        End Sub
+
+        <Fact>
+        Public Sub Sales_Order_Line_Deleted_Before_Saving_Is_Not_Saved()
+            Dim F As New frmyw_xsdd(True)
+            Assert.True(F.Set_Window_Work_State("新增"))
+            F.Show()
+            F.Uc_kh1.SetBh("C1")
+            F.CmbJsr.SetGh("T01")
+            F.导入增加行(0, Lines(1, 5, 3, 7), False)
+            F.DGV.CurrentCell = F.DGV.Rows(0).Cells("产品编号")
+            F.删除选中行ToolStripMenuItem.PerformClick()
+            Dim Djbh As String = F.TxtDjbh.Text
+            F.BtnSave.PerformClick()
+            F.Close()
+            Found_And_Voided(Djbh, "销售订单", 3)
+        End Sub
+
+        <Fact>
+        Public Sub Pending_Purchase_Order_Opens_Again_And_Takes_A_New_Quantity()
+            Pending = True
+            Dim Djbh As String = Save_New(New frmyw_cgdd(True), "S1", Lines(4, 5, 6, 7))
+            Pending = False
+            Dim G As New frmyw_cgdd(True)
+            Assert.True(G.Set_Window_Work_State("更改待审核单"))
+            G.Show()
+            Assert.True(G.Load_Dj(Djbh, False))
+            G.DGV.CurrentCell = G.DGV.Rows(0).Cells("数量")
+            G.DGV.BeginEdit(True)
+            G.DGV.EditingControl.Text = "9"
+            G.DGV.EndEdit()
+            G.BtnSave.PerformClick()
+            G.Close()
+            Found_And_Voided(Djbh, "采购订单", 15)
         End Sub
 
         <Fact>
