@@ -507,8 +507,9 @@ Public Class frmreport_wxxcx
                             .IN_SL(l_int_i) = DJinfo.djmx(l_int_i).sl
                             .IN_Mxbz(l_int_i) = "-987654321"
                         Next
+                        .IN_Sou_Text = .IN_spbh
                     End With
-                    frm.导入增加行(0, fk_InData, False)
+                    frm.导入增加行(0, fk_InData, True)
 
                 Case "生产入库单"
                     Dim frmx As frmreport_wxxcx_select_ywlx = New frmreport_wxxcx_select_ywlx
@@ -543,8 +544,9 @@ Public Class frmreport_wxxcx
                                     .IN_SL(l_int_i) = DJinfo.djmx(l_int_i).sl
                                     .IN_Mxbz(l_int_i) = "-987654321"
                                 Next
+                                .IN_Sou_Text = .IN_spbh
                             End With
-                            frm.导入增加行(0, fk_InData, False)
+                            frm.导入增加行(0, fk_InData, True)
                         Case Windows.Forms.DialogResult.No
                             Dim frm As New frmyw_llckd(True)
                             frm.Show()
@@ -569,8 +571,9 @@ Public Class frmreport_wxxcx
                                     .IN_SL(l_int_i) = DJinfo.djmx(l_int_i).sl
                                     .IN_Mxbz(l_int_i) = "-987654321"
                                 Next
+                                .IN_Sou_Text = .IN_spbh
                             End With
-                            frm.导入增加行(0, fk_InData, False)
+                            frm.导入增加行(0, fk_InData, True)
                     End Select
 
 

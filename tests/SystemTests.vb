@@ -200,8 +200,8 @@ Namespace lanrinia.Tests
             End Using
         End Sub
 
-        ''' <summary>Product P1 and customer C1; the mini-program's 销售单 WX1 (3 pieces, 30) with the detail rows given, imported as a sales order.</summary>
-        Private Shared Function Wx_Sales_Order(ByVal ParamArray Mx As String()) As frmyw_xsdd
+        ''' <summary>Product P1 and customer C1; the mini-program's document WX1 (3 pieces, 30) of the kind of the detail rows given, imported as the first window offered.</summary>
+        Private Shared Function Wx_Import(Of T As Form)(ByVal ParamArray Mx As String()) As T
             SysVal_read("")
             OC_Curr_Gh_Ckqx_ALL_Flag = True
             LOC_Int_TX_Dsh_auto_refert_minute = 10
@@ -212,10 +212,10 @@ Namespace lanrinia.Tests
             Dim Kh As New Class_Kh
             Kh.Khxx.Khbh = "C1" : Kh.Khxx.Khmc = "客户一"
             Assert.True(Kh.KH_Add("新增"))
-            CNmain.RunSql("insert into 单据待处理导入汇总 (传入时间,业务类型,单据编号,合计数量,合计金额,日期,单位编号,传入帐号) values ('2024-03-05 10:00:00','销售单','WX1',3,30,'2024-03-05','C1','wx')")
             For Each R As String In Mx
                 CNmain.RunSql("insert into 单据待处理导入明细 (业务类型,单据编号,产品编号,数量,单价,金额) values " & R)
             Next
+            CNmain.RunSql("insert into 单据待处理导入汇总 (传入时间,业务类型,单据编号,合计数量,合计金额,日期,单位编号,传入帐号) select distinct '2024-03-05 10:00:00',业务类型,单据编号,3,30,'2024-03-05','C1','wx' from 单据待处理导入明细")
             Using F As New frmreport_wxxcx
                 F.Show()
                 Application.DoEvents()
@@ -223,12 +223,12 @@ Namespace lanrinia.Tests
                 F.DGV.CurrentCell = F.DGV.Rows(0).Cells("单据编号")
                 F.btncreat.PerformClick()
             End Using
-            Return Application.OpenForms.OfType(Of frmyw_xsdd)().Last()
+            Return Application.OpenForms.OfType(Of T)().Last()
         End Function
 
         <Fact>
         Public Sub A_Document_From_The_Mini_Program_Becomes_A_Sales_Order()
-            Dim D As frmyw_xsdd = Wx_Sales_Order("('销售单','WX1','P1',3,10,30)")
+            Dim D As frmyw_xsdd = Wx_Import(Of frmyw_xsdd)("('销售单','WX1','P1',3,10,30)")
             Assert.Equal("C1", D.Uc_kh1.GetBh)
             D.CmbJsr.SetGh("0001")
             D.BtnSave.PerformClick()
@@ -240,9 +240,18 @@ Namespace lanrinia.Tests
         <Fact>
         Public Sub A_Mini_Program_Line_Of_An_Unknown_Product_Is_Reported_And_The_Rest_Imported()
             Told.Clear()
-            Dim D As frmyw_xsdd = Wx_Sales_Order("('销售单','WX1','P1',1,10,10)", "('销售单','WX1','P2',2,10,20)")
+            Dim D As frmyw_xsdd = Wx_Import(Of frmyw_xsdd)("('销售单','WX1','P1',1,10,10)", "('销售单','WX1','P2',2,10,20)")
             Assert.Equal("P1", CStr(D.DGV.Rows(0).Cells("产品编号").Value))
             Assert.Contains(Told, Function(t) t.Contains("第2条: P2"))
+        End Sub
+
+        <Fact>
+        Public Sub A_Mini_Program_Production_Task_Line_Of_An_Unknown_Product_Is_Reported()
+            Told.Clear()
+            Dim D As frmyw_scrwd = Wx_Import(Of frmyw_scrwd)("('生产任务单','WX1','P1',1,0,0)", "('生产任务单','WX1','P9',2,0,0)")
+            Assert.Equal("P1", CStr(D.DGV.Rows(0).Cells("产品编号").Value))
+            Assert.Contains(Told, Function(t) t.Contains("第2条: P9"))
+            Assert.DoesNotContain(Told, Function(t) t.Contains("导入记录数据失败"))
         End Sub
 
         ''' <summary>The tables of the older version's data file, each with the columns the import reads.</summary>
