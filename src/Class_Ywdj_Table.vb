@@ -1471,6 +1471,9 @@ Public Class Class_Ywdj_Table
             For a As Integer = 0 To Dt.Columns.Count - 1
                 Dr.Item(a) = Tmp(a)
             Next
+            ' Mono's grid would end its edit on the removed row, and the window's totals would read a
+            ' cell with no value.
+            DGV.CurrentCell = Nothing
             Dt.Rows.RemoveAt(I)
             Dt.Rows.InsertAt(Dr, I - 1)
             DGV.DataSource = Dt
@@ -1567,6 +1570,7 @@ Public Class Class_Ywdj_Table
             For a As Integer = 0 To Dt.Columns.Count - 1
                 Dr.Item(a) = Tmp(a)
             Next
+            DGV.CurrentCell = Nothing
             Dt.Rows.RemoveAt(I)
             Dt.Rows.InsertAt(Dr, I + 1)
             DGV.DataSource = Dt

@@ -15,6 +15,7 @@ Namespace lanrinia.Tests
         Private ReadOnly Dir As String
         Private ReadOnly Closer As New Timer With {.Interval = 200}
         Private Pending As Boolean
+        Private Boxes As Integer = 0
 
         Public Sub New()
 
@@ -24,13 +25,13 @@ Namespace lanrinia.Tests
             OC_Curr_Gh_Ckqx_ALL_Flag = True
             OC_Curr_Gh_Qx = MyYgxx.Mdl_相关函数_员工.Get_ALL_Qx_List()
             ' The save-type dialog is answered 正式单 (save and approve), or 待审核 while Pending; other
-            ' dialogs are closed.
+            ' dialogs are closed and counted.
             AddHandler Closer.Tick, Sub()
                                         For Each f As Form In Application.OpenForms
                                             If TypeOf f Is Frmdjsavetype_select Then
                                                 With CType(f, Frmdjsavetype_select) : Call If(Pending, .btnyd, .Btnzs).PerformClick() : End With : Exit For
                                             End If
-                                            If f.Modal Then f.Close() : Exit For
+                                            If f.Modal Then Boxes += 1 : f.Close() : Exit For
                                         Next
                                     End Sub
             Closer.Start()
@@ -278,6 +279,23 @@ Namespace lanrinia.Tests
             F.BtnSave.PerformClick()
             F.Close()
             Found_And_Voided(Djbh, "销售订单", 3)
+        End Sub
+
+        <Fact>
+        Public Sub Purchase_Order_Line_Moves_Up_Without_An_Error_Box()
+            Dim F As New frmyw_cgdd(True)
+            Assert.True(F.Set_Window_Work_State("新增"))
+            F.Show()
+            F.导入增加行(0, Lines(4, 5, 6, 7), False)
+            F.DGV.CurrentCell = F.DGV.Rows(1).Cells("数量")
+            Boxes = 0
+            F.上移ToolStripMenuItem.PerformClick()
+            Application.DoEvents()
+            Assert.Equal("P2", F.DGV.Rows(0).Cells("产品编号").Value)
+            Assert.Equal("P1", F.DGV.Rows(1).Cells("产品编号").Value)
+            Assert.Equal(0, F.DGV.CurrentCell.RowIndex)
+            Assert.Equal(0, Boxes)
+            F.Close()
         End Sub
 
         <Fact>
