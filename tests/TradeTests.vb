@@ -191,13 +191,21 @@ Namespace lanrinia.Tests
         End Sub
 
         ''' <summary>A new document of window F for unit Dw with lines D, saved through its save button; returns its number.</summary>
-        Private Shared Function Save_New(ByVal F As Form, ByVal Dw As String, ByVal D As Class_MyInData) As String
+        ''' <summary>F opens as a new document of Dw, handled by T01, holding the lines D.</summary>
+        Private Shared Sub Open_New(ByVal F As Form, ByVal Dw As String, ByVal D As Class_MyInData)
             Dim C = Function(Name As String) F.Controls.Find(Name, True).FirstOrDefault()
             Assert.True(CallByName(F, "Set_Window_Work_State", CallType.Method, "新增"))
             F.Show()
             CallByName(If(C("Uc_Gys1"), C("Uc_kh1")), "SetBh", CallType.Method, Dw)
             CallByName(C("CmbJsr"), "SetGh", CallType.Method, "T01")
             CallByName(F, "导入增加行", CallType.Method, 0, D, False)
+        End Sub
+
+        ''' <summary>F opens as Open_New does, takes Edit where given, is saved and closed; returns its 单据编号.</summary>
+        Private Shared Function Save_New(ByVal F As Form, ByVal Dw As String, ByVal D As Class_MyInData, Optional ByVal Edit As Action = Nothing) As String
+            Dim C = Function(Name As String) F.Controls.Find(Name, True).FirstOrDefault()
+            Open_New(F, Dw, D)
+            If Edit IsNot Nothing Then Edit()
             Dim Djbh As String = C("TxtDjbh").Text
             CType(C("BtnSave"), Button).PerformClick()
             F.Close()
@@ -268,25 +276,16 @@ Namespace lanrinia.Tests
         <Fact>
         Public Sub Sales_Order_Line_Deleted_Before_Saving_Is_Not_Saved()
             Dim F As New frmyw_xsdd(True)
-            Assert.True(F.Set_Window_Work_State("新增"))
-            F.Show()
-            F.Uc_kh1.SetBh("C1")
-            F.CmbJsr.SetGh("T01")
-            F.导入增加行(0, Lines(1, 5, 3, 7), False)
-            F.DGV.CurrentCell = F.DGV.Rows(0).Cells("产品编号")
-            F.删除选中行ToolStripMenuItem.PerformClick()
-            Dim Djbh As String = F.TxtDjbh.Text
-            F.BtnSave.PerformClick()
-            F.Close()
-            Found_And_Voided(Djbh, "销售订单", 3)
+            Found_And_Voided(Save_New(F, "C1", Lines(1, 5, 3, 7), Sub()
+                                                                    F.DGV.CurrentCell = F.DGV.Rows(0).Cells("产品编号")
+                                                                    F.删除选中行ToolStripMenuItem.PerformClick()
+                                                                End Sub), "销售订单", 3)
         End Sub
 
         <Fact>
         Public Sub Purchase_Order_Line_Moves_Up_Without_An_Error_Box()
             Dim F As New frmyw_cgdd(True)
-            Assert.True(F.Set_Window_Work_State("新增"))
-            F.Show()
-            F.导入增加行(0, Lines(4, 5, 6, 7), False)
+            Open_New(F, "S1", Lines(4, 5, 6, 7))
             F.DGV.CurrentCell = F.DGV.Rows(1).Cells("数量")
             Boxes = 0
             F.上移ToolStripMenuItem.PerformClick()
