@@ -35,23 +35,23 @@ Public Class Class_DGV_ColHeader_MergeHeader
 
             '--画合并标题 
             If colNameCollection.Contains(colName) Then
-                If colNameCollection.IndexOf(colName) = 0 Then
-                    '--画第一个合并标题中的标头。并在此计算宽度，只有一次
-                    cTop = e.CellBounds.Top
-                    cLeft = e.CellBounds.Left
-                    cWidth = e.CellBounds.Width
-                    ' e.g. 46 / 2 = 23 for the top band; the result is rounded to Integer.
-                    cHeight = e.CellBounds.Height / 2
+                Dim groupIndex As Integer = colNameCollection.IndexOf(colName)
+                '--画合并标题中的标头。每次绘制时按当前单元格计算位置和宽度
+                cTop = e.CellBounds.Top
+                cLeft = e.CellBounds.Left
+                cWidth = e.CellBounds.Width
+                ' e.g. 46 / 2 = 23 for the top band; the result is rounded to Integer.
+                cHeight = e.CellBounds.Height / 2
 
-                    '--计算并找到要合并所有列的宽度。该索引的列是加入作为合并标题的第二个和后续应该应该跳过的
-                    ' colName包含的第一个项目将不被执行  
-                    For Each cName As String In colNameCollection
-                        If cName.Equals(colName) = False Then
-                            ' Sums the group's widths, e.g. 80 + 60 + 70 = 210.
-                            cWidth = cWidth + dgv.Columns(cName).Width
-                        End If
-                    Next
-                End If
+                '--计算并找到要合并所有列的宽度。该索引的列是加入作为合并标题的第二个和后续应该应该跳过的
+                ' 当前列不重复累加
+                For Each cName As String In colNameCollection
+                    If cName.Equals(colName) = False Then
+                        ' Sums the group's widths, e.g. 80 + 60 + 70 = 210.
+                        cWidth = cWidth + dgv.Columns(cName).Width
+                        If colNameCollection.IndexOf(cName) < groupIndex Then cLeft = cLeft - dgv.Columns(cName).Width
+                    End If
+                Next
                 dispRect = New Rectangle(cLeft, cTop, cWidth, cHeight)
 
                 '--擦掉旧列的标题，画一个整体标题
