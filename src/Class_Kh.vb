@@ -574,9 +574,9 @@ Public Class Class_Kh
                 Khxx_From_In_Struct(sumN).Sj = OC_DbFiledVal_Ret_StrVal(Rs("手机"))
                 Khxx_From_In_Struct(sumN).Cz = OC_DbFiledVal_Ret_StrVal(Rs("传真"))
                 Khxx_From_In_Struct(sumN).Email = OC_DbFiledVal_Ret_StrVal(Rs("email"))
-                Khxx_From_In_Struct(sumN).pq_gb = OC_DbFiledVal_Ret_StrVal(Rs("pq_gb"))
-                Khxx_From_In_Struct(sumN).pq_sf = OC_DbFiledVal_Ret_StrVal(Rs("pq_sf"))
-                Khxx_From_In_Struct(sumN).pq_dq = OC_DbFiledVal_Ret_StrVal(Rs("pq_dq"))
+                Khxx_From_In_Struct(sumN).pq_gb = OC_DbFiledVal_Ret_StrVal(Rs("国别"))
+                Khxx_From_In_Struct(sumN).pq_sf = OC_DbFiledVal_Ret_StrVal(Rs("省份"))
+                Khxx_From_In_Struct(sumN).pq_dq = OC_DbFiledVal_Ret_StrVal(Rs("地区"))
                 Khxx_From_In_Struct(sumN).Http = OC_DbFiledVal_Ret_StrVal(Rs("http"))
                 Khxx_From_In_Struct(sumN).qq = OC_DbFiledVal_Ret_StrVal(Rs("qq"))
                 Khxx_From_In_Struct(sumN).Yb = OC_DbFiledVal_Ret_StrVal(Rs("邮编"))
@@ -729,7 +729,7 @@ Public Class Class_Kh
         ReDim KHLB(0)
         Dim Huan_flag As Boolean = False
 
-        Dim proc_in As frmproc_in
+        Dim proc_in As frmproc_in = Nothing
         Dim x As Integer
         Dim xI As Integer
 
@@ -741,7 +741,7 @@ Public Class Class_Kh
                         Return -1
                     End If
                 Case Else
-                    If 导入excel_读取客户信息与类别(KHLB) = -1 Then
+                    If 导入excel_读取客户信息与类别(KHLB) <= 0 Then
                         MessageBox.Show("没能读取到客户，导入失败！")
                         Return -1
                     End If
@@ -812,6 +812,9 @@ Public Class Class_Kh
             End If
             If IsNothing(rs_out) = False Then
                 rs_out.Close()
+            End If
+            If IsNothing(proc_in) = False Then
+                proc_in.Dispose()
             End If
         End Try
 
@@ -1062,6 +1065,7 @@ Public Class Class_Kh
         End If
         Ret_Zje = 0
         Ret_skje = 0
+        Ret_ysk = 0
         Ret_yszk = 0
         Dim Rs As OleDbDataReader = Nothing
         Try
