@@ -26,7 +26,7 @@ Partial Public Class Class_SP
             Return ACC.Trim(",")
         Catch ex As Exception
             MsgBox("读取商品的供应商名称时出错！" + vbCrLf + vbCrLf + ex.Message, MsgBoxStyle.Critical)
-            Return 0
+            Return ""
         Finally
             If Not IsNothing(DR) Then DR.Close()
         End Try
@@ -53,7 +53,7 @@ Partial Public Class Class_SP
             Return ACC.Trim(",")
         Catch ex As Exception
             MsgBox("读取商品的供应商名称时出错！" + vbCrLf + vbCrLf + ex.Message, MsgBoxStyle.Critical)
-            Return 0
+            Return ""
         Finally
             If Not IsNothing(DR) Then DR.Close()
         End Try
@@ -211,6 +211,7 @@ Partial Public Class Class_SP
             End If
 
             WK.ShowDialog()
+            WK.Dispose()
 
             Return True
         Catch ex As Exception
@@ -231,6 +232,7 @@ Partial Public Class Class_SP
             End If
 
             WK.ShowDialog()
+            WK.Dispose()
 
             Return True
         Catch ex As Exception
@@ -310,9 +312,8 @@ Partial Public Class Class_SP
     ''' </summary>
     Public Function Xlh_Sale_save(ByVal spbh As String, ByVal djbh As String, ByVal Xlh() As String) As Boolean
         '先删除该单据的关于该产品的所有销售序列号的记录
-        If Not IsNothing(Xlh) Then
-            CNmain.RunSql("delete * from 序列号清单 where 单据编号='" & Replace(djbh, "'", "''") & "' and 产品编号='" & Replace(spbh, "'", "''") & "'")
-        End If
+        CNmain.RunSql("delete * from 序列号清单 where 单据编号='" & Replace(djbh, "'", "''") & "' and 产品编号='" & Replace(spbh, "'", "''") & "'")
+        If IsNothing(Xlh) Then Return True
 
         '检查该产品的所有新序列号在其他单据中都是不存在的
         '如存在在，则操作失败
