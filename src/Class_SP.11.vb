@@ -128,6 +128,10 @@ Partial Public Class Class_SP
         Catch ex As Exception
             MessageBox.Show("获取产品的所有半成品清单失败!" & vbCrLf & ex.Message)
             Return Nothing
+        Finally
+            If IsNothing(BK_dr1) = False Then
+                BK_dr1.Close()
+            End If
         End Try
     End Function
 
