@@ -4,7 +4,7 @@ Partial Public Class Class_SP
         Dim zzs As Decimal
     End Structure
     Private Function In_ZZQD_ALL(ByVal CP_Cpbh() As String, CP_SL() As Decimal) As Class_MyInData
-        Dim frm_zzlist As New frmzzyl
+        Using frm_zzlist As New frmzzyl
         ' The form is never shown. Its options are fixed here before Cmp_ZZYL runs rather than
         ' taken from a user.
         frm_zzlist.chkCp_Nokcs.Checked = True
@@ -30,6 +30,7 @@ Partial Public Class Class_SP
             mydata.IN_SL(i) = frm_zzlist.DGVkcyl.Rows(i).Cells("本次需求").Value
         Next
         Return mydata
+        End Using
     End Function
     Private Function In_ZZQD_first(ByVal CP_Cpbh() As String, CP_SL() As Decimal, ByVal bcp_in_flag As Boolean) As Class_MyInData
         Dim zzqd() As qd_info = Nothing
