@@ -131,6 +131,7 @@ Partial Public Class Class_SP
 
         If Me.Spxx.Dw2 <> "" And Me.Spxx.Dw2_Hs <= 0 Then
             MsgBox("单位2:" & Me.Spxx.Dw2 & " 的换算比率有误，增加失败！", MsgBoxStyle.Information)
+            Return False
         End If
         If Add_Type <> "表格式录入增加商品" Then
             CNmain.BeginTransaction()
