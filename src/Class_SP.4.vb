@@ -363,7 +363,7 @@ Partial Public Class Class_SP
 
             Ret_xls_dt = New DataTable
             Ret_xls_dt = ReadExcelToDatatable(Filename)
-            If Ret_xls_dt Is Nothing Then Return 0
+            If Ret_xls_dt Is Nothing Then Return -1
             If Ret_xls_dt.Rows.Count = 0 Then Return -1
 
             For Each dr As DataRow In Ret_xls_dt.Rows
