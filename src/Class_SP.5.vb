@@ -7,6 +7,7 @@ Partial Public Class Class_SP
     Public Function 从文件导入商品(In_Type As String, In_Have_Dj_Flag As Boolean) As Integer
         Dim odrread As OleDbDataReader = Nothing
         Dim mdr As OleDbDataReader = Nothing
+        Dim frmproc1 As frmproc_in = Nothing
 
         Dim Ljsc_n = 0
         Dim temp_str = "", i As Integer
@@ -24,7 +25,7 @@ Partial Public Class Class_SP
 
                 Case Else
                     '从excel导入商品
-                    If 导入excel_读取商品信息与类别(temp_lbmc, Lbmc_Have_flag) = -1 Then
+                    If 导入excel_读取商品信息与类别(temp_lbmc, Lbmc_Have_flag) <= 0 Then
                         MessageBox.Show("没能读取到商品，导入失败！")
                         Return -1
                     End If
@@ -41,7 +42,7 @@ Partial Public Class Class_SP
                 Return -1
             End If
 
-            Dim frmproc1 = New frmproc_in(1, Spxx_From_In_Struct.GetUpperBound(0) + 1)
+            frmproc1 = New frmproc_in(1, Spxx_From_In_Struct.GetUpperBound(0) + 1)
             frmproc1.Show()
             For i = 0 To Spxx_From_In_Struct.GetUpperBound(0)
                 If frmproc1.Get_End_Flag Then Exit For
@@ -97,6 +98,7 @@ Partial Public Class Class_SP
         Finally
             If Not IsNothing(odrread) Then odrread.Close()
             If Not IsNothing(mdr) Then mdr.Close()
+            If Not IsNothing(frmproc1) Then frmproc1.Dispose()
         End Try
     End Function
     Public Function SP_Chg(Sou_Cpbh As String, Chg_Type As String) As Boolean
@@ -120,6 +122,7 @@ Partial Public Class Class_SP
         End If
         If Spxx.Dw2 <> "" And Spxx.Dw2_Hs <= 0 Then
             MsgBox("单位2:" & Spxx.Dw2 & " 的换算比率有误，增加失败！", MsgBoxStyle.Information)
+            Return False
         End If
         If Spxx.Fzbh1 <> "" And Spxx.Fzbh2 <> "" And Spxx.Fzbh1 = Spxx.Fzbh2 Then
             MessageBox.Show("辅助编号1、2不可以设置为相同的值！")
@@ -155,18 +158,23 @@ Partial Public Class Class_SP
             Catch ex As Exception
                 MessageBox.Show("检查辅助编号是否有重复失败！" & vbCrLf & ex.Message)
                 Return False
+            Finally
+                If Not IsNothing(odrread) Then odrread.Close()
             End Try
             If Chg_Type <> "表格式录入更改商品" Then CNmain.BeginTransaction()
             Try
-                Dim img = OC_DbFiledVal_Ret_StrVal(SP_Read_Val(Spxx.Cpbh, "图片路径"))
+                ' The picture is kept under the old code when Chg_spbh renames it below; 表格式录入
+                ' does not call Chg_spbh, so there it goes under the new code at once.
+                Dim Pic_Cpbh As String = IIf(Chg_Type = "表格式录入更改商品", Spxx.Cpbh, Sou_Cpbh)
+                Dim img = OC_DbFiledVal_Ret_StrVal(SP_Read_Val(Pic_Cpbh, "图片路径"))
                 If Spxx.Pic_Path_Filename.ToString.ToUpper.Trim = "" Then
-                    CNmain.RunSql("delete * from [" & "产品图片" & "]" & " where [产品编号]='" & Replace(Spxx.Cpbh, "'", "''") & "'")
+                    CNmain.RunSql("delete * from [" & "产品图片" & "]" & " where [产品编号]='" & Replace(Pic_Cpbh, "'", "''") & "'")
                 Else
                     If img Is Nothing Then
-                        SP_Write_Pic(Spxx.Cpbh, Spxx.Pic_Path_Filename)
+                        SP_Write_Pic(Pic_Cpbh, Spxx.Pic_Path_Filename)
                     Else
                         If Spxx.Pic_Path_Filename.ToString.ToUpper.Trim <> img.ToString.ToUpper.Trim Then
-                            SP_Write_Pic(Spxx.Cpbh, Spxx.Pic_Path_Filename)
+                            SP_Write_Pic(Pic_Cpbh, Spxx.Pic_Path_Filename)
                         End If
                     End If
                 End If
