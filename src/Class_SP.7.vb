@@ -12,7 +12,7 @@ Partial Public Class Class_SP
         Try
 
             For I = 0 To SysVal_Ck_Info.GetUpperBound(0)
-                SqlStr = "select  批次,sum(数量) as 小计 from   [产品批次表]   where 产品编号='" & Cpbh & "' and 仓库='" & SysVal_Ck_Info(I) & "' group by 批次"
+                SqlStr = "select  批次,sum(数量) as 小计 from   [产品批次表]   where 产品编号='" & Sql_Text(Cpbh) & "' and 仓库='" & Sql_Text(SysVal_Ck_Info(I)) & "' group by 批次"
                 CNmain.RunSql(SqlStr.ToString, sjdr)
                 If sjdr.HasRows = True Then
                     Do While sjdr.Read = True
@@ -26,10 +26,10 @@ Partial Public Class Class_SP
             Next
 
 
-            SqlStr = "delete * from [产品批次表]   where 产品编号='" & Cpbh & "'"
+            SqlStr = "delete * from [产品批次表]   where 产品编号='" & Sql_Text(Cpbh) & "'"
             CNmain.RunSql(SqlStr.ToString)
             For i = 0 To Sl_Row
-                SqlStr = "insert into [产品批次表] (产品编号,仓库,批次,数量,生产日期,到期日期)  values ('" & Cpbh & "','" & Sou_CK(i) & "','" & Sou_Pch(i) & "'," & Sou_Sl(i) & ",'','')"
+                SqlStr = "insert into [产品批次表] (产品编号,仓库,批次,数量,生产日期,到期日期)  values ('" & Sql_Text(Cpbh) & "','" & Sql_Text(Sou_CK(i)) & "','" & Sql_Text(Sou_Pch(i)) & "'," & Sou_Sl(i) & ",'','')"
                 CNmain.RunSql(SqlStr.ToString)
             Next
 
@@ -53,11 +53,11 @@ Partial Public Class Class_SP
                 SqlStr = "update [记忆价格] set 数量=数量 + " & NewAdd_Pfjg(i).Sl & " ,[日期]='" & NewAdd_Pfjg(i).Rq_Str & "'"
                 If NewAdd_Pfjg(i).Dj <> 0 Then SqlStr &= ",[单价]=" & NewAdd_Pfjg(i).Dj & ""
                 If NewAdd_Pfjg(i).SuiLi >= 0 Then SqlStr &= ",[税率]=" & NewAdd_Pfjg(i).SuiLi & ""
-                If Save_Type = "商品档案" Then SqlStr &= ",[备注]='" & NewAdd_Pfjg(i).Bz & "'"
+                If Save_Type = "商品档案" Then SqlStr &= ",[备注]='" & Sql_Text(NewAdd_Pfjg(i).Bz) & "'"
                 SqlStr &= " where [产品编号]='" & NewAdd_Pfjg(i).Cpbh & "' and [单位类型]='客户' and [单位编号]='" & NewAdd_Pfjg(i).Dwlx_Dwbh & "'"
                 CNmain.RunSql(SqlStr.ToString, mysl)
                 If mysl < 1 Then
-                    SqlStr = "insert into [记忆价格] (产品编号,单位类型,单位编号,单价,税率,数量,日期,备注)  values ('" & NewAdd_Pfjg(i).Cpbh & "','客户','" & NewAdd_Pfjg(i).Dwlx_Dwbh & "'," & NewAdd_Pfjg(i).Dj & "," & NewAdd_Pfjg(i).SuiLi & "," & NewAdd_Pfjg(i).Sl & ",'" & NewAdd_Pfjg(i).Rq_Str & "','" & NewAdd_Pfjg(i).Bz & "')"
+                    SqlStr = "insert into [记忆价格] (产品编号,单位类型,单位编号,单价,税率,数量,日期,备注)  values ('" & NewAdd_Pfjg(i).Cpbh & "','客户','" & NewAdd_Pfjg(i).Dwlx_Dwbh & "'," & NewAdd_Pfjg(i).Dj & "," & NewAdd_Pfjg(i).SuiLi & "," & NewAdd_Pfjg(i).Sl & ",'" & NewAdd_Pfjg(i).Rq_Str & "','" & Sql_Text(NewAdd_Pfjg(i).Bz) & "')"
                     CNmain.RunSql(SqlStr.ToString)
                 End If
 
@@ -87,7 +87,7 @@ Partial Public Class Class_SP
     Function Khdj_Chg(ByVal Sou_Cpbh As String, ByVal NewAdd_Pfjg() As _Jyjg) As Boolean
         Dim sjdr As System.Data.OleDb.OleDbDataReader = Nothing
         Try
-            SqlStr = "select 单位编号,数量,日期 from [记忆价格] where [产品编号]='" & Sou_Cpbh & "' and [单位类型]='客户' "
+            SqlStr = "select 单位编号,数量,日期 from [记忆价格] where [产品编号]='" & Sql_Text(Sou_Cpbh) & "' and [单位类型]='客户' "
             CNmain.RunSql(SqlStr.ToString, sjdr)
             Do While sjdr.Read = True
                 For I = 0 To NewAdd_Pfjg.GetUpperBound(0)
@@ -98,10 +98,10 @@ Partial Public Class Class_SP
                     End If
                 Next
             Loop
-            SqlStr = "delete * from [记忆价格] where [产品编号]='" & Sou_Cpbh & "' and [单位类型]='客户' "
+            SqlStr = "delete * from [记忆价格] where [产品编号]='" & Sql_Text(Sou_Cpbh) & "' and [单位类型]='客户' "
             CNmain.RunSql(SqlStr.ToString)
 
-            Khdj_Save(NewAdd_Pfjg, "商品档案")
+            If Khdj_Save(NewAdd_Pfjg, "商品档案") = False Then Return False
 
             Return True
         Catch ex As Exception
@@ -126,7 +126,7 @@ Partial Public Class Class_SP
                     SqlStr &= " where [产品编号]='" & NewAdd_jhjg(i).Cpbh & "' and [单位类型]='供应商'  and [单位编号]='" & NewAdd_jhjg(i).Dwlx_Dwbh & "'"
                     CNmain.RunSql(SqlStr.ToString, mysl)
                     If mysl < 1 Then
-                        SqlStr = "insert into [记忆价格] (产品编号,单位类型,单位编号,单价,税率,数量,日期,备注)  values ('" & NewAdd_jhjg(i).Cpbh & "','供应商','" & NewAdd_jhjg(i).Dwlx_Dwbh & "'," & NewAdd_jhjg(i).Dj & "," & NewAdd_jhjg(i).SuiLi & "," & NewAdd_jhjg(i).Sl & ",'" & NewAdd_jhjg(i).Rq_Str & "','" & NewAdd_jhjg(i).Bz & "')"
+                        SqlStr = "insert into [记忆价格] (产品编号,单位类型,单位编号,单价,税率,数量,日期,备注)  values ('" & NewAdd_jhjg(i).Cpbh & "','供应商','" & NewAdd_jhjg(i).Dwlx_Dwbh & "'," & NewAdd_jhjg(i).Dj & "," & NewAdd_jhjg(i).SuiLi & "," & NewAdd_jhjg(i).Sl & ",'" & NewAdd_jhjg(i).Rq_Str & "','" & Sql_Text(NewAdd_jhjg(i).Bz) & "')"
                         CNmain.RunSql(SqlStr.ToString)
                     End If
                 Next
@@ -165,7 +165,7 @@ Partial Public Class Class_SP
         Dim sjdr As System.Data.OleDb.OleDbDataReader = Nothing
         Try
 
-            SqlStr = "select 单位编号,数量,日期 from [记忆价格] where [产品编号]='" & Sou_Cpbh & "' and 单位类型='供应商'"
+            SqlStr = "select 单位编号,数量,日期 from [记忆价格] where [产品编号]='" & Sql_Text(Sou_Cpbh) & "' and 单位类型='供应商'"
             CNmain.RunSql(SqlStr.ToString, sjdr)
             Do While sjdr.Read = True
                 For I = 0 To NewAdd_jhjg.GetUpperBound(0)
@@ -176,10 +176,10 @@ Partial Public Class Class_SP
                     End If
                 Next
             Loop
-            SqlStr = "delete * from [记忆价格] where [产品编号]='" & Sou_Cpbh & "' and 单位类型='供应商'"
+            SqlStr = "delete * from [记忆价格] where [产品编号]='" & Sql_Text(Sou_Cpbh) & "' and 单位类型='供应商'"
             CNmain.RunSql(SqlStr.ToString)
 
-            Gysdj_Save(NewAdd_jhjg, "商品档案")
+            If Gysdj_Save(NewAdd_jhjg, "商品档案") = False Then Return False
             Return True
         Catch ex As Exception
             MsgBox("更新供应商价格表失败！" & vbCrLf & vbCrLf & ex.Message, MsgBoxStyle.Critical)
@@ -267,7 +267,8 @@ Partial Public Class Class_SP
         End If
         Try
             For i = 0 To Spbh.GetUpperBound(0)
-                SqlStr = "select [数量] from [仓库] where [产品编号]='" & Spbh(i) & "' and [数量]<>0"
+                If Not IsNothing(sjdr) Then sjdr.Close()
+                SqlStr = "select [数量] from [仓库] where [产品编号]='" & Sql_Text(Spbh(i)) & "' and [数量]<>0"
                 CNmain.RunSql(SqlStr.ToString, sjdr)
                 If sjdr.HasRows = True Then
                     MsgBox("产品:" & Spbh(i) & " 在仓库里还有库存，不能删除！" & vbCrLf & vbCrLf & "注:如果只是不想显示出来，可以双击此商品，并将【停用商品】打上勾" & vbCrLf & "或是先将产品的库存置0")
@@ -290,11 +291,11 @@ Partial Public Class Class_SP
                 N += 1 : myNbk(N) = "产品清单表" '子表从N=1开始
 
                 For K = 1 To N
-                    SqlStr = "delete * from  [" & myNbk(K) & "]  where [产品编号]='" & Spbh(i) & "'"
+                    SqlStr = "delete * from  [" & myNbk(K) & "]  where [产品编号]='" & Sql_Text(Spbh(i)) & "'"
                     CNmain.RunSql(SqlStr.ToString)
                 Next
 
-                SqlStr = "delete * from  [产品组装表]  where [组装产品编号]='" & Spbh(i) & "'"
+                SqlStr = "delete * from  [产品组装表]  where [组装产品编号]='" & Sql_Text(Spbh(i)) & "'"
                 CNmain.RunSql(SqlStr.ToString)
 
             Next
@@ -310,7 +311,7 @@ Partial Public Class Class_SP
     Public Function is_Exist_Spbh(ByVal Cpbh As String) As Boolean
         Dim myDr As System.Data.OleDb.OleDbDataReader = Nothing
         Try
-            SqlStr = "select 产品编号 from [产品信息] where [产品编号]='" & Cpbh & "'"
+            SqlStr = "select 产品编号 from [产品信息] where [产品编号]='" & Sql_Text(Cpbh) & "'"
             CNmain.RunSql(SqlStr.ToString, myDr)
             If myDr.HasRows = False Then Return False
             Return True
