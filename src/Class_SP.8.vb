@@ -106,7 +106,7 @@ Partial Public Class Class_SP
 
             Else
 
-                If New_SL < 0 Then
+                If New_SL < 0 OrElse Kcsl + New_SL = 0 Then
                     NewSl = Old_dj
                 Else
 
