@@ -168,7 +168,7 @@ Partial Public Class Class_SP
         Dim chengbenjine_dw As Decimal() = Nothing
         Dim dances() As String = Nothing
         Try
-            SqlStr = "select id,数量,批次,仓库,产品编号,单位名称,成本单价,成本金额 from [库存动态表] where [单据编号]='" & Replace(djbh, "'", "''") & "' and [业务类型]='" & Replace(ywlx, "'", "''") & "' "
+            SqlStr = "select id,数量,批次,仓库,产品编号,单位名称,单价,金额 from [库存动态表] where [单据编号]='" & Replace(djbh, "'", "''") & "' and [业务类型]='" & Replace(ywlx, "'", "''") & "' "
             CNmain.RunSql(SqlStr.ToString, Dr)
 
             If Dr.HasRows = False Then Return True
@@ -194,10 +194,10 @@ Partial Public Class Class_SP
                 Cpbhs(N) = OC_DbFiledVal_Ret_StrVal(Dr("产品编号"))
 
                 ReDim Preserve chengbenjine(N)
-                chengbenjine(N) = OC_DbFiledVal_Ret_DecimalVal(Dr("成本单价"))
+                chengbenjine(N) = OC_DbFiledVal_Ret_DecimalVal(Dr("单价"))
 
                 ReDim Preserve chengbenjine_dw(N)
-                chengbenjine_dw(N) = OC_DbFiledVal_Ret_DecimalVal(Dr("成本金额"))
+                chengbenjine_dw(N) = OC_DbFiledVal_Ret_DecimalVal(Dr("金额"))
 
                 ReDim Preserve dances(N)
                 dances(N) = OC_DbFiledVal_Ret_StrVal(Dr("单位名称"))
@@ -230,7 +230,7 @@ Partial Public Class Class_SP
                             End If
 
                         Case "借入", "借入还回", "借出", "借出还回"
-                            ' The reversal passes this row's cost unit price and its negated cost
+                            ' The reversal passes this row's unit price and its negated
                             ' amount.
                             If SpJqs_Chg(Cpbhs(AA), dances(AA), -KcSLs(AA), chengbenjine(AA), -chengbenjine_dw(AA)) = False Then
                                 Return False
