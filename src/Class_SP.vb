@@ -60,7 +60,8 @@ Partial Public Class Class_SP
         spxx.Wjgdj = 0
         spxx.Cbj = 0
         spxx.Zhjhj = 0
-        spxx.Zhjhj = 0
+        spxx.Dpzl = 0
+        spxx.wjgs = 0
         spxx.Kcsl = 0
         spxx.KcSx = 0
         spxx.KcXx = 0
@@ -214,7 +215,9 @@ Partial Public Class Class_SP
             bytes = CType(da("图片"), Byte())
             MemS = New IO.MemoryStream(bytes)
 
-            Pic.Image = New Bitmap(MemS)
+            Using TmpBmp As New Bitmap(MemS)
+                Pic.Image = New Bitmap(TmpBmp)
+            End Using
             MemS.Dispose()
             Return True
         Catch ex As Exception
@@ -248,6 +251,9 @@ Partial Public Class Class_SP
         Catch ex As Exception
             MessageBox.Show("读取商品图片失败！" & vbCrLf & ex.Message)
             Return Nothing
+        Finally
+            If IsNothing(SR) = False Then SR.Close() : SR = Nothing
+            If IsNothing(FS) = False Then FS.Close() : FS = Nothing
         End Try
     End Function
     '==================================================================================
