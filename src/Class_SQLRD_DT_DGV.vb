@@ -513,7 +513,7 @@ Public Class Class_SQLRD_DT_DGV
             End If
             k += 1
         End While
-        Me.T_Dt.Rows.InsertAt(r, Me.T_Dt.Rows.Count)
+        If k2 >= 0 Then Me.T_Dt.Rows.InsertAt(r, Me.T_Dt.Rows.Count)
     End Sub
 
     ''' <summary>
@@ -726,6 +726,11 @@ gotoline1:
                 ''不同的数值需要相加
                 If add_flag Then
                     For i As Integer = 0 To DT.Columns.Count - 1
+                        Dim is_key As Boolean = False
+                        For Each cn As String In check_colname_arr
+                            If DT.Columns(cn) Is DT.Columns(i) Then is_key = True
+                        Next
+                        If is_key Then Continue For
                         Console.WriteLine(DT.Columns(i).DataType.ToString)
                         Select Case DT.Columns(i).DataType
                             Case GetType(Long)
