@@ -321,10 +321,11 @@ Public Class Class_Ywdj_Table
                 End If
                 SqlStr = SqlStr + ")"
             ElseIf find_cpbh <> "" Then
-                SqlStr = SqlStr + " and 产品编号 = '" + find_cpbh + "' or 辅助编号1 = '" + find_cpbh + "' or 辅助编号2 = '" + find_cpbh + "'"
+                SqlStr = SqlStr + " and (产品编号 = '" + find_cpbh + "' or 辅助编号1 = '" + find_cpbh + "' or 辅助编号2 = '" + find_cpbh + "'"
                 If sql2 <> "" Then
                     SqlStr = SqlStr + " or  产品编号 in (" + sql2 + ")"
                 End If
+                SqlStr = SqlStr + ")"
             ElseIf find_cpmc <> "" Then
                 SqlStr = SqlStr + " and (产品名称 = '" + find_cpmc + "'"
                 If LOC_Int_Doc_Find_Py = 1 Then
@@ -445,8 +446,11 @@ Public Class Class_Ywdj_Table
             frmdc.Set_Window_Findsql(SqlStr, True)
             frmdc.WindowState = FormWindowState.Normal
             If frmdc.ShowDialog = Windows.Forms.DialogResult.OK Then
-                Return frmdc.Select_SP_2
+                Dim Sel_Cpbh() As String = frmdc.Select_SP_2
+                frmdc.Dispose()
+                Return Sel_Cpbh
             Else
+                frmdc.Dispose()
                 Return Nothing
             End If
         Catch ex As Exception
@@ -636,6 +640,7 @@ Public Class Class_Ywdj_Table
                     If frm.ShowDialog = Windows.Forms.DialogResult.OK Then
                         DGV.CurrentRow.Cells("生产日期").Value = frm.dtprq.Value.ToString(OC_format_Date)
                     End If
+                    frm.Dispose()
 
                 Case "到期日期"
                     Dim str As String = ""
@@ -644,6 +649,7 @@ Public Class Class_Ywdj_Table
                     If frm.ShowDialog = Windows.Forms.DialogResult.OK Then
                         DGV.CurrentRow.Cells("到期日期").Value = frm.dtprq.Value.ToString(OC_format_Date)
                     End If
+                    frm.Dispose()
 
             End Select
             frmdc.Dispose()
