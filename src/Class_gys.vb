@@ -440,7 +440,7 @@ Public Class Class_GYS
             SqlStr = SqlStr & "," & CStr(0)
             SqlStr = SqlStr & "," & CStr(0)
             SqlStr = SqlStr & "," & CStr(False)
-            SqlStr = SqlStr & ",'" & Gysxx.Bz & "'"
+            SqlStr = SqlStr & ",'" & SqlStrVal(Gysxx.Bz) & "'"
             SqlStr = SqlStr & ",'" & SqlStrVal(Gysxx.Lxr(0).Xm) & "'"
             SqlStr = SqlStr & ",'" & SqlStrVal(Gysxx.Lxr(0).Zw) & "'"
             SqlStr = SqlStr & ",'" & SqlStrVal(Gysxx.Lxr(0).Dh) & "'"
@@ -620,6 +620,7 @@ Public Class Class_GYS
         ReDim gysxx_From_In_Struct(0)
         Dim GYSLB(0) As String '供应商类别数组
         Dim Flag_GYSLB As Boolean = False
+        Dim frmproc As frmproc_in = Nothing
         Try
             Select Case In_Type.ToUpper
                 Case "MDB"
@@ -628,13 +629,13 @@ Public Class Class_GYS
                         Return -1
                     End If
                 Case Else
-                    If 导入excel_读取供应商信息与类别(GYSLB) = -1 Then
+                    If 导入excel_读取供应商信息与类别(GYSLB) <= 0 Then
                         System.Windows.Forms.MessageBox.Show("没能读取到供应商，导入失败！")
                         Return -1
                     End If
             End Select
             If MessageBox.Show("共从导入文件中读取到:" & CStr(gysxx_From_In_Struct.GetUpperBound(0) + 1).ToString & " 个供应商资料，您确认要导入吗？" & vbCrLf & vbCrLf & "注:如果导入的供应商名称或供应商编号已存在将不会再导入也不会更新！", "提示", MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.No Then Return -1
-            Dim frmproc As New frmproc_in(1, gysxx_From_In_Struct.GetUpperBound(0) + 1)
+            frmproc = New frmproc_in(1, gysxx_From_In_Struct.GetUpperBound(0) + 1)
             frmproc.Show()
             For m = 0 To gysxx_From_In_Struct.GetUpperBound(0)
                 If frmproc.Get_End_Flag = True Then Exit For '进度窗口里的放弃按钮会设置Get_End_Flag为True，按下后就不继续执行
@@ -669,6 +670,7 @@ Public Class Class_GYS
         Finally
             If Not IsNothing(Rsmain) Then Rsmain.Close()
             If Not IsNothing(RsTem) Then RsTem.Close()
+            If Not IsNothing(frmproc) Then frmproc.Dispose()
         End Try
     End Function
     Public Function Gys_Chg(ByVal Sou_Gysbh As String, ByVal Sou_Gysmc As String) As Boolean
@@ -1032,7 +1034,9 @@ Public Class Class_GYS
             Return ""
         End If
         If Find_Win_Obj.ShowDialog() = DialogResult.OK Then
-            Return Find_Win_Obj.Select_gys_2(0)
+            Dim Ret As String = Find_Win_Obj.Select_gys_2(0)
+            Find_Win_Obj.Dispose()
+            Return Ret
         End If
         Find_Win_Obj.Dispose()
         Return ""
@@ -1048,7 +1052,9 @@ Public Class Class_GYS
             Return ""
         End If
         If Find_Win_Obj.ShowDialog() = DialogResult.OK Then
-            Return Find_Win_Obj.Select_gysmc_2(0)
+            Dim Ret As String = Find_Win_Obj.Select_gysmc_2(0)
+            Find_Win_Obj.Dispose()
+            Return Ret
         End If
         Find_Win_Obj.Dispose()
         Return ""
