@@ -224,13 +224,14 @@ Public Class DataGridViewYwDj
 	Public Sub Insert_Empty_Row()
 		Dim xx As Integer = 1
 		Dim zx As String = ""
+		If Me.CurrentRow Is Nothing Then Exit Sub
 		zx = InputBox("请录入要插入的空行数量【范围：1-100】 ", "插入空行", "1")
 		' Cancel returns an empty string, which is not numeric, so the method exits without a
 		' message.
 		If Not IsNumeric(zx) Then Exit Sub
 		' CInt rounds to the nearest number, with halves going to the even one. "2.6" gives 3 and
 		' "2.5" gives 2.
-		xx = Int(CInt(zx))
+		xx = Int(CInt(Math.Max(0, Math.Min(101, Math.Round(CDbl(zx))))))
 		' The accepted range is 1 to 100, both included.
 		If (xx <= 0) Or (xx > 100) Then
 			MessageBox.Show("插入的行数要求: 大于0  小于100")
