@@ -21,9 +21,6 @@ Module Mdl_npoi
                 If od1.ShowDialog <> Windows.Forms.DialogResult.OK Then Return ""
                 FN = od1.FileName
             End If
-            ' FileMode.Create overwrites an existing file with the same name.
-            Dim fs As New FileStream(FN, FileMode.Create, FileAccess.Write)
-
             Dim workbook As NPOI.HSSF.UserModel.HSSFWorkbook = New NPOI.HSSF.UserModel.HSSFWorkbook()
             Dim file As New MemoryStream
             Dim sheet As HSSFSheet = workbook.CreateSheet()
@@ -31,9 +28,9 @@ Module Mdl_npoi
             '-----------------------------------------------
             If OutPic_Cpbh_ColName <> "" Then
                 '导出图片
-                headerRow.CreateCell(0).SetCellValue("图片")
+                headerRow.CreateCell(SourceTable.Columns.Count).SetCellValue("图片")
                 ' Width is measured in 1/256 of a character, so this column is 20 characters wide.
-                sheet.SetColumnWidth(0, 256 * 20)
+                sheet.SetColumnWidth(SourceTable.Columns.Count, 256 * 20)
             End If
             '设置列头
             For Each column As DataColumn In SourceTable.Columns
@@ -72,6 +69,8 @@ Module Mdl_npoi
             sheet = Nothing : headerRow = Nothing : workbook = Nothing
             Dim buf() As Byte = file.ToArray
             '写入数据
+            ' FileMode.Create overwrites an existing file with the same name.
+            Dim fs As New FileStream(FN, FileMode.Create, FileAccess.Write)
             fs.Write(buf, 0, buf.Length)
             fs.Flush() : fs.Close()
             fs = Nothing
@@ -284,10 +283,11 @@ Module Mdl_npoi
                 RowNum += 1
             Next
             RowNum = 1
-            ' RowNum advances for every table row, including rows with no picture path. A picture
-            ' therefore lands at sheet row (table index + 1), column 7, based on the table index
-            ' rather than on how many rows the loop above wrote.
+            ' RowNum advances for every row the loop above wrote, including rows with no picture
+            ' path. Rows with an empty 产品编号 are skipped in both loops, so each picture lands
+            ' in column 7 beside its own product.
             For i% = 0 To SourceTable.Rows.Count - 1
+                If SourceTable.Rows(i).Item("产品编号").ToString = "" Then Continue For
                 rsc = SourceTable.Rows(i).Item("图片路径").ToString
                 If rsc = "" Then
                     RowNum += 1
@@ -412,6 +412,7 @@ Module Mdl_npoi
             Next
             RowNum = 11
             For i% = 0 To SourceTable.Rows.Count - 1
+                If SourceTable.Rows(i).Item("产品编号").ToString = "" Then Continue For
                 Dim _tps As String = SourceTable.Rows(i).Item("图片路径").ToString
                 If _tps = "" Then RowNum += 1 : Continue For
                 Insert_Pic_to_fn(_tps, workbook, sheet, RowNum, 7, True)
@@ -504,7 +505,7 @@ Module Mdl_npoi
                 XlsFN = od1.FileName
             End If
 
-            Dim fs1 As New System.IO.FileStream(XlsFN, FileMode.Open)
+            Using fs1 As New System.IO.FileStream(XlsFN, FileMode.Open)
             Dim fileExt As String = System.IO.Path.GetExtension(XlsFN)
             Dim xrow, icol, idr As Integer
             Dim dr As IRow
@@ -545,7 +546,7 @@ Module Mdl_npoi
                 If Not IsNothing(row) Then
                     For icol = dr.FirstCellNum To LastCellNum - 1
                         ' Cells that are absent stay DBNull in the table.
-                        If Not IsNothing(row.GetCell(icol)) Then newRow(icol) = row.GetCell(icol).ToString()
+                        If Not IsNothing(row.GetCell(icol)) Then newRow(icol - dr.FirstCellNum) = row.GetCell(icol).ToString()
                     Next
                 End If
 
@@ -553,6 +554,7 @@ Module Mdl_npoi
             Next
             xlworkbook = Nothing : sheet = Nothing
             Return dt
+            End Using
         Catch ex As Exception
             System.Windows.Forms.MessageBox.Show("读取xls文件失败！" & vbCrLf & ex.Message)
             Return Nothing
