@@ -157,8 +157,8 @@ Partial Public Class FrmDOC
             ' any other cell is entered.
             If tmpCol = DgvScgxlc.Columns("生产工序").Index Then
                 rec = DgvScgxlc.GetCellDisplayRectangle(DgvScgxlc.CurrentCell.ColumnIndex, DgvScgxlc.CurrentCell.RowIndex, True)
-                tmpStr = DgvScgxlc.CurrentCell.Value.ToString()
-                CmbScgx.Text = DgvScgxlc.CurrentCell.Value.ToString()
+                tmpStr = Convert.ToString(DgvScgxlc.CurrentCell.Value)
+                CmbScgx.Text = Convert.ToString(DgvScgxlc.CurrentCell.Value)
                 CmbScgx.Location = New System.Drawing.Point(rec.Left, rec.Top)
                 CmbScgx.Width = rec.Width
                 CmbScgx.Height = rec.Height
@@ -202,8 +202,8 @@ Partial Public Class FrmDOC
             tmpCol = DgvJJGZ.CurrentCell.ColumnIndex
             If tmpCol = DgvJJGZ.Columns("生产工序").Index Then
                 rec = DgvJJGZ.GetCellDisplayRectangle(DgvJJGZ.CurrentCell.ColumnIndex, DgvJJGZ.CurrentCell.RowIndex, True)
-                tmpStr = DgvJJGZ.CurrentCell.Value.ToString()
-                CmbJjgz_Scgx.Text = DgvJJGZ.CurrentCell.Value.ToString()
+                tmpStr = Convert.ToString(DgvJJGZ.CurrentCell.Value)
+                CmbJjgz_Scgx.Text = Convert.ToString(DgvJJGZ.CurrentCell.Value)
                 CmbJjgz_Scgx.Location = New System.Drawing.Point(rec.Left, rec.Top)
                 CmbJjgz_Scgx.Width = rec.Width
                 CmbJjgz_Scgx.Height = rec.Height
