@@ -15,7 +15,7 @@ Partial Public Class FrmDOC
                 Dim 批次 As String = OC_DbFiledVal_Ret_StrVal(.Rows(.CurrentRow.Index).Cells("批次").Value)
                 Dim 仓库 As String = OC_DbFiledVal_Ret_StrVal(.Rows(.CurrentRow.Index).Cells("仓库").Value)
 
-                Dim fs As New frmselect_rq
+                Using fs As New frmselect_rq
                 fs.lbmc.Text = "生产日期："
                 ' An empty or unparsable date cell leaves the dialog on its own default date
                 ' instead of raising an error.
@@ -26,6 +26,7 @@ Partial Public Class FrmDOC
                     If SP.PC_Chg_Scrq(TxtCpbh.Text, 仓库, 批次, txtbzq.Text, fs.dtprq.Value.ToString(OC_format_Date)) = False Then Exit Sub
                     Load_Spxx_dgvpc(TxtCpbh.Text)
                 End If
+                End Using
             End If
         End With
     End Sub
