@@ -140,7 +140,7 @@ Public Class FrmFrom_txt_in
         ReDim Sou_Text(0)
         Dim s() As String
         Dim t As String
-        Dim sr As StreamReader
+        Dim sr As StreamReader = Nothing
         Dim Jgf As String = cmbjgf.Text
         If Jgf = "空格" Then
             Jgf = " "
@@ -226,8 +226,10 @@ Public Class FrmFrom_txt_in
             End If
         Catch ex As Exception
             MsgBox("读取失败！", MsgBoxStyle.Critical)
+            Rec_num = -1
             Exit Sub
         Finally
+            If sr IsNot Nothing Then sr.Close()
             Me.Cursor = Cursors.Default
         End Try
     End Sub
