@@ -117,6 +117,7 @@ Partial Public Class FrmSet_In_old_mdb
 
                 ' The document and its lines are added before its ledger entry.
                 MyDJ.Mdl_金额_收款单_付款单.Qtsr_Fyzc_Add(tmpDjb, tmpMxb)
+                tmpJyb = New MyDJ.Mdl_金额_收款单_付款单._DJStruct_Jeb
 
 
                 '资金帐单据
@@ -263,6 +264,7 @@ Label_YW_Qtsr_next:
                 Loop
 
                 MyDJ.Mdl_金额_收款单_付款单.Qtsr_Fyzc_Add(tmpDjb, tmpMxb)
+                tmpJyb = New MyDJ.Mdl_金额_收款单_付款单._DJStruct_Jeb
 
 
                 '资金帐单据
@@ -419,7 +421,11 @@ Label_YW_fyzc_next:
                     tmpMxb(mx_count).cbje = tmpMxb(mx_count).je
                     tmpMxb(mx_count).Dpzl = 0
                     tmpMxb(mx_count).Zlxj = 0
+                Loop
 
+                MyDJ.Mdl_金额_收款单_付款单.Ywdj_Add(tmpDjb, tmpMxb, Nothing)
+
+                For mx_count = 0 To UBound(tmpMxb)
                     SP.Kcdtb.Ywlx = tmpDjb.Ywlx
                     SP.Kcdtb.Djbh = tmpDjb.Djbh
                     SP.Kcdtb.Dwlx = tmpDjb.Dwlx
@@ -440,13 +446,9 @@ Label_YW_fyzc_next:
                     SP.Kcdtb.Gh = tmpDjb.Zdr
                     SP.Kcdtb.Jqbh = tmpDjb.Jqbh
                     SP.Kcdtb.PC = tmpMxb(mx_count).Pc
-                    ' Stock movements are written line by line inside the loop, before the
-                    ' document itself is added.
+                    ' Stock movements are written line by line once the document itself is added.
                     SP.kcdtb_add_And_AddKcSL(SP.Kcdtb)
-
-                Loop
-
-                MyDJ.Mdl_金额_收款单_付款单.Ywdj_Add(tmpDjb, tmpMxb, Nothing)
+                Next
                 ' The ledger amount follows the same sign rule as the stock entries, settlement is
                 ' always cash, and the document maker is used as handler.
                 MyDJ.Mdl_金额_收款单_付款单.JEB_Add(New MyDJ.Mdl_金额_收款单_付款单._DJStruct_Jeb With {.Djbh = tmpDjb.Djbh, .DwType = tmpDjb.Dwlx, .DwType_Dwbh = tmpDjb.Dwbh, .Je = tmpDjb.Hjje * IIf(tmpDjb.TH = False, -1, 1), .Jqbh = tmpDjb.Jqbh, .Jsfs = "现金", .Jsr = tmpDjb.Zdr, .Rq = tmpDjb.rq, .Ywlx = "外加工出库单", .Bz = tmpDjb.djbz}, True)
