@@ -133,8 +133,11 @@ Partial Public Class FrmSet_In_old_mdb
 
                     rk_mx(I).Dpzl = 0
                     rk_mx(I).Zlxj = 0
+                Loop
 
+                MyDJ.Mdl_金额_收款单_付款单.Ywdj_Add(rk_zb, rk_mx, Nothing)
 
+                For I = 0 To UBound(rk_mx)
                     '库存调整表数据
                     SP.Kcdtb.Ywlx = rk_zb.Ywlx
                     SP.Kcdtb.Djbh = rk_zb.Djbh
@@ -156,8 +159,7 @@ Partial Public Class FrmSet_In_old_mdb
                     ' so every field must be set before this call or values from the previous line
                     ' remain.
                     SP.kcdtb_add_And_AddKcSL(SP.Kcdtb)
-                Loop
-
+                Next
 
             End While
 
@@ -181,8 +183,8 @@ Partial Public Class FrmSet_In_old_mdb
     End Function
 
     ''' <summary>
-    ''' Same flow as IN_Yw_jrd for production receipts, with two differences: the header and lines
-    ''' are also saved, and return receipts post negative quantities.
+    ''' Same flow as IN_Yw_jrd for production receipts, except that return receipts post negative
+    ''' quantities.
     ''' </summary>
     Private Function IN_Yw_scrkd(ByVal olddb As MyDB) As Boolean
         Dim SR As OleDb.OleDbDataReader = Nothing
@@ -286,8 +288,13 @@ Partial Public Class FrmSet_In_old_mdb
 
                     rk_mx(I).Dpzl = 0
                     rk_mx(I).Zlxj = 0
+                Loop
 
+                ' Runs after every line is in rk_mx, so the header is saved with the complete set
+                ' of lines for this receipt.
+                MyDJ.Mdl_金额_收款单_付款单.Ywdj_Add(rk_zb, rk_mx, Nothing)
 
+                For I = 0 To UBound(rk_mx)
                     '库存调整表数据
                     SP.Kcdtb.Ywlx = rk_zb.Ywlx
                     SP.Kcdtb.Djbh = rk_zb.Djbh
@@ -308,11 +315,7 @@ Partial Public Class FrmSet_In_old_mdb
                     SP.Kcdtb.Jqbh = rk_zb.Jqbh
                     SP.Kcdtb.PC = rk_mx(I).Pc
                     SP.kcdtb_add_And_AddKcSL(SP.Kcdtb)
-                Loop
-
-                ' Runs after every line is in rk_mx, so the header is saved with the complete set
-                ' of lines for this receipt.
-                MyDJ.Mdl_金额_收款单_付款单.Ywdj_Add(rk_zb, rk_mx, Nothing)
+                Next
 
             End While
 
