@@ -105,8 +105,14 @@ Partial Public Class FrmSet_In_old_mdb
 
                     TmpMxDJ(i_mx_Count).Dpzl = 0
                     TmpMxDJ(i_mx_Count).Zlxj = 0
+                Loop
 
-                    ' Each line's stock movement is posted here, before the document itself is
+                ' TmpMxDJ is never Nothing here, because the HasRows check guarantees at least one
+                ' line.
+                Ywdj_Add(TmpMainDj, TmpMxDJ, Nothing)
+
+                For i_mx_Count = 0 To UBound(TmpMxDJ)
+                    ' Each line's stock movement is posted here, once the document itself is
                     ' added.
                     SP.Kcdtb.Ywlx = TmpMainDj.Ywlx
                     SP.Kcdtb.Djbh = TmpMainDj.Djbh
@@ -131,12 +137,7 @@ Partial Public Class FrmSet_In_old_mdb
 
 
                     SP.kcdtb_add_And_AddKcSL(SP.Kcdtb)
-
-                Loop
-
-                ' TmpMxDJ is never Nothing here, because the HasRows check guarantees at least one
-                ' line.
-                Ywdj_Add(TmpMainDj, TmpMxDJ, Nothing)
+                Next
 
                 ' One cash ledger entry per receipt for the header total, negated for returns like
                 ' the stock amounts.
@@ -254,6 +255,7 @@ Partial Public Class FrmSet_In_old_mdb
             End If
             myrec1.Close()
         Loop
+        myrec.Close()
 
     End Sub
 
@@ -276,6 +278,7 @@ Partial Public Class FrmSet_In_old_mdb
 
             CNmain.RunSql("update 产品信息 set 供应商='" & Replace(供应商名称, "'", "''") & "' where 产品编号='" & Replace(产品编号, "'", "''") & "'")
         Loop
+        myrec.Close()
 
     End Sub
 End Class
