@@ -186,7 +186,13 @@ Partial Public Class FrmSet_In_old_mdb
                     mx_BF(idx).cbje = MyProg.Mdl_公共子程序.OC_DbFiledVal_Ret_DecimalVal(dr_Mx("金额"))
                     mx_BF(idx).dpzl = 0 : mx_BF(idx).zlxj = 0
                     mx_BF(idx).dj = mx_BF(idx).cbdj : mx_BF(idx).je = mx_BF(idx).cbje
+                End While
 
+                ' The order is saved once all of its lines are read, before their ledger entries
+                ' are written.
+                MyDJ.Mdl_金额_收款单_付款单.Ywdj_Add(r_BF, mx_BF, Nothing)
+
+                For idx = 0 To UBound(mx_BF)
                     SP.Kcdtb.ywlx = r_BF.ywlx
                     SP.Kcdtb.djbh = r_BF.djbh
                     SP.Kcdtb.dwlx = ""
@@ -207,12 +213,7 @@ Partial Public Class FrmSet_In_old_mdb
                     SP.Kcdtb.PC = mx_BF(idx).pc
 
                     SP.kcdtb_add_And_AddKcSL(SP.Kcdtb)
-
-                End While
-
-                ' The order is saved only after all of its lines have written their ledger
-                ' entries.
-                MyDJ.Mdl_金额_收款单_付款单.Ywdj_Add(r_BF, mx_BF, Nothing)
+                Next
 
             End While
 
@@ -334,7 +335,11 @@ Partial Public Class FrmSet_In_old_mdb
                     r_PD.Hjpd_Yksl += mx_PD(idx).PD_yksl
                     r_PD.Hjpd_Qje += mx_PD(idx).PD_Qje
                     r_PD.Hjpd_Ykje += mx_PD(idx).PD_ykje
+                End While
 
+                MyDJ.Mdl_金额_收款单_付款单.Ywdj_Add(r_PD, mx_PD, Nothing)
+
+                For idx = 0 To UBound(mx_PD)
                     SP.Kcdtb.ywlx = r_PD.ywlx
                     SP.Kcdtb.djbh = r_PD.djbh
                     SP.Kcdtb.dwlx = ""
@@ -349,16 +354,13 @@ Partial Public Class FrmSet_In_old_mdb
                     SP.Kcdtb.dj = mx_PD(idx).dj
                     SP.Kcdtb.je = mx_PD(idx).PD_ykje
                     SP.Kcdtb.cbdj = mx_PD(idx).cbdj
-                    SP.Kcdtb.cbje = mx_PD(idx).cbje
+                    SP.Kcdtb.cbje = mx_PD(idx).PD_ykje
                     SP.Kcdtb.gh = r_PD.zdr
                     SP.Kcdtb.jqbh = r_PD.Jqbh
                     SP.Kcdtb.PC = mx_PD(idx).pc
 
                     SP.kcdtb_add_And_AddKcSL(SP.Kcdtb)
-
-                End While
-
-                MyDJ.Mdl_金额_收款单_付款单.Ywdj_Add(r_PD, mx_PD, Nothing)
+                Next
 
             End While
 
