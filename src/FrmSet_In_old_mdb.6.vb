@@ -106,7 +106,12 @@ Partial Public Class FrmSet_In_old_mdb
                     Mx(MxInt).Dj = Mx(MxInt).cbdj
                     Mx(MxInt).je = Mx(MxInt).cbje
                     ZB.Hjcbje += Mx(MxInt).cbje
+                End While
 
+                ' Called once per document, only after all its lines have been read.
+                MyDJ.Mdl_金额_收款单_付款单.Ywdj_Add(ZB, Mx, Nothing)
+
+                For MxInt = 0 To UBound(Mx)
                     '处理库存
                     SP.Kcdtb.Ywlx = ZB.Ywlx
                     SP.Kcdtb.Djbh = ZB.Djbh
@@ -149,11 +154,7 @@ Partial Public Class FrmSet_In_old_mdb
                     SP.Kcdtb.Jqbh = ZB.Jqbh
                     SP.Kcdtb.PC = Mx(MxInt).Pc
                     SP.kcdtb_add_And_AddKcSL(SP.Kcdtb)
-
-                End While
-
-                ' Called once per document, only after all its lines have been read.
-                MyDJ.Mdl_金额_收款单_付款单.Ywdj_Add(ZB, Mx, Nothing)
+                Next
 
             End While
 
@@ -352,9 +353,9 @@ Partial Public Class FrmSet_In_old_mdb
                     Mx(MxInt).PD_ykje = Mx(MxInt).Dj
                     Mx(MxInt).PD_Qje = Mx(MxInt).Dj
                     Mx(MxInt).Bz = MyProg.Mdl_公共子程序.OC_DbFiledVal_Ret_StrVal(recMX("备注"))
-                    ' Unlike the other columns, this value is assigned without the DBNull-handling
+                    ' Like the other columns, this value is assigned through the DBNull-handling
                     ' helper.
-                    Mx(MxInt).Already_Cksl = recMX("已出库数量")
+                    Mx(MxInt).Already_Cksl = MyProg.Mdl_公共子程序.OC_DbFiledVal_Ret_DecimalVal(recMX("已出库数量"))
                     Mx(MxInt).YqDhRq = MyProg.Mdl_公共子程序.OC_DbFiledVal_Ret_StrVal(recMX("要求到货日期"))
                     Mx(MxInt).SjDhRq = MyProg.Mdl_公共子程序.OC_DbFiledVal_Ret_StrVal(recMX("实际到货日期"))
 
