@@ -89,8 +89,8 @@ Partial Public Class FrmSet_In_old_mdb
                     .Hjsl = OC_DbFiledVal_Ret_DecimalVal(rsOld("合计数量"))
                     .Hjje = OC_DbFiledVal_Ret_DecimalVal(rsOld("合计金额"))
                     .Hjzl = 0
-                    .QDDD = rsOld("签订地点")
-                    .Other_ydsx = rsOld("其它约定事项")
+                    .QDDD = OC_DbFiledVal_Ret_StrVal(rsOld("签订地点"))
+                    .Other_ydsx = OC_DbFiledVal_Ret_StrVal(rsOld("其它约定事项"))
                 End With
                 ' Starts at -1 so the first detail row lands at index 0. Three detail rows give
                 ' indexes 0 to 2, an array of length 3.
@@ -190,8 +190,8 @@ Partial Public Class FrmSet_In_old_mdb
                     .Hjsl = OC_DbFiledVal_Ret_DecimalVal(rsOld("合计数量"))
                     .Hjje = OC_DbFiledVal_Ret_DecimalVal(rsOld("合计金额"))
                     .Hjzl = 0
-                    .QDDD = rsOld("签订地点")
-                    .Other_ydsx = rsOld("其它约定事项")
+                    .QDDD = OC_DbFiledVal_Ret_StrVal(rsOld("签订地点"))
+                    .Other_ydsx = OC_DbFiledVal_Ret_StrVal(rsOld("其它约定事项"))
                 End With
                 Cnt_mx = -1
                 Do While rsOld_Cgddmx.Read()
@@ -307,8 +307,8 @@ Partial Public Class FrmSet_In_old_mdb
                     MxbArr_Cgddmx(Cnt_mx).PD_Qje = MxbArr_Cgddmx(Cnt_mx).Dj
                     MxbArr_Cgddmx(Cnt_mx).Bz = OC_DbFiledVal_Ret_StrVal(rsOld_Cgddmx("备注"))
                     MxbArr_Cgddmx(Cnt_mx).Already_Cksl = OC_DbFiledVal_Ret_DecimalVal(rsOld_Cgddmx("已入库数量"))
-                    MxbArr_Cgddmx(Cnt_mx).YqDhRq = OC_DbFiledVal_Ret_DecimalVal(rsOld_Cgddmx("要求到货日期"))
-                    MxbArr_Cgddmx(Cnt_mx).SjDhRq = OC_DbFiledVal_Ret_DecimalVal(rsOld_Cgddmx("实际到货日期"))
+                    MxbArr_Cgddmx(Cnt_mx).YqDhRq = OC_DbFiledVal_Ret_StrVal(rsOld_Cgddmx("要求到货日期"))
+                    MxbArr_Cgddmx(Cnt_mx).SjDhRq = OC_DbFiledVal_Ret_StrVal(rsOld_Cgddmx("实际到货日期"))
                 Loop
                 MyDJ.Mdl_金额_收款单_付款单.Ywdj_Add(tagYwdj, MxbArr_Cgddmx, Nothing)
             Loop
@@ -364,7 +364,7 @@ Partial Public Class FrmSet_In_old_mdb
                 tagDj.Jsfs = rsOld("结算方式")
                 tagDj.Jsr = OC_DbFiledVal_Ret_StrVal(rsOld("经手人"))
                 tagDj.Rq = CDate(rsOld("日期")).ToString(OC_format_Date) & " 00:00:01"
-                tagDj.Bz = rsOld("备注")
+                tagDj.Bz = OC_DbFiledVal_Ret_StrVal(rsOld("备注"))
 
                 '2、将收款单、付款单、预收款单、预付款单（包含正常单据、作废的单据）写入业务流水表(除预付款单时负值外，其余都是正值)
                 MyDJ.Mdl_金额_收款单_付款单.Skd_Fkd_Add(tagDj)
