@@ -45,7 +45,7 @@ Partial Public Class FrmSet_In_old_mdb
                 Dim OC_KTemp_日期 As Date = rs.Item("日期")
                 ' Only the date is kept; the time is always set to 00:00:01.
                 MX.Rq = CDate(OC_KTemp_日期.ToString(OC_format_Date) & " 00:00:01")
-                MX.Bz = rs.Item("备注")
+                MX.Bz = MyProg.Mdl_公共子程序.OC_DbFiledVal_Ret_StrVal(rs.Item("备注"))
                 MyDJ.Mdl_金额_收款单_付款单.Skd_Fkd_Add(MX)
 
                 Dim MX_je As MyDJ.Mdl_金额_收款单_付款单._DJStruct_Jeb
@@ -249,7 +249,7 @@ Partial Public Class FrmSet_In_old_mdb
 
                     ZBMX_MX(fldIndex).PD_ykje = CDec(rs_mx.Item("调价金额"))
 
-                    ZBMX_ZB.Hjcbje = ZBMX_ZB.Hjcbje + (ZBMX_MX(fldIndex).je)
+                    ZBMX_ZB.Hjcbje = ZBMX_ZB.Hjcbje + (ZBMX_MX(fldIndex).cbje)
                     ZBMX_ZB.Hjpd_Ykje = ZBMX_ZB.Hjpd_Ykje + (ZBMX_MX(fldIndex).PD_ykje)
                 Loop
 
