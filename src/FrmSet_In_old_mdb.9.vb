@@ -113,6 +113,11 @@ Partial Public Class FrmSet_In_old_mdb
                     _DJMX(i).Dpzl = 0
                     _DJMX(i).Zlxj = 0
 
+                End While
+
+                MyDJ.Mdl_金额_收款单_付款单.Ywdj_Add(_DJZB, _DJMX, Nothing)
+
+                For i = 0 To UBound(_DJMX)
                     ' SP.Kcdtb is one shared record reused for every line of every order. Each
                     ' field is reassigned before each post so values from the previous line or
                     ' order don't carry over.
@@ -135,12 +140,10 @@ Partial Public Class FrmSet_In_old_mdb
                     SP.Kcdtb.Gh = _DJZB.Zdr
                     SP.Kcdtb.Jqbh = _DJZB.Jqbh
                     SP.Kcdtb.PC = _DJMX(i).Pc
-                    ' Stock entries are posted as each line is read. The order and its lines are
-                    ' saved only after the last line, at Ywdj_Add.
+                    ' Stock entries are posted only after the order and its lines are saved at
+                    ' Ywdj_Add.
                     SP.kcdtb_add_And_AddKcSL(SP.Kcdtb)
-                End While
-
-                MyDJ.Mdl_金额_收款单_付款单.Ywdj_Add(_DJZB, _DJMX, Nothing)
+                Next
 
             Loop
 
@@ -242,8 +245,11 @@ Partial Public Class FrmSet_In_old_mdb
                     _DJMX(i).cbje = _DJMX(i).je
                     _DJMX(i).Dpzl = 0
                     _DJMX(i).Zlxj = 0
+                End While
 
+                MyDJ.Mdl_金额_收款单_付款单.Ywdj_Add(_DJZB, _DJMX, Nothing)
 
+                For i = 0 To UBound(_DJMX)
                     SP.Kcdtb.Ywlx = _DJZB.Ywlx
                     SP.Kcdtb.Djbh = _DJZB.Djbh
                     SP.Kcdtb.Dwlx = _DJZB.Dwlx
@@ -262,10 +268,7 @@ Partial Public Class FrmSet_In_old_mdb
                     SP.Kcdtb.Jqbh = _DJZB.Jqbh
                     SP.Kcdtb.PC = _DJMX(i).Pc
                     SP.kcdtb_add_And_AddKcSL(SP.Kcdtb)
-
-                End While
-
-                MyDJ.Mdl_金额_收款单_付款单.Ywdj_Add(_DJZB, _DJMX, Nothing)
+                Next
 
                 Dim _JeB As New MyDJ.Mdl_金额_收款单_付款单._DJStruct_Jeb
                 _JeB.Djbh = _DJZB.Djbh
