@@ -69,6 +69,7 @@ Public Class frmprndgv
                                 Return False
                             End If
                             PrnRowNum = PrnRowNum + 1
+                            If PrnRowNum > PrnRow.GetUpperBound(0) Then ReDim Preserve PrnRow(PrnRowNum)
                             PrnRow(PrnRowNum) = j
                         Next
                     End If
@@ -86,6 +87,7 @@ Public Class frmprndgv
                             Return False
                         End If
                         PrnRowNum = PrnRowNum + 1
+                        If PrnRowNum > PrnRow.GetUpperBound(0) Then ReDim Preserve PrnRow(PrnRowNum)
                         PrnRow(PrnRowNum) = str_arr(i)
                     End If
                 End If
@@ -131,7 +133,7 @@ Public Class frmprndgv
     ''' enabled, so once disabled it stays disabled.
     ''' </summary>
     Private Sub frmprndgv_Activated(sender As Object, e As EventArgs) Handles MyBase.Activated
-        btnprn.Enabled = OC_Check_Ygqx("打印、导出", False, "")
+        btnprn.Enabled = OC_Check_Ygqx("打印、导出", False, "") And PrinterSettings.InstalledPrinters.Count > 0
         If btnoutxls.Enabled Then
             btnoutxls.Enabled = OC_Check_Ygqx("打印、导出", False, "")
         End If
@@ -430,8 +432,7 @@ NEXT_I:
             Dt_Add_ColAndVal_Str(PRNTABLEPARA, "行高倍数", NudRowHeighBs.Value.ToString())
 
 
-            Dim report As FastReport.Report
-            report = New FastReport.Report()
+            Using report As New FastReport.Report()
             report.Load(LOC_Str_PrnFile_Report)
             ' The report gets the tables 表格, 列宽, 对齐 and 参数 by these names.
             report.RegisterData(PRNDS)
@@ -480,6 +481,7 @@ NEXT_I:
                         MessageBox.Show("导出文件失败！" & vbCrLf & ex.Message)
                     End Try
             End Select
+            End Using
 
         Catch ex As Exception
             MessageBox.Show("打印失败！" & vbCrLf & ex.Message)
@@ -687,13 +689,14 @@ NEXT_I:
             MessageBox.Show("请先选择表格中要上移的行!")
             Exit Sub
         End If
-        If DGVPRNCOL.SelectedRows(0).Index = 0 Then
+        Dim DT As DataTable = New DataTable
+        DT = DGVPRNCOL.DataSource
+        Dim CurIndex As Integer = DT.Rows.IndexOf(CType(DGVPRNCOL.SelectedRows(0).DataBoundItem, DataRowView).Row)
+        DT.DefaultView.Sort = ""
+        If CurIndex = 0 Then
             MessageBox.Show("已经到最顶行！")
             Exit Sub
         End If
-        Dim CurIndex As Integer = DGVPRNCOL.SelectedRows(0).Index
-        Dim DT As DataTable = New DataTable
-        DT = DGVPRNCOL.DataSource
         Dim Dr As DataRow
         ' Values are copied out before the row is removed, then put back as a new row one place
         ' higher.
@@ -718,13 +721,14 @@ NEXT_I:
             MessageBox.Show("请先选择表格中要下移的行!")
             Exit Sub
         End If
-        If DGVPRNCOL.SelectedRows(0).Index = DGVPRNCOL.RowCount - 1 Then
+        Dim DT As DataTable = New DataTable
+        DT = DGVPRNCOL.DataSource
+        Dim CurIndex As Integer = DT.Rows.IndexOf(CType(DGVPRNCOL.SelectedRows(0).DataBoundItem, DataRowView).Row)
+        DT.DefaultView.Sort = ""
+        If CurIndex = DT.Rows.Count - 1 Then
             MessageBox.Show("已经到最末尾行！")
             Exit Sub
         End If
-        Dim CurIndex As Integer = DGVPRNCOL.SelectedRows(0).Index
-        Dim DT As DataTable = New DataTable
-        DT = DGVPRNCOL.DataSource
         Dim Dr As DataRow
         Dim col_0 As Boolean = DT.Rows(CurIndex).Item(0)
         Dim col_1 As String = DT.Rows(CurIndex).Item(1)
