@@ -115,6 +115,7 @@ Public Class Frmsys_re_Creat
                 sp1.SP_Set_QCSL(myrd("产品编号"), myrd("仓库"), myrd("数量"), False)
 
             End While
+            myrd.Close()
             CNmain.RunSql("update 仓库 set 数量=数量/2 ")
             CNmain.RunSql("update 产品信息 set 数量=数量/2 ")
 
