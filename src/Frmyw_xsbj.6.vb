@@ -5,6 +5,7 @@ Partial Public Class frmyw_xsbj
     Inherits System.Windows.Forms.Form
 
     Private Sub 导入ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 导入ToolStripMenuItem.Click
+        If DGV.CurrentRow Is Nothing Then MsgBox("请先在表格中选中一行！", MsgBoxStyle.Information) : Exit Sub
         Dim MyInDataRet As New Class_MyInData
         Dim FrmInData As frmIn_Data
         FrmInData = New frmIn_Data("销售报价", MyInDataRet)
@@ -14,7 +15,9 @@ Partial Public Class frmyw_xsbj
         If FrmInData.Top + FrmInData.Height > Screen.PrimaryScreen.Bounds.Height Then
             FrmInData.Top = Screen.PrimaryScreen.Bounds.Height - FrmInData.Height - 50
         End If
-        If FrmInData.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
+        Dim InDataRet As Windows.Forms.DialogResult = FrmInData.ShowDialog()
+        FrmInData.Dispose()
+        If InDataRet <> Windows.Forms.DialogResult.OK Then Exit Sub
         导入增加行(Me.DGV.CurrentRow.Index, MyInDataRet, True)
     End Sub
     ''' <summary>
@@ -25,13 +28,14 @@ Partial Public Class frmyw_xsbj
     Public Function 导入增加行(ByVal Start_Row As Integer, ByRef MyInData As Class_MyInData, ByVal Prompt_Flag As Boolean) As Boolean
         '目标是用导入的前几条记录更新表格，如果表格不足，则插入行.并设置其他要素行。
         '粘贴最后一行能够导入的行,可能会形成纯删除插入的行
+        Dim MyProc As frmproc_in = Nothing
         Try
             If MyInData.IN_Rec_num = -1 Then Return False
             ' Moving the current cell and calling EndEdit commits any pending cell edit before
             ' rows are inserted.
             Me.DGV.CurrentCell = Me.DGV.Rows(Me.DGV.CurrentRow.Index).Cells("规格型号")
             Me.DGV.EndEdit()
-            Dim MyProc As New frmproc_in(1, MyInData.IN_Rec_num + 1)
+            MyProc = New frmproc_in(1, MyInData.IN_Rec_num + 1)
             MyProc.Show(Me)
             MyInData.InData_Err_Init()
             If MyInData.IN_Ret_Dwlx = "客户" And MyInData.IN_Ret_Dwbh <> "" Then Uc_kh1.SetBh(MyInData.IN_Ret_Dwbh)
@@ -91,6 +95,8 @@ Partial Public Class frmyw_xsbj
             ' last record index before the report.
             If j > MyInData.IN_Rec_num Then
                 j = MyInData.IN_Rec_num
+            Else
+                j = j - 1
             End If
             If Prompt_Flag = True Then
                 MyInData.InData_Err_Disp_Report(j, "")
@@ -98,6 +104,7 @@ Partial Public Class frmyw_xsbj
 
             Return True
         Catch ex As Exception
+            If MyProc IsNot Nothing AndAlso Not MyProc.IsDisposed Then MyProc.Close()
             MessageBox.Show("导入记录数据失败!" & vbCrLf & ex.Message)
             Return False
         Finally
@@ -342,6 +349,7 @@ Partial Public Class frmyw_xsbj
 
         FrmIn = New frmInput_txm("销售报价", Me.Uc_kh1.GetBh, Me.DGV, "数量", "不含税单价")
         FrmIn.ShowDialog()
+        FrmIn.Dispose()
         ' The dialog can change any number of rows, so every row and then the totals are
         ' recomputed.
         For i = 0 To DGV.Rows.Count - 1
