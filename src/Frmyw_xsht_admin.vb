@@ -9,21 +9,21 @@ Public Class frmyw_xsht_admin
             llbwwcdj.Text = MyState.Mdl_state.Get_Djnum_NO_WC(Ywlx).ToString
             llbdshdj.Text = MyState.Mdl_state.Get_Djnum_DSH(Ywlx).ToString
             Dim t1 As Date = Now, t2 As Date = Now
-            ' Builds today's window from 00:00:01 to 23:59:59 through implicit String-to-Date
+            ' Builds today's window from 00:00:00 to 23:59:59 through implicit String-to-Date
             ' conversion, so the OC_format_Date text must parse back as a date.
-            t1 = Now.ToString(OC_format_Date) & " 00:00:01"
+            t1 = Now.ToString(OC_format_Date) & " 00:00:00"
             t2 = Now.ToString(OC_format_Date) & " 23:59:59"
             llb1new.Text = MyState.Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, t1, t2).ToString
             llb1sh.Text = MyState.Mdl_state.Get_Djnum_Time_SH(Ywlx, t1, t2).ToString
             llb1wc.Text = MyState.Mdl_state.Get_Djnum_Time_WC(Ywlx, t1, t2).ToString
             ' The "last 3 days" are today plus the two before; t2 stays at today's end. If today
-            ' is the 10th, the window is the 8th 00:00:01 to the 10th 23:59:59.
-            t1 = Now.AddDays(-2).ToString(OC_format_Date) & " 00:00:01"
+            ' is the 10th, the window is the 8th 00:00:00 to the 10th 23:59:59.
+            t1 = Now.AddDays(-2).ToString(OC_format_Date) & " 00:00:00"
             llb3new.Text = MyState.Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, t1, t2).ToString
             llb3sh.Text = MyState.Mdl_state.Get_Djnum_Time_SH(Ywlx, t1, t2).ToString
             llb3wc.Text = MyState.Mdl_state.Get_Djnum_Time_WC(Ywlx, t1, t2).ToString
             ' -6 gives seven days counting today.
-            t1 = Now.AddDays(-6).ToString(OC_format_Date) & " 00:00:01"
+            t1 = Now.AddDays(-6).ToString(OC_format_Date) & " 00:00:00"
             llb7new.Text = MyState.Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, t1, t2).ToString
             llb7sh.Text = MyState.Mdl_state.Get_Djnum_Time_SH(Ywlx, t1, t2).ToString
             llb7wc.Text = MyState.Mdl_state.Get_Djnum_Time_WC(Ywlx, t1, t2).ToString
