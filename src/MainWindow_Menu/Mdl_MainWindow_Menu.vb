@@ -683,6 +683,7 @@ Module Mdl_MainWindow_Menu
 
         If wind Is Nothing OrElse wind.IsDisposed = True Then Exit Sub
         wind.ShowDialog()
+        wind.Dispose()
 
     End Sub
    
