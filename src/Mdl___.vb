@@ -438,6 +438,7 @@ Module Mdl_填充
         Else
             Fill_scgx(cmb, False)
         End If
+        rs.Close()
     End Sub
 #End Region
 
@@ -884,6 +885,7 @@ Module Mdl_填充
                 cmb.Items.Add(OC_DbFiledVal_Ret_StrVal(rs("名称")))
             Loop
         Catch ex As Exception
+            MsgBox("读取用户组出错！" & vbCrLf & vbCrLf & ex.Message, MsgBoxStyle.Critical)
         Finally
             ' rs can still be Nothing if RunSql failed before opening a reader, so it is checked
             ' before being closed.
