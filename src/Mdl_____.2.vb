@@ -557,6 +557,14 @@ Module Mdl_读系统表
         i = i + 1
         Para_Item_name(i) = "打印格式文件_盘点单"
         Para_Item_val(i) = LOC_Str_PrnFile_Pdd
+        '
+        i = i + 1
+        Para_Item_name(i) = "打印格式文件_生产到货单"
+        Para_Item_val(i) = LOC_Str_PrnFile_scrkdhd
+        '
+        i = i + 1
+        Para_Item_name(i) = "打印格式文件_生产验收单"
+        Para_Item_val(i) = LOC_Str_PrnFile_scrkys
         ''
         i = i + 1
         Para_Item_name(i) = "打印格式文件_生产入库单"
@@ -573,6 +581,14 @@ Module Mdl_读系统表
         i = i + 1
         Para_Item_name(i) = "打印格式文件_外加工出库单"
         Para_Item_val(i) = LOC_Str_PrnFile_Wjgckd
+        '
+        i = i + 1
+        Para_Item_name(i) = "打印格式文件_外加工到货单"
+        Para_Item_val(i) = LOC_Str_PrnFile_wjgdhd
+        '
+        i = i + 1
+        Para_Item_name(i) = "打印格式文件_外加工验收单"
+        Para_Item_val(i) = LOC_Str_PrnFile_wjgys
         '
         i = i + 1
         Para_Item_name(i) = "打印格式文件_外加工入库单"
@@ -1384,6 +1400,14 @@ Module Mdl_读系统表
         Para_Item_val(i) = LOA_Str_sendmessage_Pdd
 
         i = i + 1
+        Para_Item_name(i) = "消息推送_生产到货单"
+        Para_Item_val(i) = LOA_Str_sendmessage_scrkdhd
+
+        i = i + 1
+        Para_Item_name(i) = "消息推送_生产验收单"
+        Para_Item_val(i) = LOA_Str_sendmessage_scrkys
+
+        i = i + 1
         Para_Item_name(i) = "消息推送_生产入库单"
         Para_Item_val(i) = LOA_Str_sendmessage_Scrkd
 
@@ -1394,6 +1418,14 @@ Module Mdl_读系统表
         i = i + 1
         Para_Item_name(i) = "消息推送_外加工出库单"
         Para_Item_val(i) = LOA_Str_sendmessage_Wjgckd
+
+        i = i + 1
+        Para_Item_name(i) = "消息推送_外加工到货单"
+        Para_Item_val(i) = LOA_Str_sendmessage_wjgdhd
+
+        i = i + 1
+        Para_Item_name(i) = "消息推送_外加工验收单"
+        Para_Item_val(i) = LOA_Str_sendmessage_wjgys
 
 
         i = i + 1
