@@ -360,7 +360,7 @@ Partial Module Mdl_软件更新
             UpDB.RunSql("select * from 单据编号定义 where 单据类型='采购到货单'", myReader)
             If myReader.HasRows = False Then
                 If IsNothing(myReader) = False Then myReader.Close()
-                UpDB.RunSql("insert into 单据编号定义 (序号,单据类型,前缀,中间,流水号位数,当前流水号) values (34,'采购到货单','DH','',6,1)")
+                UpDB.RunSql("insert into 单据编号定义 (序号,单据类型,前缀,中间,流水号位数,当前流水号) values (35,'采购到货单','DH','',6,1)")
             End If
             '******************************************
             '判断是否有员工新用户组数据表,增加一个权限转换过程
@@ -1344,6 +1344,7 @@ Partial Module Mdl_软件更新
                 UpDB.DB_Table_add("结算方式", ZY_JSql_field, ZY_JSql_Type)
                 ' Settlement methods are copied from the 结算方式 items in 类别, keeping their 顺序, each
                 ' with 金额 0.
+                If IsNothing(myReader) = False Then myReader.Close()
                 UpDB.RunSql("select 顺序, 类别 from 类别 where 项目='结算方式' order by 顺序", myReader)
                 While myReader.Read = True
                     UpDB.RunSql("insert into 结算方式 (顺序,名称,金额) values (" & myReader("顺序") & ",'" & Sql_Str(myReader("类别")) & "',0)")
