@@ -307,14 +307,16 @@ Partial Module Mdl_软件更新
             End If
             If b = True Then
                 Dim rst2 As OleDbDataReader = Nothing
+                Dim db As MyDB = Nothing
+                Dim aa As Boolean = False
                 Try
                     ' The bundle is looked up next to the executable. If the file is absent,
                     ' nothing is reloaded, and the marker check asks again on the next run.
                     Sys_Mdb_PathFilename2 = Application.StartupPath & "\upsys1022.mdb"
                     If System.IO.File.Exists(Sys_Mdb_PathFilename2) = True Then
 
-                        Dim db As New MyDB
-                        Dim aa As Boolean = False
+                        db = New MyDB
+                        aa = False
                         aa = db.OpenDb("access", Sys_Mdb_PathFilename2, "admin", Mdb_Pass, "")
 
                         If aa = True Then
@@ -350,6 +352,7 @@ Partial Module Mdl_软件更新
                     ' rst2 belongs only to the bundle connection and is closed here whether the
                     ' copy finished or not.
                     If Not IsNothing(rst2) Then rst2.Close()
+                    If aa = True Then db.Close()
 
                 End Try
             End If
