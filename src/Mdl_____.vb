@@ -274,7 +274,7 @@ Module Mdl_全局变量
     ''' Up to eight decimals with trailing zeros dropped, so 1.50 shows as 1.5.
     ''' </summary>
     Public OC_format_Num As String = "0.########"
-    Public OC_format_HSL_Xsd As String = "0..########"""
+    Public OC_format_HSL_Xsd As String = "0.########"
 
     ''' <summary>
     ''' Pads to six digits, so 42 becomes 000042. Larger numbers print in full.
