@@ -50,8 +50,7 @@ Module Mdl_单据编号
                 Return False
             End If
             Dim New_DJ_Currlsh = CInt(DJ_Currlsh_Str) + 1 '转为数字，+1,设置为新的流水号
-            Update_DJ_Currlsh(Ywlx, New_DJ_Currlsh) '更新数据库中的当前流水号
-            Return True
+            Return Update_DJ_Currlsh(Ywlx, New_DJ_Currlsh) '更新数据库中的当前流水号
         Catch ex As Exception
             MessageBox.Show("更新单据的流水号失败!" & vbCrLf & ex.Message)
             Return False
@@ -198,7 +197,7 @@ Module Mdl_单据编号
             Return True
         Catch ex As Exception
             MessageBox.Show("检测单据编号是否存在失败！" & vbCrLf & ex.Message)
-            Return False
+            Throw
         Finally
             If IsNothing(Drd) = False Then
                 Drd.Close()
