@@ -64,7 +64,7 @@ RECONNECT:
     End Function
 
     Public Function Mdb_Db_Select(ByVal PanBak_Show_Flag As Boolean, ByVal Btnrestore_Show_Flag As Boolean, ByVal NewDbType As String) As Boolean
-        Dim frmset_db_select_mdb_form_show As New frmset_db_select_Mdb(NewDbType)
+        Using frmset_db_select_mdb_form_show As New frmset_db_select_Mdb(NewDbType)
         frmset_db_select_mdb_form_show.btnclose.Visible = True
         frmset_db_select_mdb_form_show.FormBorderStyle = FormBorderStyle.FixedDialog
         frmset_db_select_mdb_form_show.panbak.Visible = PanBak_Show_Flag
@@ -81,11 +81,12 @@ RECONNECT:
         Else
             Return False
         End If
+        End Using
 
     End Function
 
     Public Function SQL_Db_Select(ByVal NewDbType As String) As Boolean
-        Dim frmSet_db_select_SQL_form_show As New frmSet_db_select_SQL(NewDbType)
+        Using frmSet_db_select_SQL_form_show As New frmSet_db_select_SQL(NewDbType)
         frmSet_db_select_SQL_form_show.btnclose.Visible = True
         frmSet_db_select_SQL_form_show.FormBorderStyle = FormBorderStyle.FixedDialog
         frmSet_db_select_SQL_form_show.StartPosition = FormStartPosition.CenterScreen
@@ -95,6 +96,7 @@ RECONNECT:
         Else
             Return False
         End If
+        End Using
 
     End Function
 
