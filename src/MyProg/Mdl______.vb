@@ -92,10 +92,14 @@ Partial Module Mdl_公共子程序
             Do While ofd.Read
                 ' Each new warehouse line starts with zero quantity and zero loss, so running this
                 ' again only adds products that are still missing.
-                strsql = "insert into 仓库(产品编号,仓库,数量,报损数) values ('" & ofd("产品编号") & "','" & Replace(ckname, "'", "''") & "',0,0)"
+                strsql = "insert into 仓库(产品编号,仓库,数量,报损数) values ('" & Replace(ofd("产品编号").ToString, "'", "''") & "','" & Replace(ckname, "'", "''") & "',0,0)"
                 CNmain.RunSql(strsql)
             Loop
         Catch ex As Exception
+        Finally
+            If Not IsNothing(ofd) Then
+                ofd.Close()
+            End If
         End Try
     End Sub
     ''' <summary>
@@ -128,6 +132,10 @@ Partial Module Mdl_公共子程序
             Loop
         Catch ex As Exception
             MessageBox.Show("设置结款状态信息失败!" & vbCrLf & vbCrLf & ex.Message)
+        Finally
+            If Not IsNothing(ofd) Then
+                ofd.Close()
+            End If
         End Try
     End Sub
 
@@ -262,7 +270,7 @@ LastOfWhile:
     Public Function OC_Get_lb_SonBH(ByVal lbmc As String, ByVal Item_Type As String) As String
         ' The category itself is always included, so an unknown name or an empty project still
         ' yields a usable IN list of one value.
-        OC_Get_lb_SonBH = "'" & lbmc & "'"
+        OC_Get_lb_SonBH = "'" & Replace(lbmc, "'", "''") & "'"
         If Item_Type = "" Then Exit Function
         Dim ofd As System.Data.OleDb.OleDbDataReader = Nothing
         Try
@@ -286,7 +294,7 @@ LastOfWhile:
                     If ofd("类别层次") <= LowrType Then
                         GoTo LastOfWhile
                     Else
-                        OC_Get_lb_SonBH = OC_Get_lb_SonBH & ",'" & ofd("类别").ToString & "'"
+                        OC_Get_lb_SonBH = OC_Get_lb_SonBH & ",'" & Replace(ofd("类别").ToString, "'", "''") & "'"
                     End If
                 End If
             Loop
