@@ -1,4 +1,5 @@
 Imports System.Data.OleDb
+Imports System.Text.RegularExpressions
 
 Public Class MyDB
     Private sDbType As String
@@ -44,7 +45,7 @@ Public Class MyDB
         Case "SQLExpress", "mdf" 'SQLExpress
             ' This uses Windows authentication, so DBUser and DBPwd are ignored. ADO.NET replaces
             ' |DataDirectory| with the application's data directory.
-            sConnString = String.Format("Server={0};Initial Catalog=|DataDirectory|\{1};Integrated Security=SSPI;connect Timeout=" & MyVal.Mdl_全局常量.TimeOut_Connect.ToString & ";", DBServer, DBName)
+            sConnString = String.Format("Server={0};AttachDbFilename=|DataDirectory|\{1};Integrated Security=SSPI;connect Timeout=" & MyVal.Mdl_全局常量.TimeOut_Connect.ToString & ";", DBServer, DBName)
             odb = New DBSqlServer(sConnString, sDbType)
         Case "Excel" 'Excel
             ' Only this case catches errors. Any failure here is treated as a missing data engine
@@ -287,23 +288,26 @@ Public Class DBOleDB
             End If
 
         Else
-            ' Replacements here are plain text over the whole statement, so True, true, False and
-            ' false become 1 and 0 wherever they appear.
+            ' True, true, False and false become 1 and 0 only as whole words outside quoted text
+            ' and bracketed or double-quoted names.
             If SqlStr.IndexOf("0.###") >= 0 Then
                 RetStr = SqlStr
             Else
                 RetStr = SqlStr.Replace("###", "'")
             End If
-            RetStr = RetStr.Replace("True", "1")
-            RetStr = RetStr.Replace("true", "1")
-            RetStr = RetStr.Replace("False", "0")
-            RetStr = RetStr.Replace("false", "0")
+            RetStr = Replace_BoolWords(RetStr)
         End If
         ' For every database type, "delete * " is reduced to "delete ", so callers may write
         ' either form.
         RetStr = RetStr.Replace("delete * ", "delete ")
 
         Return RetStr
+    End Function
+
+    Private Shared Function Replace_BoolWords(ByVal SqlStr As String) As String
+        Return Regex.Replace(SqlStr, "'(?:[^']|'')*'|""[^""]*""|\[[^\]]*\]|\b(?:True|true|False|false)\b",
+            Function(m As Match) If(m.Value.StartsWith("'") OrElse m.Value.StartsWith("""") OrElse m.Value.StartsWith("["),
+                m.Value, If(m.Value.StartsWith("T") OrElse m.Value.StartsWith("t"), "1", "0")))
     End Function
 
 #Region "Run Sql"
