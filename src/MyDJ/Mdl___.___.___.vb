@@ -441,7 +441,7 @@ Namespace MyDJ
                                         ByVal DJ_TYPE As String) As String
 
             If djbh Is Nothing Then
-                Return False
+                Return ""
             End If
 
             Dim DbComm As OleDbDataReader = Nothing
