@@ -163,9 +163,9 @@ Partial Module Mdl_金额_收款单_付款单
 
             Select Case Ywlx
                 Case "收款单", "付款单"
-                    Kh_Je = DrJeb("金额")
+                    Kh_Je = OC_DbFiledVal_Ret_DecimalVal(DrJeb("金额")) * -1
                 Case "预收款单", "预付款单"
-                    Kh_yfk_Je = DrJeb("金额")
+                    Kh_yfk_Je = OC_DbFiledVal_Ret_DecimalVal(DrJeb("金额")) * -1
                 Case Else
                     Gys_Je = DrJeb("金额")
 
@@ -210,7 +210,11 @@ Partial Module Mdl_金额_收款单_付款单
                 Dim Skje As Decimal = OC_DbFiledVal_Ret_DecimalVal(DrJeb("金额"))
 
                 Select Case DrJeb("业务类型")
-                    Case "收款单", "付款单", "预收款单", "预付款单"
+                    Case "收款单", "预收款单"
+                        If Jsfs_Je_Chg(JSkh, Skje) = False Then
+                            Return False
+                        End If
+                    Case "付款单", "预付款单"
                         If Jsfs_Je_Chg(JSkh, Skje * -1) = False Then
                             Return False
                         End If
@@ -256,6 +260,7 @@ Partial Module Mdl_金额_收款单_付款单
     Function Qtsr_Fyzc_Add(DjZb As _DJStruct_Qtsr_Fyzc, DjMx() As _DJStruct_Qtsr_Fyzc_MX) As Boolean
         Try
 
+            DjZb.Shr = ""
             DjZb.Shrq = ""
             DjZb.Zfr = ""
             DjZb.Zfrq = ""
