@@ -151,27 +151,28 @@ Partial Module Mdl_金额_收款单_付款单
                     '更新 生产任务单明细 的已入库的数量
                     Scrwd_Update_Already_rksl(update_scrwd_djbh, cpbh, sl, True)
                     Dim rk_state As Boolean = Scrwd_check_rk_state(update_scrwd_djbh)
-                    ' Both the partial and the full branch go ahead only when
-                    ' LOA_Str_state_xsdd_set_scrwd_bfrk is non-empty.
+                    ' Each status is set only when its own setting is non-empty: the production
+                    ' task's by LOA_Str_state_scrwd_set_scrkd_bfrk or _qbrk, the sales order's by
+                    ' LOA_Str_state_xsdd_set_scrwd_bfrk or _qbrk.
                     If rk_state = False Then
-                        If LOA_Str_state_xsdd_set_scrwd_bfrk <> "" Then
+                        If LOA_Str_state_scrwd_set_scrkd_bfrk <> "" Then
 
                             Ywdj_Set_DjZT(update_scrwd_djbh, "生产任务单", LOA_Str_state_scrwd_set_scrkd_bfrk, YwdjType, YwdjDjbh)
-
-                            ' The sales order status is recorded against the production task, not
-                            ' this inbound document.
-                            If update_xsdd_djbh(0) <> "" Then _
-                                Ywdj_Set_DjZT(update_xsdd_djbh(0), "销售订单", LOA_Str_state_xsdd_set_scrwd_bfrk, _
-                                "生产任务单", update_scrwd_djbh)
                         End If
+
+                        ' The sales order status is recorded against the production task, not
+                        ' this inbound document.
+                        If update_xsdd_djbh(0) <> "" And LOA_Str_state_xsdd_set_scrwd_bfrk <> "" Then _
+                            Ywdj_Set_DjZT(update_xsdd_djbh(0), "销售订单", LOA_Str_state_xsdd_set_scrwd_bfrk, _
+                            "生产任务单", update_scrwd_djbh)
                     Else
-                        If LOA_Str_state_xsdd_set_scrwd_bfrk <> "" Then
+                        If LOA_Str_state_scrwd_set_scrkd_qbrk <> "" Then
                             Ywdj_Set_DjZT(update_scrwd_djbh, "生产任务单", LOA_Str_state_scrwd_set_scrkd_qbrk, YwdjType, YwdjDjbh)
-                            If update_xsdd_djbh(0) <> "" Then _
-                                Ywdj_Set_DjZT(update_xsdd_djbh(0), "销售订单", LOA_Str_state_xsdd_set_scrwd_qbrk, _
-                                       "生产任务单", update_scrwd_djbh)
-
                         End If
+                        If update_xsdd_djbh(0) <> "" And LOA_Str_state_xsdd_set_scrwd_qbrk <> "" Then _
+                            Ywdj_Set_DjZT(update_xsdd_djbh(0), "销售订单", LOA_Str_state_xsdd_set_scrwd_qbrk, _
+                                   "生产任务单", update_scrwd_djbh)
+
 
 
                     End If
@@ -200,6 +201,8 @@ Partial Module Mdl_金额_收款单_付款单
         Catch ex As Exception
             MessageBox.Show("从生产任务单中获取销售订单编号失败!" & vbNewLine & ex.Message)
             Return ""
+        Finally
+            If Not IsNothing(mytable) Then mytable.Close()
         End Try
     End Function
 
@@ -217,6 +220,8 @@ Partial Module Mdl_金额_收款单_付款单
         Catch ex As Exception
             MessageBox.Show("从采购订单,获取生产任务单号 失败!" & vbNewLine & ex.Message)
             Return ""
+        Finally
+            If Not IsNothing(mytable) Then mytable.Close()
         End Try
     End Function
 
