@@ -12,11 +12,15 @@ Namespace MyDJ
             Else
                 ' Only DialogResult.OK counts as a change. Closing the dialog any other way
                 ' returns False.
-                If frm.ShowDialog() = DialogResult.OK Then
-                    Return True
-                Else
-                    Return False
-                End If
+                Try
+                    If frm.ShowDialog() = DialogResult.OK Then
+                        Return True
+                    Else
+                        Return False
+                    End If
+                Finally
+                    frm.Dispose()
+                End Try
             End If
         End Function
 
@@ -27,11 +31,15 @@ Namespace MyDJ
             If frm Is Nothing OrElse frm.IsDisposed Then
                 Return False
             Else
-                If frm.ShowDialog() = DialogResult.OK Then
-                    Return True
-                Else
-                    Return False
-                End If
+                Try
+                    If frm.ShowDialog() = DialogResult.OK Then
+                        Return True
+                    Else
+                        Return False
+                    End If
+                Finally
+                    frm.Dispose()
+                End Try
             End If
         End Function
 
@@ -42,11 +50,15 @@ Namespace MyDJ
             If frm Is Nothing OrElse frm.IsDisposed Then
                 Return False
             Else
-                If frm.ShowDialog() = DialogResult.OK Then
-                    Return True
-                Else
-                    Return False
-                End If
+                Try
+                    If frm.ShowDialog() = DialogResult.OK Then
+                        Return True
+                    Else
+                        Return False
+                    End If
+                Finally
+                    frm.Dispose()
+                End Try
             End If
         End Function
 
