@@ -46,8 +46,8 @@ Partial Module Mdl_金额_收款单_付款单  '主要用于 客户 供应商
     End Sub
     Public Sub Ywdj_Zb_Init(ByRef ZB As _DJStruct_Ywdj_ZB)
         ZB.Ywlx = ""
-        ' A new header starts as already audited, while a new line starts as not audited.
-        ZB.Already_SH_Flag = True
+        ' A new header starts as not audited, as does a new line.
+        ZB.Already_SH_Flag = False
 
         ZB.Djbh = ""
         ZB.Dwlx = ""
@@ -399,8 +399,8 @@ Partial Module Mdl_金额_收款单_付款单  '主要用于 客户 供应商
     ''' </summary>
     Public Function Ywdj_ADD_GZD(ByVal GZD() As _DJStruct_GZD) As Boolean
         Try
-            ' A Nothing array is treated as nothing to save and returns True.
-            If IsNothing(GZD) Then Return True
+            ' A Nothing or empty array is treated as nothing to save and returns True.
+            If IsNothing(GZD) OrElse GZD.Length = 0 Then Return True
             For idx As Integer = 0 To GZD.GetUpperBound(0)
                 ' Items without an employee number are skipped.
                 If GZD(idx).Gh = "" Then Continue For
