@@ -22,6 +22,7 @@ Public Class Class_ConnectTest
     ''' checks.
     ''' </summary>
     Public Function ConnectTest(ByVal _DBType As String, ByVal _DBName As String, ByVal _DBUser As String, ByVal _DBPwd As String, ByVal _DBServer As String, Optional ByVal varTimeout As Decimal = 2) As Boolean
+        BgWorker1 = New BackgroundWorker
         AddHandler BgWorker1.DoWork, AddressOf Me.BgWorker1_DoWork
 
         DBType = _DBType
