@@ -162,7 +162,6 @@ Partial Module Mdl_公共子程序
         ret_Val = ret_Val.Replace("&13;", vbCr)
         ret_Val = ret_Val.Replace("&FXG;", String.Concat("\"))
         ret_Val = ret_Val.Replace("&2f;", String.Concat("/"))
-        ret_Val = ret_Val.Replace("&26;", "&")
         ret_Val = ret_Val.Replace("&22;", String.Concat(""""))
         ret_Val = ret_Val.Replace("&20;", " ")
         ret_Val = ret_Val.Replace("&3E;", ">")
@@ -179,6 +178,7 @@ Partial Module Mdl_公共子程序
         ret_Val = ret_Val.Replace("&29;", ")")
         ret_Val = ret_Val.Replace("&5B;", "[")
         ret_Val = ret_Val.Replace("&5D;", "]")
+        ret_Val = ret_Val.Replace("&26;", "&")
 
         Return ret_Val
     End Function
@@ -405,7 +405,7 @@ Partial Module Mdl_公共子程序
             ' Passing the index of the row being edited keeps it from matching itself; -1 checks
             ' every row.
             If r.Index = NoCheck_RowNum Then Continue For
-            If r.Cells(Colname).Value.ToString.ToUpper = Val.ToUpper Then Return True
+            If Convert.ToString(r.Cells(Colname).Value).ToUpper = Val.ToUpper Then Return True
         Next
         Return False
     End Function
