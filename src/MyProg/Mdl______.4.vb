@@ -71,6 +71,7 @@ Partial Friend Module Mdl_公共子程序
         Else
             Select_info = ""
         End If
+        Frm.Dispose()
 
 
     End Function
@@ -293,11 +294,11 @@ Partial Friend Module Mdl_公共子程序
                     ' Numbers and booleans go in unquoted; other non-date values are quoted with
                     ' single quotes doubled, so it's becomes 'it''s'.
                     If t Is GetType(Int32) OrElse t Is GetType(Decimal) Then
-                        Strsql &= " " & sr.Item(Str_Table_Field_Name(I)) & " ,"
+                        Strsql &= " " & If(sr.IsDBNull(sr.GetOrdinal(Str_Table_Field_Name(I))), "Null", sr.Item(Str_Table_Field_Name(I)).ToString) & " ,"
                     ElseIf t Is GetType(Boolean) Then
-                        Strsql &= " " & sr.Item(Str_Table_Field_Name(I)) & " ,"
+                        Strsql &= " " & If(sr.IsDBNull(sr.GetOrdinal(Str_Table_Field_Name(I))), "Null", sr.Item(Str_Table_Field_Name(I)).ToString) & " ,"
                     ElseIf t Is GetType(DateTime) Then
-                        Strsql &= "###" & sr.Item(Str_Table_Field_Name(I)).ToString.Chars(OC_format_DateTime) & "###,"
+                        Strsql &= "#" & Format(sr.Item(Str_Table_Field_Name(I)), OC_format_DateTime) & "#,"
                     Else
                         Strsql &= "'" & Replace(sr.Item(Str_Table_Field_Name(I)).ToString, "'", "''") & "',"
                     End If
@@ -335,11 +336,6 @@ Partial Friend Module Mdl_公共子程序
         Str_Table_Field_Name = Nothing
         Sou_Table_Field_Name = Nothing
         Try
-            ' With the flag set, the current table is emptied before rows from the file are added;
-            ' without it, rows are appended to what is there.
-            If Del_Owner_ALL_Rec_Flag Then
-                CNmain.RunSql(" delete * from " & TableName)
-            End If
             MdbCN.OpenDb("access", FN, "admin", Mdb_Pass, "")
             Str_Table_Field_Name = Get_MdbFN_ALL_Fields_Name(MdbCN, TableName)
             Sou_Table_Field_Name = Get_CNmain_ALL_Fields_Name(TableName)
@@ -348,6 +344,11 @@ Partial Friend Module Mdl_公共子程序
             If Not Compare_Arr_Samp(Sou_Table_Field_Name, Str_Table_Field_Name) Then
                 MessageBox.Show("表:" & TableName & " 不相同，请检查数据库是否是相同版本的软件生成的！")
                 Return False
+            End If
+            ' With the flag set, the current table is emptied before rows from the file are added;
+            ' without it, rows are appended to what is there.
+            If Del_Owner_ALL_Rec_Flag Then
+                CNmain.RunSql(" delete * from " & TableName)
             End If
 
             If (Not IsNothing(sr)) Then
@@ -368,11 +369,11 @@ Partial Friend Module Mdl_公共子程序
                     TableColType = sr.GetFieldType(sr.GetOrdinal(Sou_Table_Field_Name(I)))
                     Dim t As Type = TableColType
                     If t Is GetType(Int32) OrElse t Is GetType(Decimal) Then
-                        Strsql &= " " & sr.Item(Sou_Table_Field_Name(I)) & " ,"
+                        Strsql &= " " & If(sr.IsDBNull(sr.GetOrdinal(Sou_Table_Field_Name(I))), "Null", sr.Item(Sou_Table_Field_Name(I)).ToString) & " ,"
                     ElseIf t Is GetType(Boolean) Then
-                        Strsql &= " " & sr.Item(Sou_Table_Field_Name(I)) & " ,"
+                        Strsql &= " " & If(sr.IsDBNull(sr.GetOrdinal(Sou_Table_Field_Name(I))), "Null", sr.Item(Sou_Table_Field_Name(I)).ToString) & " ,"
                     ElseIf t Is GetType(DateTime) Then
-                        Strsql &= "###" & sr.Item(Sou_Table_Field_Name(I)).ToString.Chars(OC_format_DateTime) & "###,"
+                        Strsql &= "###" & Format(sr.Item(Sou_Table_Field_Name(I)), OC_format_DateTime) & "###,"
                     Else
                         Strsql &= "'" & Replace(sr.Item(Sou_Table_Field_Name(I)).ToString, "'", "''") & "',"
                     End If
