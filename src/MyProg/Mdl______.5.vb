@@ -140,6 +140,10 @@ Partial Module Mdl_公共子程序
                 Tmp_Ycol_Names(indexNumber) = Ycolname(ii)
             End If
         Next
+        If indexNumber < 0 Then
+            MessageBox.Show("表格中没有可显示的列！")
+            Exit Sub
+        End If
         ' With two or more candidates the user picks one, and cancelling the dialog charts
         ' nothing.
         If Tmp_Ycol_Names.GetUpperBound(0) >= 1 Then
@@ -276,7 +280,7 @@ nextRow:
             ' Moves a temporary document's history onto the formal number and prefixes each remark
             ' with the old number, so the earlier steps stay traceable. Only rows that match both
             ' the old number and the old type are changed.
-            SqlStr = "update 单据操作历史 set  单据类型='" & Replace(New_ywlx, "'", "''") & "',单据编号='" & Replace(New_Djbh, "'", "''") & "',备注='【这是待审核单号:" & Replace(Sou_djbh, "'", "''") & "的操作记录】'+备注 where 单据编号='" & Replace(Sou_djbh, "'", "''") & "' and 单据类型='" & Replace(Sou_ywlx, "'", "''") & "'"
+            SqlStr = "update 单据操作历史 set  业务类型='" & Replace(New_ywlx, "'", "''") & "',单据编号='" & Replace(New_Djbh, "'", "''") & "',备注='【这是待审核单号:" & Replace(Sou_djbh, "'", "''") & "的操作记录】'+备注 where 单据编号='" & Replace(Sou_djbh, "'", "''") & "' and 业务类型='" & Replace(Sou_ywlx, "'", "''") & "'"
             CNmain.RunSql(SqlStr)
             Return True
         Catch ex As Exception
