@@ -290,6 +290,7 @@ Partial Module Mdl_公共子程序
             Case Else
         End Select
         Frm_gsxx_SetGsxx_Windows.ShowDialog()
+        Frm_gsxx_SetGsxx_Windows.Dispose()
     End Sub
 
     '计算表格中单位2数量的合计
@@ -303,8 +304,8 @@ Partial Module Mdl_公共子程序
             hj = System.Decimal.Zero
             For Each row_dgv In dgv.Rows
                 ' Any exception during the loop returns zero for the whole grid, not a partial
-                ' sum. A cell whose Value is Nothing is one such case.
-                hj = hj + OC_DbFiledVal_Ret_DecimalVal(row_dgv.Cells("数量2").Value.ToString)
+                ' sum. A cell whose Value is Nothing is read as an empty string.
+                hj = hj + OC_DbFiledVal_Ret_DecimalVal(Convert.ToString(row_dgv.Cells("数量2").Value))
             Next
             Return hj
 
@@ -513,12 +514,12 @@ Partial Module Mdl_公共子程序
             End If
 
             cpbh_Str = ""
-            ' There is no exception handling here. A missing column or a cell whose Value is
-            ' Nothing raises to the caller, even for the menu items that use only the other value.
-            cpbh_Str = .CurrentRow.Cells("产品编号").Value.ToString
+            ' There is no exception handling here. A missing column raises to the caller, even
+            ' for the menu items that use only the other value.
+            cpbh_Str = Convert.ToString(.CurrentRow.Cells("产品编号").Value)
 
             cpmc_Str = ""
-            cpmc_Str = .CurrentRow.Cells("产品名称").Value.ToString
+            cpmc_Str = Convert.ToString(.CurrentRow.Cells("产品名称").Value)
             Select Case Object_Name
                 Case "查看商品"
                     Class_SP_Instance = New Class_SP
