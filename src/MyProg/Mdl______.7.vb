@@ -31,7 +31,7 @@ Partial Module Mdl_公共子程序
             ' through to Case Else and no window opens.
             Select Case Ywlx
                 Case "生产任务单"
-                    Dim frm As New frmyw_scrwd_find
+                    Using frm As New frmyw_scrwd_find
                     If frm Is Nothing Then Return ""
                     If frm Is Nothing OrElse frm.IsDisposed Then Return ""
                     ' Only element 0 of Select_djbh is ever read, so each window is put in the 单选
@@ -47,8 +47,9 @@ Partial Module Mdl_公共子程序
                     frm.Dispose()
                     ' Reached on Cancel, on any other dialog result, or on OK with nothing picked.
                     Return ""
+                    End Using
                 Case "生产流程表"
-                    Dim frm As New frmyw_sclcb_find
+                    Using frm As New frmyw_sclcb_find
                     If frm Is Nothing Then Return ""
                     If frm Is Nothing OrElse frm.IsDisposed Then Return ""
                     frm.Set_Window_Work_State("单选")
@@ -57,8 +58,9 @@ Partial Module Mdl_公共子程序
                     End If
                     frm.Dispose()
                     Return ""
+                    End Using
                 Case "采购询价"
-                    Dim frm As New frmyw_cgxj_find
+                    Using frm As New frmyw_cgxj_find
                     If frm Is Nothing Then Return ""
                     If frm Is Nothing OrElse frm.IsDisposed Then Return ""
                     frm.Set_Window_Work_State("单选")
@@ -67,8 +69,9 @@ Partial Module Mdl_公共子程序
                     End If
                     frm.Dispose()
                     Return ""
+                    End Using
                 Case "采购合同"
-                    Dim frm As New frmyw_cght_find
+                    Using frm As New frmyw_cght_find
                     If frm Is Nothing Then Return ""
                     If frm Is Nothing OrElse frm.IsDisposed Then Return ""
                     frm.Set_Window_Work_State("单选")
@@ -77,8 +80,9 @@ Partial Module Mdl_公共子程序
                     End If
                     frm.Dispose()
                     Return ""
+                    End Using
                 Case "采购订单"
-                    Dim frm As New frmyw_cgdd_find
+                    Using frm As New frmyw_cgdd_find
                     If frm Is Nothing Then Return ""
                     If frm Is Nothing OrElse frm.IsDisposed Then Return ""
                     frm.Set_Window_Work_State("单选")
@@ -87,8 +91,9 @@ Partial Module Mdl_公共子程序
                     End If
                     frm.Dispose()
                     Return ""
+                    End Using
                 Case "采购到货单"
-                    Dim frm As New frmyw_cgdhd_find
+                    Using frm As New frmyw_cgdhd_find
                     If frm Is Nothing Then Return ""
                     If frm Is Nothing OrElse frm.IsDisposed Then Return ""
                     frm.Set_Window_Work_State("单选")
@@ -97,8 +102,9 @@ Partial Module Mdl_公共子程序
                     End If
                     frm.Dispose()
                     Return ""
+                    End Using
                 Case "采购验收"
-                    Dim frm As New frmyw_cgys_find
+                    Using frm As New frmyw_cgys_find
                     If frm Is Nothing Then Return ""
                     If frm Is Nothing OrElse frm.IsDisposed Then Return ""
                     frm.Set_Window_Work_State("单选")
@@ -107,8 +113,9 @@ Partial Module Mdl_公共子程序
                     End If
                     frm.Dispose()
                     Return ""
+                    End Using
                 Case "采购入库单"
-                    Dim frm As New frmyw_cgrkd_Find
+                    Using frm As New frmyw_cgrkd_Find
                     If frm Is Nothing Then Return ""
                     If frm Is Nothing OrElse frm.IsDisposed Then Return ""
                     frm.Set_Window_Work_State("单选")
@@ -117,8 +124,9 @@ Partial Module Mdl_公共子程序
                     End If
                     frm.Dispose()
                     Return ""
+                    End Using
                 Case "销售报价"
-                    Dim frm As New frmyw_xsbj_find
+                    Using frm As New frmyw_xsbj_find
                     If frm Is Nothing Then Return ""
                     If frm Is Nothing OrElse frm.IsDisposed Then Return ""
                     frm.Set_Window_Work_State("单选")
@@ -127,8 +135,9 @@ Partial Module Mdl_公共子程序
                     End If
                     frm.Dispose()
                     Return ""
+                    End Using
                 Case "销售合同"
-                    Dim frm As New frmyw_xsht_find
+                    Using frm As New frmyw_xsht_find
                     If frm Is Nothing Then Return ""
                     If frm Is Nothing OrElse frm.IsDisposed Then Return ""
                     frm.Set_Window_Work_State("单选")
@@ -137,8 +146,9 @@ Partial Module Mdl_公共子程序
                     End If
                     frm.Dispose()
                     Return ""
+                    End Using
                 Case "销售订单"
-                    Dim frm As New frmyw_xsdd_find
+                    Using frm As New frmyw_xsdd_find
                     If frm Is Nothing Then Return ""
                     If frm Is Nothing OrElse frm.IsDisposed Then Return ""
                     frm.Set_Window_Work_State("单选")
@@ -147,8 +157,9 @@ Partial Module Mdl_公共子程序
                     End If
                     frm.Dispose()
                     Return ""
+                    End Using
                 Case "销售出库单"
-                    Dim frm As New frmyw_xsckd_find
+                    Using frm As New frmyw_xsckd_find
                     If frm Is Nothing Then Return ""
                     If frm Is Nothing OrElse frm.IsDisposed Then Return ""
                     frm.Set_Window_Work_State("单选")
@@ -157,8 +168,9 @@ Partial Module Mdl_公共子程序
                     End If
                     frm.Dispose()
                     Return ""
+                    End Using
                 Case "领料出库单"
-                    Dim frm As New frmyw_llckd_find
+                    Using frm As New frmyw_llckd_find
                     If frm Is Nothing Then Return ""
                     If frm Is Nothing OrElse frm.IsDisposed Then Return ""
                     frm.Set_Window_Work_State("单选")
@@ -167,8 +179,9 @@ Partial Module Mdl_公共子程序
                     End If
                     frm.Dispose()
                     Return ""
+                    End Using
                 Case "形态转换单"
-                    Dim frm As New frmyw_xtzhd_find
+                    Using frm As New frmyw_xtzhd_find
                     If frm Is Nothing Then Return ""
                     If frm Is Nothing OrElse frm.IsDisposed Then Return ""
                     frm.Set_Window_Work_State("单选")
@@ -177,8 +190,9 @@ Partial Module Mdl_公共子程序
                     End If
                     frm.Dispose()
                     Return ""
+                    End Using
                 Case "生产入库单"
-                    Dim frm As New frmyw_scrkd_find
+                    Using frm As New frmyw_scrkd_find
                     If frm Is Nothing Then Return ""
                     If frm Is Nothing OrElse frm.IsDisposed Then Return ""
                     frm.Set_Window_Work_State("单选")
@@ -187,8 +201,9 @@ Partial Module Mdl_公共子程序
                     End If
                     frm.Dispose()
                     Return ""
+                    End Using
                 Case "委托外加工单"
-                    Dim frm As New frmyw_wtwjgd_find
+                    Using frm As New frmyw_wtwjgd_find
                     If frm Is Nothing Then Return ""
                     If frm Is Nothing OrElse frm.IsDisposed Then Return ""
                     frm.Set_Window_Work_State("单选")
@@ -197,8 +212,9 @@ Partial Module Mdl_公共子程序
                     End If
                     frm.Dispose()
                     Return ""
+                    End Using
                 Case "外加工出库单"
-                    Dim frm As New frmyw_wjgckd_find
+                    Using frm As New frmyw_wjgckd_find
                     If frm Is Nothing Then Return ""
                     If frm Is Nothing OrElse frm.IsDisposed Then Return ""
                     frm.Set_Window_Work_State("单选")
@@ -207,8 +223,9 @@ Partial Module Mdl_公共子程序
                     End If
                     frm.Dispose()
                     Return ""
+                    End Using
                 Case "外加工入库单"
-                    Dim frm As New frmyw_wjgrkd_find
+                    Using frm As New frmyw_wjgrkd_find
                     If frm Is Nothing Then Return ""
                     If frm Is Nothing OrElse frm.IsDisposed Then Return ""
                     frm.Set_Window_Work_State("单选")
@@ -217,10 +234,11 @@ Partial Module Mdl_公共子程序
                     End If
                     frm.Dispose()
                     Return ""
+                    End Using
                 ' All four loan types share one search window. The type filter is fixed below
                 ' instead of being chosen by a separate window.
                 Case "借入", "借入还回", "借出", "借出还回"
-                    Dim frm As New frmyw_jq_find
+                    Using frm As New frmyw_jq_find
                     If frm Is Nothing Then Return ""
                     If frm Is Nothing OrElse frm.IsDisposed Then Return ""
                     frm.Set_Window_Work_State("单选")
@@ -249,8 +267,9 @@ Partial Module Mdl_公共子程序
                     End If
                     frm.Dispose()
                     Return ""
+                    End Using
                 Case "生产验收单"
-                    Dim frm As New frmyw_scrkys_find
+                    Using frm As New frmyw_scrkys_find
                     If frm Is Nothing Then Return ""
                     If frm Is Nothing OrElse frm.IsDisposed Then Return ""
                     frm.Set_Window_Work_State("单选")
@@ -259,8 +278,9 @@ Partial Module Mdl_公共子程序
                     End If
                     frm.Dispose()
                     Return ""
+                    End Using
                 Case "转仓单"
-                    Dim frm As New frmyw_zcd_find
+                    Using frm As New frmyw_zcd_find
                     If frm Is Nothing Then Return ""
                     If frm Is Nothing OrElse frm.IsDisposed Then Return ""
                     frm.Set_Window_Work_State("单选")
@@ -269,9 +289,10 @@ Partial Module Mdl_公共子程序
                     End If
                     frm.Dispose()
                     Return ""
+                    End Using
 
                 Case "调价单"
-                    Dim frm As New frmyw_chtjd_find
+                    Using frm As New frmyw_chtjd_find
                     If frm Is Nothing Then Return ""
                     If frm Is Nothing OrElse frm.IsDisposed Then Return ""
                     frm.Set_Window_Work_State("单选")
@@ -280,8 +301,9 @@ Partial Module Mdl_公共子程序
                     End If
                     frm.Dispose()
                     Return ""
+                    End Using
                 Case "外加工验收单"
-                    Dim frm As New frmyw_wjgys_find
+                    Using frm As New frmyw_wjgys_find
                     If frm Is Nothing Then Return ""
                     If frm Is Nothing OrElse frm.IsDisposed Then Return ""
                     frm.Set_Window_Work_State("单选")
@@ -290,8 +312,9 @@ Partial Module Mdl_公共子程序
                     End If
                     frm.Dispose()
                     Return ""
+                    End Using
                 Case "外加工到货单"
-                    Dim frm As New frmyw_wjgdhd_find
+                    Using frm As New frmyw_wjgdhd_find
                     If frm Is Nothing Then Return ""
                     If frm Is Nothing OrElse frm.IsDisposed Then Return ""
                     frm.Set_Window_Work_State("单选")
@@ -300,8 +323,9 @@ Partial Module Mdl_公共子程序
                     End If
                     frm.Dispose()
                     Return ""
+                    End Using
                 Case "生产到货单"
-                    Dim frm As New frmyw_scrkdhd_find
+                    Using frm As New frmyw_scrkdhd_find
                     If frm Is Nothing Then Return ""
                     If frm Is Nothing OrElse frm.IsDisposed Then Return ""
                     frm.Set_Window_Work_State("单选")
@@ -310,6 +334,7 @@ Partial Module Mdl_公共子程序
                     End If
                     frm.Dispose()
                     Return ""
+                    End Using
 
                 ' Unknown document types are ignored here and get the same "" as a cancelled pick.
                 Case Else
