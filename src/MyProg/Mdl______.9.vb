@@ -31,7 +31,7 @@ Partial Module Mdl_公共子程序
 
         Cpbq_Type = "产品编号"
         If Bq_Type = "客户标签" Then Cpbq_Type = "客户编号"
-        Fastreport_Prn.Mdl_prn.Prn_Fill_Dgv_To_DataTable(Dtab1, Dgv, Mdl_全局变量.LOC_Int_Prn_Emp_Row <> 0, "产品编号")
+        Fastreport_Prn.Mdl_prn.Prn_Fill_Dgv_To_DataTable(Dtab1, Dgv, Mdl_全局变量.LOC_Int_Prn_Emp_Row <> 0, Cpbq_Type)
 
         Dim report1 As New FastReport.Report()
         report1.RegisterData(Dset)
@@ -90,6 +90,7 @@ Partial Module Mdl_公共子程序
                 reader.Read()
                 olang = reader("顺序") + 1
             End If
+            reader.Close()
             mdl_数据库相关.CNmain.RunSql("insert into [类别] (顺序,类别,类别层次,项目) values (" & olang & ",'" & Replace(lbmc, "'", "''") & "'," & 1 & ",'" & Replace(LbType, "'", "''") & "')")
             ' This runs only after the insert has succeeded.
             SysVal_read(LbType)
@@ -97,6 +98,10 @@ Partial Module Mdl_公共子程序
         Catch ex As Exception
             MessageBox.Show("添加信息:" + LbType + " 失败！" + vbCrLf + ex.Message)
             Return False
+        Finally
+            If Not IsNothing(reader) Then
+                reader.Close()
+            End If
         End Try
     End Function
     ''' <summary>
