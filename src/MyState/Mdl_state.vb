@@ -885,15 +885,15 @@ Module Mdl_state
                 Dim myenddate As Date = CDate(Now.ToString(Mdl_全局变量.OC_format_Date) & " " & "23:59:59")
                 Select Case click_ob_name.ToUpper
                     Case "llb1new".ToUpper
-                        mystart = CDate(Now.ToString(Mdl_全局变量.OC_format_Date) & " " & "00:00:01")
+                        mystart = CDate(Now.ToString(Mdl_全局变量.OC_format_Date) & " " & "00:00:00")
                     Case "llb3new".ToUpper
                         ' Today counts as one day of the range: llb3 starts two days back and llb7
-                        ' six days back. With today as day 10, llb3 covers day 8 00:00:01 to day
+                        ' six days back. With today as day 10, llb3 covers day 8 00:00:00 to day
                         ' 10 23:59:59. A record stamped exactly 00:00:00 on the first day falls
-                        ' outside.
-                        mystart = CDate(Now.AddDays(-2).ToString(Mdl_全局变量.OC_format_Date) & " " & "00:00:01")
+                        ' inside.
+                        mystart = CDate(Now.AddDays(-2).ToString(Mdl_全局变量.OC_format_Date) & " " & "00:00:00")
                     Case "llb7new".ToUpper
-                        mystart = CDate(Now.AddDays(-6).ToString(Mdl_全局变量.OC_format_Date) & " " & "00:00:01")
+                        mystart = CDate(Now.AddDays(-6).ToString(Mdl_全局变量.OC_format_Date) & " " & "00:00:00")
 
                 End Select
                 mystr = mystr & " and 作废 = false "
@@ -903,11 +903,11 @@ Module Mdl_state
                 Dim myenddate As Date = CDate(Now.ToString(Mdl_全局变量.OC_format_Date) & " " & "23:59:59")
                 Select Case click_ob_name.ToUpper
                     Case "llb1sh".ToUpper
-                        mystart = CDate(Now.ToString(Mdl_全局变量.OC_format_Date) & " " & "00:00:01")
+                        mystart = CDate(Now.ToString(Mdl_全局变量.OC_format_Date) & " " & "00:00:00")
                     Case "llb3sh".ToUpper
-                        mystart = CDate(Now.AddDays(-2).ToString(Mdl_全局变量.OC_format_Date) & " " & "00:00:01")
+                        mystart = CDate(Now.AddDays(-2).ToString(Mdl_全局变量.OC_format_Date) & " " & "00:00:00")
                     Case "llb7sh".ToUpper
-                        mystart = CDate(Now.AddDays(-6).ToString(Mdl_全局变量.OC_format_Date) & " " & "00:00:01")
+                        mystart = CDate(Now.AddDays(-6).ToString(Mdl_全局变量.OC_format_Date) & " " & "00:00:00")
 
                 End Select
                 mystr = mystr & " and 已审核=true  and 作废 = false "
@@ -917,11 +917,11 @@ Module Mdl_state
                 Dim myenddate As Date = CDate(Now.ToString(Mdl_全局变量.OC_format_Date) & " " & "23:59:59")
                 Select Case click_ob_name.ToUpper
                     Case "llb1wc".ToUpper
-                        mystart = CDate(Now.ToString(Mdl_全局变量.OC_format_Date) & " " & "00:00:01")
+                        mystart = CDate(Now.ToString(Mdl_全局变量.OC_format_Date) & " " & "00:00:00")
                     Case "llb3wc".ToUpper
-                        mystart = CDate(Now.AddDays(-2).ToString(Mdl_全局变量.OC_format_Date) & " " & "00:00:01")
+                        mystart = CDate(Now.AddDays(-2).ToString(Mdl_全局变量.OC_format_Date) & " " & "00:00:00")
                     Case "llb7wc".ToUpper
-                        mystart = CDate(Now.AddDays(-6).ToString(Mdl_全局变量.OC_format_Date) & " " & "00:00:01")
+                        mystart = CDate(Now.AddDays(-6).ToString(Mdl_全局变量.OC_format_Date) & " " & "00:00:00")
 
                 End Select
                 mystr = mystr & " and 已审核=true  and 作废 = false "
