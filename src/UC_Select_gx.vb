@@ -21,7 +21,7 @@ Public Class UC_Select_gx
     End Sub
     Private Sub dgvgx_Init()
 
-        Fill_scgx(cmbgx, True)
+        Fill_scgx(cmbgx, Disp_ALL_GX_Flag)
         Dim dtt As New DataTable
         dtt.Columns.Add("选择", GetType(Boolean))
         dtt.Columns.Add("工序名称", GetType(String))
