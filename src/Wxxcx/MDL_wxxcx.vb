@@ -120,6 +120,7 @@ Module MDL_wxxcx
             If Not IsNothing(DataReader) Then DataReader.Close()
             CNmain.RunSql(SQL, DataReader)
             Dim ii As Integer = -1
+            DJinfo.djmx = Nothing
             Do While DataReader.Read
                 ii = ii + 1
                 ' ii starts at -1, so the first detail row becomes index 0. The array grows by one
