@@ -49,7 +49,7 @@ Public Class class_gxwl
             Strsql = Strsql & ")"
             CNmain.RunSql(Strsql)
             '更新库存
-            kcsl_chg(gxwldtb.cpbh, gxwldtb.gx, gxwldtb.ChgSL)
+            If kcsl_chg(gxwldtb.cpbh, gxwldtb.gx, gxwldtb.ChgSL) = False Then Return False
             Return True
         Catch ex As Exception
             MessageBox.Show("工序物料动态表 增加失败!")
@@ -185,10 +185,11 @@ Public Class class_gxwl
                           " order by gx.产品编号", DBR)
             dt1.Load(DBR)
 
-            Dim frm As New frmselect_dgv_simp_select("选择工序【" & gx & "】内的物料产品", dt1)
-            ' Returns an empty string on cancel or on error.
-            If frm.ShowDialog <> Windows.Forms.DialogResult.OK Then Return ""
-            Return frm.DGV.CurrentRow.Cells("产品编号").Value.ToString
+            Using frm As New frmselect_dgv_simp_select("选择工序【" & gx & "】内的物料产品", dt1)
+                ' Returns an empty string on cancel or on error.
+                If frm.ShowDialog <> Windows.Forms.DialogResult.OK Then Return ""
+                Return frm.DGV.CurrentRow.Cells("产品编号").Value.ToString
+            End Using
         Catch ex As Exception
             MessageBox.Show("显示工序内的产品清单失败!" & vbCrLf & ex.Message)
             Return ""
@@ -207,14 +208,15 @@ Public Class class_gxwl
                           " order by gx.产品编号", DBR)
             dt1.Load(DBR)
 
-            Dim frm As New frmselect_dgv_mult_select
-            frm.LBmain.Text = "选择工序【" & gx & "】内的物料产品"
-            frm.Text = "选择工序【" & gx & "】内的物料产品"
-            frm.load_dt(dt1)
-            ' Returns Nothing on cancel or on error, so callers must check for Nothing before
-            ' using the array.
-            If frm.ShowDialog <> Windows.Forms.DialogResult.OK Then Return Nothing
-            Return frm.Select_Cpbh
+            Using frm As New frmselect_dgv_mult_select
+                frm.LBmain.Text = "选择工序【" & gx & "】内的物料产品"
+                frm.Text = "选择工序【" & gx & "】内的物料产品"
+                frm.load_dt(dt1)
+                ' Returns Nothing on cancel or on error, so callers must check for Nothing before
+                ' using the array.
+                If frm.ShowDialog <> Windows.Forms.DialogResult.OK Then Return Nothing
+                Return frm.Select_Cpbh
+            End Using
         Catch ex As Exception
             MessageBox.Show("显示工序内的产品清单失败!" & vbCrLf & ex.Message)
             Return Nothing
