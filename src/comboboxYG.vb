@@ -148,7 +148,7 @@ Public Class comboboxYG
     Private Function Cmp_Xm_from_cmbtext(ByVal strval As String) As String
         Dim strGh = GetGh()
         For K = 0 To _yg.GetUpperBound(0) Step 1
-            If _yg(K).Gh = strGh Then Return _yg(K).Xm
+            If String.Equals(_yg(K).Gh, strGh, System.StringComparison.CurrentCultureIgnoreCase) Then Return _yg(K).Xm
         Next
         Return ""
     End Function
@@ -156,7 +156,7 @@ Public Class comboboxYG
     Private Function Cmp_Bm_from_cmbtext(ByVal strval As String) As String
         Dim strGh = GetGh()
         For K = 0 To _yg.GetUpperBound(0) Step 1
-            If _yg(K).Gh = strGh Then Return _yg(K).Bm
+            If String.Equals(_yg(K).Gh, strGh, System.StringComparison.CurrentCultureIgnoreCase) Then Return _yg(K).Bm
         Next
         Return ""
     End Function
