@@ -89,6 +89,7 @@ Public Class frmFrom_cpbh_SL_in
             TmpSL(ij) = r.Cells("本次需求").Value
 NextRow:
         Next
+        frmzzyl1.Dispose()
         ' No material row matched, so Rec_num stays -1 and the OK handler reports the import as
         ' failed.
         If TmpPH Is Nothing Then Return False
@@ -157,6 +158,7 @@ NextRow:
             End While
             Return True
         Catch ex As Exception
+            Rec_num = -1
             MsgBox("读取单据记录出错！" & vbCrLf & vbCrLf & ex.Message, MsgBoxStyle.Critical)
             Return False
         Finally
