@@ -208,6 +208,7 @@ Public Class FrmYgxx_Find
 
             Dim ret = frm.ShowDialog()
             If ret <> Windows.Forms.DialogResult.OK Then
+                frm.Dispose()
                 Exit Do
             Else
                 bm = frm.cmbusergroup.Text
@@ -241,7 +242,7 @@ Public Class FrmYgxx_Find
         End If
 
         '如果是系统性维护则为：修改员工信息
-        If BtnSelect_Sp.Visible = False Then
+        If BtnSelect_Sp.Visible = False AndAlso BtnSelect_Mult.Visible = False Then
             Chg_ygxx()
         End If
     End Sub
@@ -367,6 +368,7 @@ Public Class FrmYgxx_Find
 
         Dim myfrm As New frmYgusergroup_Find
         myfrm.ShowDialog()
+        myfrm.Dispose()
 
         Disp_yg_list()
 
