@@ -491,7 +491,7 @@ Public Class frmcpqd_table
     Private Sub BtnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnSave.Click
         If Check_Save() = False Then Exit Sub
 
-        Call Save()
+        If Save() = False Then Exit Sub
         ' When the form is shown with ShowDialog, setting DialogResult closes it and hands OK back
         ' to the caller.
         Me.DialogResult = Windows.Forms.DialogResult.OK
@@ -575,17 +575,16 @@ Public Class frmcpqd_table
                 End If
 NEXT_I:
             Next
-            ' The delete and inserts run only when at least one row qualifies. With no qualifying
-            ' rows, the stored list for this name and type is left as it was, and the success
-            ' message is still shown.
+            ' The delete always runs; the inserts run only when at least one row qualifies. With no
+            ' qualifying rows, the stored list for this name and type is emptied.
+            CNmain.BeginTransaction()
+            in_Transaction = True
+            ' Single quotes are doubled before concatenation so a name or type containing '
+            ' stays inside the SQL string literal. The same is done for every text value in
+            ' the insert.
+            Me.SqlStr = "delete * from  [产品清单表] where 名称='" & Replace(Me.Txtcpmc.Text, "'", "''") & "' and 类型='" & Replace(Me.Item_Type, "'", "''") & "'"
+            CNmain.RunSql(SqlStr.ToString)
             If RowNo > -1 Then
-                CNmain.BeginTransaction()
-                in_Transaction = True
-                ' Single quotes are doubled before concatenation so a name or type containing '
-                ' stays inside the SQL string literal. The same is done for every text value in
-                ' the insert.
-                Me.SqlStr = "delete * from  [产品清单表] where 名称='" & Replace(Me.Txtcpmc.Text, "'", "''") & "' and 类型='" & Replace(Me.Item_Type, "'", "''") & "'"
-                CNmain.RunSql(SqlStr.ToString)
 
                 If Sp.Zzqd Is Nothing Then
                     Return True
@@ -604,9 +603,9 @@ NEXT_I:
                                 Replace(Me.Item_Type, "'", "''") & "')"
                     CNmain.RunSql(SqlStr.ToString)
                 Next
-                CNmain.Commit()
-                in_Transaction = False
             End If
+            CNmain.Commit()
+            in_Transaction = False
 
             MessageBox.Show("保存成功！")
             Return True
@@ -705,6 +704,7 @@ NEXT_I:
     ''' nothing to import.
     ''' </summary>
     Public Function 导入增加行(ByVal Start_Row As Integer, ByRef MyInData As Class_MyInData, ByVal Prompt_Flag As Boolean) As Boolean
+        Dim FFFProc As frmproc_in = Nothing
         Try
             If MyInData.IN_Rec_num = -1 Then
                 Return False
@@ -716,7 +716,7 @@ NEXT_I:
             Me.DGV.EndEdit()
 
             '-----进度条初始化
-            Dim FFFProc As New frmproc_in(1, MyInData.IN_Rec_num + 1)
+            FFFProc = New frmproc_in(1, MyInData.IN_Rec_num + 1)
             FFFProc.Show(Me)
             '--------------------
 
@@ -763,14 +763,18 @@ NEXT_I:
                 Me.DGV.CurrentCell = Me.DGV.Rows(R).Cells(Me.DGV.Columns(Me.DGV.CurrentCell.ColumnIndex).Name)
             End If
 
+            ' A stop leaves I at the first record not read, so it steps back one.
             If I > MyInData.IN_Rec_num Then
                 I = MyInData.IN_Rec_num
+            Else
+                I = I - 1
             End If
             If Prompt_Flag = True Then
                 MyInData.InData_Err_Disp_Report(I, "")
             End If
             Return True
         Catch ex As Exception
+            If FFFProc IsNot Nothing AndAlso FFFProc.Visible Then FFFProc.Close()
             MessageBox.Show("导入记录数据失败!" & vbCrLf & ex.Message)
             Return False
         Finally
