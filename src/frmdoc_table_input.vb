@@ -26,6 +26,7 @@ Public Class frmdoc_table_input
         BtnSelect_Cpbh.UseVisualStyleBackColor = True
         BtnSelect_Cpbh.Visible = False
         AddHandler BtnSelect_Cpbh.Click, AddressOf BtnSelect_Cpbh_Click
+        AddHandler DGV.Scroll, Sub(s As Object, ev As ScrollEventArgs) DGV_Scroll(BtnSelect_Cpbh)
         ' EditOnEnter starts editing as soon as a cell is entered, which is when the picker button
         ' is placed.
         DGV.EditMode = DataGridViewEditMode.EditOnEnter
@@ -215,9 +216,9 @@ Public Class frmdoc_table_input
                         End Try
 
                     Case Else
-                        ' Other columns compare the typed text with the stored text. Any
-                        ' difference marks the row.
-                        If e.FormattedValue.ToString <> DGV.CurrentCell.Value.ToString Then
+                        ' Other columns compare the entered text with the text the cell held
+                        ' when it was entered. Any difference marks the row.
+                        If e.FormattedValue.ToString <> Sou_Dgv_Val Then
                             DGV.Rows(DGV.CurrentCell.RowIndex).Cells("序号").Style.BackColor = CType(edit_NewBack_color, Color)
                         End If
                 End Select
