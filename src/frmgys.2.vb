@@ -25,6 +25,7 @@ Partial Public Class frmgys
             Chg_Add_Del_Flag = True
 
         Catch ex As Exception
+            MsgBox("新增供应商出错！" & vbNewLine & vbNewLine & ex.Message, MsgBoxStyle.Critical)
         Finally
             Me.Cursor = Cursors.Default
             Txtbh.Focus()
@@ -64,7 +65,9 @@ Partial Public Class frmgys
             ' False here.
             Chg_Add_Del_Flag = True
 
-        Catch ex As Exception : Finally
+        Catch ex As Exception
+            MsgBox("修改供应商出错！" & vbNewLine & vbNewLine & ex.Message, MsgBoxStyle.Critical)
+        Finally
             Me.Cursor = Cursors.Default
             Txtbh.Focus()
             Disa_Focus_Flag = True
@@ -144,7 +147,9 @@ Partial Public Class frmgys
                 Clear_Val()
                 Chg_Add_Del_Flag = True
             End If
-        Catch ex As Exception : Finally
+        Catch ex As Exception
+            MsgBox("删除供应商出错！" & vbNewLine & vbNewLine & ex.Message, MsgBoxStyle.Critical)
+        Finally
             Me.Cursor = Cursors.Default
             Txtbh.Focus()
             Disa_Focus_Flag = True
