@@ -260,11 +260,11 @@ Public Class frmgys_Find
             Select Case cmbqk.Text
                 Case "所有"
                 Case "已结清"
-                    ' The settled filters compare 总金额 - 已付款 only, leaving 预付款 out. The joiner is "
-                    ' and " only when a where clause was already written.
-                    SqlStr.Append(IIf(Sql_In_str <> "", " and ", " where ") & " ([总金额]-[已付款]) = 0")
+                    ' The settled filters compare 总金额 - 已付款 - 预付款, the amount shown as 应付款. The
+                    ' joiner is " and " only when a where clause was already written.
+                    SqlStr.Append(IIf(Sql_In_str <> "", " and ", " where ") & " ([总金额]-[已付款]-[预付款]) = 0")
                 Case "未结清"
-                    SqlStr.Append(IIf(Sql_In_str <> "", " and ", " where ") & " ([总金额]-[已付款]) <>0 ")
+                    SqlStr.Append(IIf(Sql_In_str <> "", " and ", " where ") & " ([总金额]-[已付款]-[预付款]) <>0 ")
             End Select
 
             '添加判断语句
@@ -429,7 +429,7 @@ Public Class frmgys_Find
 
         ' When no 选取 box is ticked, the current row is deleted instead.
         If Not FlagSelect Then
-            If Me.DGV.CurrentRow IsNot Nothing Then
+            If Me.DGV.CurrentRow IsNot Nothing AndAlso Me.DGV.CurrentRow.Index < Me.DGV.Rows.Count - 1 Then
                 iY += 1
                 ReDim Preserve arrStr(iY)
 
