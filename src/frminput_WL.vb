@@ -59,7 +59,7 @@ Public Class frminput_WL
         Fill_WLGS(cmbwl_gs)
         If IsNothing(djbh) Then
         Else
-            If djbh.GetUpperBound(0) >= 0 And djbh(0) <> "" Then
+            If djbh.GetUpperBound(0) >= 0 AndAlso djbh(0) <> "" Then
                 Dim wl_gs As String = ""
                 Dim wl_ydhm As String = ""
                 ' Only the first document prefills the fields; on OK these values are written to
