@@ -53,7 +53,8 @@ Public Class frminput_xlh
             SP.SP_Read(spbh, False)
             lbcpinfo.Text = SP.Spxx.Cpbh & "，" & SP.Spxx.Cpmc & "，" & SP.Spxx.Ggxh
         Catch ex As Exception
-
+            MessageBox.Show("读取序列号出错!" & vbCrLf & ex.Message)
+            Btnsave.Enabled = False
         End Try
     End Sub
    
