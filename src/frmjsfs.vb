@@ -84,7 +84,9 @@ Public Class frmjsfs
                     End If
                 Case Else
                     ' The normalised text is written back into the cell.
-                    DGV.CurrentCell.Value = MyProg.Mdl_公共子程序.OC_Str_Rules(e.FormattedValue.ToString)
+                    Dim sRuled As String = MyProg.Mdl_公共子程序.OC_Str_Rules(e.FormattedValue.ToString)
+                    If DGV.EditingControl IsNot Nothing Then DGV.EditingControl.Text = sRuled
+                    DGV.CurrentCell.Value = sRuled
             End Select
         End If
     End Sub
@@ -122,7 +124,7 @@ Public Class frmjsfs
                 ' Clearing a loaded name deletes that method. Rows blank in both columns are
                 ' skipped.
                 If Not Addval = "" And NewVal = "" Then
-                    CNmain.RunSql("delete * from [结算方式] where [名称]='" & Replace(Addval, "'", "''") & "'")
+                    CNmain.RunSql("delete * from [结算方式] where [名称]='" & Replace(Addval, "'", "''") & "' and [顺序]=-1")
                 ElseIf Addval = "" And Not NewVal = "" Then
                     ' Names are stored upper-cased, and the grid row index becomes the order.
                     SqlStr = "insert into [结算方式] (顺序,名称,金额) values (" & i & ",'" & Replace(NewVal.ToUpper, "'", "''") & "'," & 0 & ")"
