@@ -147,7 +147,7 @@ Public Class frmjz
                     " left join (" & Command_Str & ") as dtb" & _
                     " on ck.产品编号=dtb.产品编号"
 
-                If Not IsNothing(dTDrckxx) Then dTDrckxx.Close()
+                If Not IsNothing(ckxx_drDynamic) Then ckxx_drDynamic.Close()
                 Mdl_数据库相关.CNmain.RunSql(Join_Sql_Str, ckxx_drDynamic)
                 Do While ckxx_drDynamic.Read
                     ' Closing quantity is the current stock (数量 plus 报损数, as selected above) minus
@@ -233,24 +233,25 @@ Public Class frmjz
                 " left join (" & Command_Str & ") as dtb" & _
                 " on ck.产品编号=dtb.产品编号"
 
-            If Not IsNothing(dTDrckxx) Then dTDrckxx.Close()
+            If Not IsNothing(ckxx_drDynamic) Then ckxx_drDynamic.Close()
             Mdl_数据库相关.CNmain.RunSql(Join_Sql_Str, ckxx_drDynamic)
             Do While ckxx_drDynamic.Read
-                ' The outsourced count is the current 外加工数 plus the signed outsourcing movements
-                ' after the closing date. For example, 10 plus a movement sum of -4 gives 6. Zero
-                ' results are not stored.
-                If OC_DbFiledVal_Ret_DecimalVal(ckxx_drDynamic!外加工数) + OC_DbFiledVal_Ret_DecimalVal(ckxx_drDynamic!动态数量) <> 0 Then  '开始存储期初库存与动态后库存不一致的商品
+                ' The outsourced count is the current 外加工数 less the signed outsourcing movements
+                ' after the closing date, which 外加工数 follows. For example, -10 less a movement sum
+                ' of -4 gives -6. Zero results are not stored.
+                If OC_DbFiledVal_Ret_DecimalVal(ckxx_drDynamic!外加工数) - OC_DbFiledVal_Ret_DecimalVal(ckxx_drDynamic!动态数量) <> 0 Then  '开始存储期初库存与动态后库存不一致的商品
                     Wjg_Cp_Upb += 1
                     ReDim Preserve Wjg_Cp_Bh(Wjg_Cp_Upb), Wjg_Cp_Sl(Wjg_Cp_Upb)
 
                     Wjg_Cp_Bh(Wjg_Cp_Upb) = ckxx_drDynamic!产品编号
-                    Wjg_Cp_Sl(Wjg_Cp_Upb) = OC_DbFiledVal_Ret_DecimalVal(ckxx_drDynamic!外加工数) + OC_DbFiledVal_Ret_DecimalVal(ckxx_drDynamic!动态数量)
+                    Wjg_Cp_Sl(Wjg_Cp_Upb) = OC_DbFiledVal_Ret_DecimalVal(ckxx_drDynamic!外加工数) - OC_DbFiledVal_Ret_DecimalVal(ckxx_drDynamic!动态数量)
 
                 End If
             Loop
         Catch ex As Exception
             ' A failure while reading returns here before the transaction, so nothing has been
             ' written.
+            Me.Cursor = Cursors.Default
             MessageBox.Show("结帐失败！" & vbCrLf & ex.Message)
             Return False
         Finally
