@@ -16,14 +16,17 @@ Partial Public Class frmkh
 
         If frm.ShowDialog = Windows.Forms.DialogResult.OK Then
             If IsNothing(frm.select_nodes) Then
+                frm.Dispose()
                 Exit Sub
             End If
             If IsNothing(frm.select_nodes(0).node_path) Then
+                frm.Dispose()
                 Exit Sub
             End If
             ' Only a path with at least three levels fills the fields. A shorter selection leaves
             ' the current text unchanged.
             If frm.select_nodes(0).node_path.GetUpperBound(0) < 2 Then
+                frm.Dispose()
                 Exit Sub
             End If
 
