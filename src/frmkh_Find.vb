@@ -220,14 +220,13 @@ Partial Public Class frmkh_Find
             Select Case cmbqk.Text
                 Case "所有"
                 Case "已结清"
-                    ' The debt filters compare [总金额]-[已收款] and ignore [预收款], while the shown 应收款
-                    ' also subtracts [预收款]. With 1000, 800 and 200, 应收款 shows 0 but the row still
-                    ' counts as 未结清.
-                    SqlStr.Append(IIf(strwhere <> "", " and ", " where ") & " ([总金额]-[已收款]) = 0")
+                    ' The debt filters compare [总金额]-[已收款]-[预收款], the same amount shown as 应收款.
+                    ' With 1000, 800 and 200, 应收款 shows 0 and the row counts as 已结清.
+                    SqlStr.Append(IIf(strwhere <> "", " and ", " where ") & " ([总金额]-[已收款]-[预收款]) = 0")
                 Case "未结清"
-                    SqlStr.Append(IIf(strwhere <> "", " and ", " where ") & " ([总金额]-[已收款]) <>0 ")
+                    SqlStr.Append(IIf(strwhere <> "", " and ", " where ") & " ([总金额]-[已收款]-[预收款]) <>0 ")
                 Case "未结清且超出了欠款上限"
-                    SqlStr.Append(IIf(strwhere <> "", " and ", " where ") & " ([总金额]-[已收款]) > [欠款上限]")
+                    SqlStr.Append(IIf(strwhere <> "", " and ", " where ") & " ([总金额]-[已收款]-[预收款]) > [欠款上限]")
             End Select
             strwhere_In_sql = ""
             ' Empty or "所有" means no filter; single quotes are doubled inside the literal.
@@ -379,7 +378,7 @@ Partial Public Class frmkh_Find
         Next
         ' The current row is used only when no row is ticked in 选取.
         If del_flag = False Then
-            If Not DGV.CurrentRow Is Nothing Then
+            If Not DGV.CurrentRow Is Nothing AndAlso DGV.CurrentRow.Index < DGV.Rows.Count - 1 Then
                 jid = jid + 1
                 ReDim Preserve Del_kh_id(jid)
                 Del_kh_id(jid) = DGV.CurrentRow.Cells("客户编号").Value.ToString
@@ -436,13 +435,14 @@ Partial Public Class frmkh_Find
         If DgvSelect.DgvSelect.DgvSelect_row_proc(DGV, "客户", "客户编号", True) = False Then Exit Sub    '选取 DGV选定行
         Dim FRMselect As New frmselect_lb
         If Not (FRMselect.Set_Window_Work_State("客户")) Then FRMselect.Dispose() : Exit Sub
-        If FRMselect.ShowDialog() = Windows.Forms.DialogResult.Cancel Then Exit Sub
+        If FRMselect.ShowDialog() = Windows.Forms.DialogResult.Cancel Then FRMselect.Dispose() : Exit Sub
         Dim i As Integer
         ' Every row still in the grid gets its own update statement, and the reported count is the
         ' grid row count.
         For i = 0 To DGV.Rows.Count - 1
             CNmain.RunSql("update 客户信息 set 类别='" & Replace(FRMselect.cmblb.Text, "'", "''") & "' where 客户编号='" & Replace(DGV.Rows(i).Cells("客户编号").Value & "", "'", "''") & "'")
         Next i
+        FRMselect.Dispose()
 
         MsgBox("操作完成！" + vbCrLf + "共有:" & DGV.Rows.Count.ToString & " 个客户被更改", MsgBoxStyle.Information)
         ' Re-runs the last search type so the grid shows the new categories.
@@ -530,11 +530,11 @@ Partial Public Class frmkh_Find
         frmKHTree.Set_Item_Type = "片区"
         frmKHTree.Allow_Edit = False
         If (frmKHTree.ShowDialog() = DialogResult.OK) Then
-            If IsNothing(frmKHTree.select_nodes) Then Exit Sub
-            If IsNothing(frmKHTree.select_nodes(0).node_path) Then Exit Sub
+            If IsNothing(frmKHTree.select_nodes) Then frmKHTree.Dispose() : Exit Sub
+            If IsNothing(frmKHTree.select_nodes(0).node_path) Then frmKHTree.Dispose() : Exit Sub
             ' node_path runs from the leaf up: 0 is 地区, 1 is 省份, 2 is 国别. Paths with fewer than
             ' three levels are ignored.
-            If frmKHTree.select_nodes(0).node_path.GetUpperBound(0) < 2 Then Exit Sub
+            If frmKHTree.select_nodes(0).node_path.GetUpperBound(0) < 2 Then frmKHTree.Dispose() : Exit Sub
             cmbpq_gb.Text = frmKHTree.select_nodes(0).node_path(2)
             cmbpq_sf.Text = frmKHTree.select_nodes(0).node_path(1)
             cmbpq_dq.Text = frmKHTree.select_nodes(0).node_path(0)
