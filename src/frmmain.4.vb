@@ -450,6 +450,7 @@ Partial Public Class Frmmain
     Private Sub 微信小程序说明ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 微信小程序说明ToolStripMenuItem.Click
         Dim frm As New frmxcx_qrcode
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     ''' <summary>
