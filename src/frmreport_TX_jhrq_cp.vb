@@ -169,7 +169,7 @@ Public Class frmreport_TX_jhrq_cp
     Private Sub Check_Qx()
         Call Set_DGV_YgQx(DGV, New String() {}, New String() {})
         For i = DGV.Rows.Count - 2 To 0 Step -1
-            Dim ywlx = Dt.Rows(i).Item("业务类型").ToString
+            Dim ywlx = Convert.ToString(DGV.Rows(i).Cells("业务类型").Value)
             If Not OC_Check_Ygqx(ywlx & "_查看单据") Then
                 DGV.Rows.RemoveAt(i)
             Else
