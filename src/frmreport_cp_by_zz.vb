@@ -88,7 +88,7 @@ Public Class frmreport_cp_by_zz
 
             ' The distinct assembled codes are left-joined to 产品信息, so a code with no product
             ' record still gives a row, with empty product fields.
-            SqlstrZzcp = "select cp.*  from (" & SqlstrZzcp & ") as zzcp left join 产品信息 as cp on zzcp.组装产品编号=cp.产品编号"
+            SqlstrZzcp = "select cp.*, zzcp.组装产品编号  from (" & SqlstrZzcp & ") as zzcp left join 产品信息 as cp on zzcp.组装产品编号=cp.产品编号"
             '1.把产品找出来
             Prompt_Proc_Disp("软件正在处理，请稍等。。。")
             If IsNothing(Rdb1) = False Then Rdb1.Close()
@@ -138,7 +138,7 @@ Public Class frmreport_cp_by_zz
                 Dt.Rows.Add(R1)
 
                 '再查找组成的零件情况
-                SqlstrZzcp = "select cp.*,zz.组装数量 from 产品组装表 as zz left join 产品信息 as cp on zz.产品编号=cp.产品编号 where zz.组装产品编号='" & Replace(Rdb1.Item("产品编号").ToString, "'", "''") & "'"
+                SqlstrZzcp = "select cp.*,zz.组装数量 from 产品组装表 as zz left join 产品信息 as cp on zz.产品编号=cp.产品编号 where zz.组装产品编号='" & Replace(Rdb1.Item("组装产品编号").ToString, "'", "''") & "'"
                 ' The component reader from the previous product must be closed before it is
                 ' reopened for the next one.
                 If IsNothing(Rdb1Sub) = False Then Rdb1Sub.Close()
@@ -201,8 +201,7 @@ Public Class frmreport_cp_by_zz
             For i = 0 To DGV.Rows.Count - 1
                 If OC_DbFiledVal_Ret_BooleanVal(DGV.Rows(i).Cells("被组装").Value) = True Then
                     Me.DGV.Rows(i).DefaultCellStyle.BackColor = Color.Yellow
-                    Dim cellStyle As Font = New Font("宋体", 9.0F)
-                    cellStyle = New Font(cellStyle.Name, cellStyle.Size, cellStyle.Style Or FontStyle.Bold)
+                    Dim cellStyle As Font = New Font("宋体", 9.0F, FontStyle.Bold)
                     Me.DGV.Rows(i).DefaultCellStyle.Font = cellStyle
                 End If
             Next
@@ -216,6 +215,7 @@ Public Class frmreport_cp_by_zz
 
             ' Runs on success and on error, so the cursor and the progress prompt are always
             ' restored.
+            If IsNothing(Rdb1Sub) = False Then Rdb1Sub.Close()
             If IsNothing(Rdb1) = False Then Rdb1.Close()
             Me.Cursor = Cursors.Default
             Prompt_Proc_Close()
