@@ -97,6 +97,9 @@ Public Class frmreport_cpkchzb
         Next
         Dim f As frmprndgv = New frmprndgv(DGV, Get_Tab_Dgv_Name(), "产品库存汇总表", "")
         If f Is Nothing OrElse f.IsDisposed Then
+            For I = Dgv_Col_rows To Dgv_Col_Cols
+                DGV.Columns(I).HeaderText = Sumcol(I)
+            Next
             Exit Sub
         End If
         f.ShowDialog()
@@ -306,7 +309,7 @@ Public Class frmreport_cpkchzb
             LBDocSqlstr = "'转仓单','盘点单','形态转换单'"
             SqlStr_Dt = SqlStr_Dt & " and (库存动态表.业务类型 in (" & InCkTypeStr & ") or (库存动态表.业务类型 in (" & LBDocSqlstr & ") and 库存动态表.数量>0))"
             If Not SqlStr_sp = "" Then
-                SqlStr_Dt = SqlStr_Dt & " and  " & SqlStr_sp
+                SqlStr_Dt = SqlStr_Dt & " and  (" & SqlStr_sp & ")"
             End If
             If cmbck.Text <> "所有仓库" Then
                 SqlStr_Dt = SqlStr_Dt & " and 库存动态表.仓库='" & Replace(cmbck.Text, "'", "''") & "'"
@@ -326,7 +329,7 @@ Public Class frmreport_cpkchzb
             SqlStr_Dt = SqlStr_Dt & " and ((库存动态表.业务类型 in (" & OutCkTypeStr & ")) or (库存动态表.业务类型 in (" & LBDocSqlstr & ") and 库存动态表.数量<0))"
 
             If Not SqlStr_sp = "" Then
-                SqlStr_Dt = SqlStr_Dt & " and  " & SqlStr_sp
+                SqlStr_Dt = SqlStr_Dt & " and  (" & SqlStr_sp & ")"
             End If
             If cmbck.Text <> "所有仓库" Then
                 SqlStr_Dt = SqlStr_Dt & " and 库存动态表.仓库='" & Replace(cmbck.Text, "'", "''") & "'"
