@@ -304,6 +304,7 @@ Public Class frmreport_gxwl_find
             While SqlReader.Read
 
                 row = Dt.NewRow
+                row.Item("序号") = Dt.Rows.Count + 1
                 row.Item("产品编号") = SqlReader.Item("产品编号")
                 row.Item("产品名称") = SqlReader.Item("产品名称")
                 row.Item("规格型号") = SqlReader.Item("规格型号")
