@@ -55,11 +55,11 @@ Public Class frmreport_khxsmxb
         F.Set_Item_Type = "片区"
         F.Allow_Edit = False
         If F.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            If IsNothing(F.select_nodes) Then Exit Sub
-            If IsNothing(F.select_nodes(0).node_path) Then Exit Sub
+            If IsNothing(F.select_nodes) Then F.Dispose() : Exit Sub
+            If IsNothing(F.select_nodes(0).node_path) Then F.Dispose() : Exit Sub
             ' The selected path runs leaf first: index 0 is area, 1 province, 2 country. A path
             ' shorter than three levels leaves the filters unchanged.
-            If F.select_nodes(0).node_path.GetUpperBound(0) < 2 Then Exit Sub
+            If F.select_nodes(0).node_path.GetUpperBound(0) < 2 Then F.Dispose() : Exit Sub
             cmbpq_gb.Text = F.select_nodes(0).node_path(2)
             cmbpq_sf.Text = F.select_nodes(0).node_path(1)
             cmbpq_dq.Text = F.select_nodes(0).node_path(0)
