@@ -74,6 +74,7 @@ Public Class frmreport_spkcmxb
 		' These names match 变动数量, 金额 and the split columns added after loading.
 		Dim Sum_Col_hjcols() As String = {"变动数量", "金额", "采购入库", "生产入库", "外加工入库", "销售出库", "领料出库", "形态转换", _
 										  "外加工出库", "盘点盈亏", "报废", "转出", "转入", "借取", "其它出库数", "其它入库数"}
+		Dt = New DataTable
 		Dt.Columns.Add("", GetType(Decimal))
 		Dt.Columns.Add("", GetType(Decimal))
 		Dt.Columns.Add("", GetType(Decimal))
