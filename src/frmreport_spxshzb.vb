@@ -180,7 +180,7 @@ Public Class frmreport_spxshzb
         End Try
     End Sub
     Private Sub Check_Qx()
-        Dim Hjcolarr() As String = {"销售成本", "销售毛利", "毛利率"}
+        Dim Hjcolarr() As String = {"出库成本", "毛利", "毛利率"}
         Dim Ckarr(cmbck.Items.Count - 1) As String
         For i As Integer = 0 To cmbck.Items.Count - 1
             Ckarr(i) = cmbck.Items(i).ToString
