@@ -146,7 +146,7 @@ Public Class frmreport_wjgcptjb
             End If
 
             If SQLstr_single <> "" Then
-                Sqlstr_CellValueMX = Sqlstr_CellValueMX & " and  " + SQLstr_single
+                Sqlstr_CellValueMX = Sqlstr_CellValueMX & " and  (" + SQLstr_single + ")"
             End If
 
             Sqlstr_CellValueMX = Sqlstr_CellValueMX & " group by 库存动态表.产品编号"
@@ -318,6 +318,9 @@ Public Class frmreport_wjgcptjb
     Private Sub 隐藏未进行出入操作的产品ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 隐藏未进行出入操作的产品ToolStripMenuItem.Click
         Dim Dtemp As New DataTable
         Dtemp = Me.DGV.DataSource
+        If Dtemp Is Nothing Then
+            Exit Sub
+        End If
 
         ' The loop walks backwards so that removing a row does not shift the indexes still to be
         ' visited.
@@ -358,6 +361,9 @@ Public Class frmreport_wjgcptjb
     Private Sub 隐藏结存0的产品ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 隐藏结存0的产品ToolStripMenuItem.Click
         Dim Dtemp As New DataTable
         Dtemp = Me.DGV.DataSource
+        If Dtemp Is Nothing Then
+            Exit Sub
+        End If
 
         For Ra = Dtemp.Rows.Count - 1 To 0 Step -1
             Dim dr = Dtemp.Rows(Ra)
