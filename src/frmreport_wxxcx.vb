@@ -139,9 +139,9 @@ Public Class frmreport_wxxcx
         Dim l_int_g As Integer
         Dim l_str_djlx As String
         ' Walks backwards so that RemoveAt does not shift rows that have not been checked yet.
-        ' Grid row i is read from Dt row i, so the two must be in the same order.
+        ' The type is read from the grid row itself, so the grid order does not matter.
         For l_int_g = Me.DGV.Rows.Count - 1 To 0 Step -1
-            l_str_djlx = Dt.Rows(l_int_g).Item("业务类型").ToString
+            l_str_djlx = Convert.ToString(Me.DGV.Rows(l_int_g).Cells("业务类型").Value)
             ' The permission names use the formal document names, so the short mini-program type
             ' names are mapped to them first.
             If l_str_djlx = "销售单" Then l_str_djlx = "销售出库单"
@@ -606,5 +606,6 @@ Public Class frmreport_wxxcx
         Dim frm As New frmxcx_qrcode
 
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 End Class
