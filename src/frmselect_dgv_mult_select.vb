@@ -92,6 +92,7 @@ Public Class frmselect_dgv_mult_select
         For i As Int32 = 0 To cpbh.GetUpperBound(0)
             Dim Sqlstr As String = "select  [产品编号], [产品名称], [规格型号], [类别], [单位] from 产品信息 where 产品编号='" & Replace(cpbh(i), "'", "''") & "'"
             CNmain.RunSql(Sqlstr.ToString, SQLreader)
+            Try
             ' Only the first matching product row is used.
             If SQLreader.HasRows Then
                 SQLreader.Read()
@@ -105,6 +106,12 @@ Public Class frmselect_dgv_mult_select
                 Dt.Rows.Add(R_New)
 
             End If
+            Finally
+                If Not IsNothing(SQLreader) Then
+                    SQLreader.Close()
+                    SQLreader = Nothing
+                End If
+            End Try
         Next
         CLass_Dgv.T_Dt = Dt
         CLass_Dgv.T_Dgv = DGV
