@@ -40,7 +40,7 @@ Public Class frmselect_dgv_simp_select
         Select_Rec()
     End Sub
     Private Sub DGV_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DGV.KeyDown
-        If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then
+        If e.KeyCode = Keys.Enter Then
             Select_Rec()
         End If
     End Sub
