@@ -62,6 +62,9 @@ Public Class frmset
         f.WindowState = FormWindowState.Maximized
         f.Dock = DockStyle.Fill
 
+        For i As Integer = panset.Controls.Count - 1 To 0 Step -1
+            panset.Controls(i).Dispose()
+        Next
         panset.Controls.Clear()
         ' A form must stop being top-level before it can be added as a child control.
         f.TopLevel = False
