@@ -11,7 +11,7 @@ Public Class frmset_runsql
             MessageBox.Show("请先选择一个执行对象！")
             Exit Sub
         End If
-        If txtsql.Text = "" Then
+        If txtsql.Text.Trim = "" Then
             MessageBox.Show("请先录入sql命令！")
             Exit Sub
         End If
@@ -22,7 +22,7 @@ Public Class frmset_runsql
             Sysrec_Add(Now(), OC_Curr_Gh, txtsql.Text.Replace("'", "''").Replace("""", """"))
             ' Only text starting with "select " followed by a space, in any case, opens a result
             ' window. Anything else runs as a command with no result shown.
-            If txtsql.Text.Substring(0, 7).ToLower = "select " Then
+            If txtsql.Text.StartsWith("select ", StringComparison.OrdinalIgnoreCase) Then
                 Dim Sqlrd As OleDbDataReader = Nothing
                 ' If optmain is not checked, the settings database is used. The guard above
                 ' ensures one option is checked.
