@@ -86,8 +86,9 @@ Public Class frmset_ywdj_state_and_set
 
             Me.Cursor = Cursors.Default
             Return True
-        Catch
+        Catch ex As Exception
             Me.Cursor = Cursors.Default
+            MessageBox.Show("保存失败：" & ex.Message)
             Return False
         End Try
     End Function
