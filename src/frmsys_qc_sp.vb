@@ -480,7 +480,7 @@ Public Class frmsys_qc_sp
 
             Select Case ChgSouColName
                 Case "当前仓库库存"
-                    DGV.Rows(R).Cells("当前仓库库存2").Value = Cmp_DwSL_To_Dw2SL(T_spbh, T_KC, T_Dw2hs, T_Dw2hs)
+                    DGV.Rows(R).Cells("当前仓库库存2").Value = Cmp_DwSL_To_Dw2SL(T_spbh, T_KC, T_Dw2, T_Dw2hs)
                 Case "当前仓库库存2"
                     DGV.Rows(R).Cells("当前仓库库存").Value = Cmp_Dw2SL_To_DwSL(T_spbh, T_kc2)
             End Select
@@ -517,7 +517,7 @@ Public Class frmsys_qc_sp
     ''' </summary>
     Public Function 导入增加行(ByVal Start_Row As Integer, ByRef MyInData As Class_MyInData, ByVal Prompt_Flag As Boolean) As Boolean
         Try
-            Dim Frm As frmproc_in
+            Dim Frm As frmproc_in = Nothing
             Dim I As Integer
             Dim iRow As Integer
             Try
@@ -580,14 +580,18 @@ Public Class frmsys_qc_sp
                     iRow = DGV.Rows.Count - 1
                     DGV.CurrentCell = DGV.Rows(iRow).Cells(DGV.Columns(DGV.CurrentCell.ColumnIndex).Name)
                 End If
+                ' A stop leaves I at the first record not read, so it steps back one.
                 If I > MyInData.IN_Rec_num Then
                     I = MyInData.IN_Rec_num
+                Else
+                    I = I - 1
                 End If
                 If Prompt_Flag = True Then
                     MyInData.InData_Err_Disp_Report(I, "")
                 End If
                 Return True
             Catch ex As Exception
+                If Frm IsNot Nothing Then Frm.Dispose()
                 MessageBox.Show("导入记录数据失败!" + vbCrLf + ex.Message)
                 Return False
             End Try
