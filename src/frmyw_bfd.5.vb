@@ -362,7 +362,7 @@ Partial Public Class frmyw_bfd
                 End If
 
                 ' A number that has been changed must not already be in use.
-                If Sou_djbh.ToUpper <> TxtDjbh.Text Then
+                If Sou_djbh.ToUpper <> TxtDjbh.Text.ToUpper Then
                     If Check_Djbh_Exist_Flag("报废单", TxtDjbh.Text, -1) Then
                         MessageBox.Show("当前单据编号已经有被使用，不可以重复！")
                         Return ""
@@ -390,9 +390,9 @@ Partial Public Class frmyw_bfd
                     If Not Dj_ZF(Sou_djbh) Then Return ""
                 End If
 
-                ' The rows stored under the current number are deleted so Ywdj_Add can write them
-                ' again.
-                If Not Ywdj_Del(New String() {TxtDjbh.Text}, "报废单", True, False, False) Then Return ""
+                ' The rows stored under the source number (the current number when the source was
+                ' approved and voided above) are deleted so Ywdj_Add can write them again.
+                If Not Ywdj_Del(New String() {IIf(Sou_Dj_Sh_Flag, TxtDjbh.Text, Sou_djbh)}, "报废单", True, False, False) Then Return ""
             Else
 
                 ' For a new voucher, a number already taken is replaced by a freshly issued one.
@@ -640,6 +640,7 @@ Partial Public Class frmyw_bfd
     End Sub
 
     Private Sub 导入ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 导入ToolStripMenuItem.Click
+        If DGV.CurrentRow Is Nothing Then MsgBox("请先在表格中选中一行！", MsgBoxStyle.Information) : Exit Sub
 
 
         Dim MyIndata As New Class_MyInData
