@@ -177,6 +177,7 @@ Public Class frmyw_bfd_find
             ' Enter returns the selection only in select mode; otherwise the key does nothing
             ' here.
             If BtnSelect_djbh.Visible Then  '选择状态
+                If Not Check_Btn_Allow() Then Exit Sub
                 If Ret_djbh() Then Me.DialogResult = Windows.Forms.DialogResult.OK
             End If
         End If
@@ -774,6 +775,7 @@ Public Class frmyw_bfd_find
         Dim Frmprndj_mult_ins As New Frmprndj_mult("报废单")
 
         Frmprndj_mult_ins.ShowDialog()
+        Frmprndj_mult_ins.Dispose()
 
     End Sub
 
@@ -791,6 +793,7 @@ Public Class frmyw_bfd_find
                 Work_in_frm = New frmyw_bfd(True)
 
                 If Not Work_in_frm.DJ_SH(Djbh_select(I), True, True, True) Then
+                    Work_in_frm.Dispose()
                     Exit For
                 Else
                     Work_in_frm.Dispose()
@@ -815,6 +818,7 @@ Public Class frmyw_bfd_find
             For I As Integer = 0 To Djbh_select.GetUpperBound(0)
                 Work_in_frm = New frmyw_bfd(True)
                 If Not Work_in_frm.DJ_CxSH(Djbh_select(I), False) Then
+                    Work_in_frm.Dispose()
                     Exit For
                 Else
                     Work_in_frm.Dispose()
@@ -844,9 +848,9 @@ Public Class frmyw_bfd_find
         Next
 
         If MyDJ.Mdl_金额_收款单_付款单.Chg_Djbz_Window(Select_djbh, "报废单") Then
-            ' The refresh reuses any stored outside condition, so the user sees the same result
-            ' set again.
-            If _Outform_in_Sqlstr = "" Then
+            ' In document mode the refresh reuses any stored outside condition, so the user sees
+            ' the same result set again.
+            If _Outform_in_Sqlstr = "" OrElse Not Optdispmode_dj.Checked Then
                 Find_sp("sql")
             Else
                 Find_sp("outform_in_sqlstr", _Outform_in_Sqlstr)
@@ -866,7 +870,7 @@ Public Class frmyw_bfd_find
         Next
 
         If MyDJ.Mdl_金额_收款单_付款单.Chg_DjZT_Window(Select_djbh, "报废单") Then
-            If _Outform_in_Sqlstr = "" Then
+            If _Outform_in_Sqlstr = "" OrElse Not Optdispmode_dj.Checked Then
                 Find_sp("sql")
             Else
                 Find_sp("outform_in_sqlstr", _Outform_in_Sqlstr)
