@@ -210,7 +210,7 @@ Partial Public Class frmyw_bsd
                     MessageBox.Show("请先录入单据编号！")
                     Return ""
                 End If
-                If Sou_djbh.ToUpper <> TxtDjbh.Text Then
+                If Sou_djbh.ToUpper <> TxtDjbh.Text.ToUpper Then
                     '检查单据编号是否已经存在 
                     If MyProg.Mdl_公共子程序.Check_Djbh_Exist_Flag("报损单", TxtDjbh.Text, -1) Then
                         MessageBox.Show("当前单据编号已经有被使用，不可以重复！")
@@ -238,9 +238,9 @@ Partial Public Class frmyw_bsd
                     End If
                 End If
 
-                ' The existing record under the current number is removed so that Ywdj_Add below
+                ' The existing record under the original number is removed so that Ywdj_Add below
                 ' writes the header and lines afresh instead of adding to them.
-                If MyDJ.Mdl_金额_收款单_付款单.Ywdj_Del({TxtDjbh.Text}, "报损单", True, False, False) = False Then
+                If MyDJ.Mdl_金额_收款单_付款单.Ywdj_Del({Sou_djbh}, "报损单", True, False, False) = False Then
                     Return ""
                 End If
             Else
@@ -451,6 +451,7 @@ Partial Public Class frmyw_bsd
     End Sub
 
     Private Sub 导入ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 导入ToolStripMenuItem.Click
+        If DGV.CurrentRow Is Nothing Then MsgBox("请先在表格中选中一行！", MsgBoxStyle.Information) : Exit Sub
         Dim MyInData = New Class_MyInData
 
         Dim In_Form As New frmIn_Data("报损单", MyInData)
@@ -462,7 +463,9 @@ Partial Public Class frmyw_bsd
             In_Form.Top = Screen.PrimaryScreen.Bounds.Height - In_Form.Height - 50
         End If
 
-        If In_Form.ShowDialog <> Windows.Forms.DialogResult.OK Then Return
+        Dim In_Result As DialogResult = In_Form.ShowDialog
+        In_Form.Dispose()
+        If In_Result <> Windows.Forms.DialogResult.OK Then Return
 
         Call 导入增加行(DGV.CurrentRow.Index, MyInData, True)
 
@@ -472,6 +475,7 @@ Partial Public Class frmyw_bsd
     Public Function 导入增加行(ByVal Start_Row As Integer, _
                       ByRef MyInData As Class_MyInData, _
                       ByVal Prompt_Flag As Boolean) As Boolean
+        Dim proc_in As frmproc_in = Nothing
         Try
             ' IN_Rec_num is the index of the last imported record; -1 means nothing was read.
             If MyInData.IN_Rec_num = -1 Then
@@ -483,7 +487,7 @@ Partial Public Class frmyw_bsd
             DGV.CurrentCell = DGV.Rows(DGV.CurrentRow.Index).Cells("规格型号")
             DGV.EndEdit()
 
-            Dim proc_in As New frmproc_in(1, MyInData.IN_Rec_num + 1)
+            proc_in = New frmproc_in(1, MyInData.IN_Rec_num + 1)
             proc_in.Show(Me)
 
             Call MyInData.InData_Err_Init()
@@ -533,9 +537,11 @@ Partial Public Class frmyw_bsd
             End If
 
             ' After a full loop RecLoop is IN_Rec_num + 1; it is brought back to the last index
-            ' before the report.
+            ' before the report. After a stop it is the first record not read, so it steps back one.
             If RecLoop > MyInData.IN_Rec_num Then
                 RecLoop = MyInData.IN_Rec_num
+            Else
+                RecLoop = RecLoop - 1
             End If
 
             If Prompt_Flag Then
@@ -545,6 +551,7 @@ Partial Public Class frmyw_bsd
             Return True
 
         Catch ex As Exception
+            If proc_in IsNot Nothing AndAlso proc_in.Visible Then proc_in.Close()
             MessageBox.Show("导入记录数据失败!" & vbCrLf & ex.Message)
             Return False
         Finally
