@@ -22,7 +22,7 @@ Public Class frmyw_bsd_find
         InitializeComponent()
 
         ' 在 InitializeComponent() 调用之后添加任何初始化。
-        If Not Mdl_相关函数_员工.OC_Check_Ygqx("其它收入_查看单据", True, "") Then
+        If Not Mdl_相关函数_员工.OC_Check_Ygqx("报损单_查看单据", True, "") Then
             Me.Close()
             Exit Sub
         End If
@@ -188,6 +188,7 @@ Public Class frmyw_bsd_find
     Private Sub DGV_KeyDown(sender As Object, e As KeyEventArgs) Handles DGV.KeyDown
         If e.KeyCode = Keys.Enter Then
             If BtnSelect_djbh.Visible Then
+                If Not Check_Btn_Allow() Then Exit Sub
                 If Ret_djbh() Then
                     Me.DialogResult = Windows.Forms.DialogResult.OK
                 End If
@@ -252,6 +253,7 @@ Public Class frmyw_bsd_find
     End Sub
     Public Sub Find_sp(Find_Type As String, Optional Outform_in_Sqlstr As String = "")
 
+        _Outform_in_Sqlstr = Outform_in_Sqlstr
         If Not Check_Start_Find_Condition() Then Exit Sub
         ' All three mode radios sit in Panel5, so exactly one is checked and exactly one query
         ' runs.
@@ -849,6 +851,7 @@ Public Class frmyw_bsd_find
     Private Sub btnprn_mult_Click(sender As Object, e As EventArgs) Handles btnprn_mult.Click
         Dim f As New Frmprndj_mult("报损单")
         f.ShowDialog()
+        f.Dispose()
     End Sub
     Private Sub BtnDjsh_Click(sender As Object, e As EventArgs) Handles BtnDjsh.Click
 
@@ -860,7 +863,7 @@ Public Class frmyw_bsd_find
                 Dim frm1 As frmyw_bsd = New frmyw_bsd(True)
                 ' The loop stops at the first slip that fails. Slips approved before it stay
                 ' approved, and the grid reloads either way.
-                If frm1.DJ_SH(Mul_Djbh(i), True, True) = False Then Exit For
+                If frm1.DJ_SH(Mul_Djbh(i), True, True) = False Then frm1.Dispose() : Exit For
                 frm1.Dispose()
 
             Next
@@ -880,7 +883,7 @@ Public Class frmyw_bsd_find
             For i = 0 To Mul_Djbh.GetUpperBound(0)
                 Dim frm1 As frmyw_bsd = New frmyw_bsd(True)
                 ' Unapproving also stops at the first failure, and earlier slips stay unapproved.
-                If frm1.DJ_CxSH(Mul_Djbh(i), False) = False Then Exit For
+                If frm1.DJ_CxSH(Mul_Djbh(i), False) = False Then frm1.Dispose() : Exit For
                 frm1.Dispose()
             Next
             Call Find_sp("sql")
