@@ -173,6 +173,7 @@ Public Class frmyw_cgdd_find
         ' Enter in the grid acts only in pick mode.
         If e.KeyCode = Keys.Enter Then
             If BtnSelect_djbh.Visible = True Then '单选
+                If Check_Btn_Allow() = False Then Exit Sub
                 If Ret_djbh() = True Then
                     Me.DialogResult = DialogResult.OK
                 End If
@@ -830,6 +831,7 @@ Public Class frmyw_cgdd_find
     Private Sub btnprn_mult_Click(sender As Object, e As EventArgs) Handles btnprn_mult.Click
         Dim JJJJF As New Frmprndj_mult("采购订单")
         JJJJF.ShowDialog()
+        JJJJF.Dispose()
     End Sub
 
     Private Sub BtnDjsh_Click(sender As Object, e As EventArgs) Handles BtnDjsh.Click
@@ -843,7 +845,10 @@ Public Class frmyw_cgdd_find
                 Dim JJJJF As New frmyw_cgdd(True)
                 ' Orders are approved one at a time, and the loop stops at the first failure.
                 ' Orders approved before that stay approved, and the grid is refreshed either way.
-                If JJJJF.DJ_SH(Djbh(ii), True, True) = False Then Exit For
+                If JJJJF.DJ_SH(Djbh(ii), True, True) = False Then
+                    JJJJF.Dispose()
+                    Exit For
+                End If
                 JJJJF.Dispose()
             Next ii
             Find_sp("sql")
@@ -861,7 +866,10 @@ Public Class frmyw_cgdd_find
         If Select_Dgv_Rows(DGV, "单据编号", Djbh, False, False, True, False) Then
             For ii = 0 To Djbh.GetUpperBound(0)
                 Dim JJJJF As New frmyw_cgdd(True)
-                If JJJJF.DJ_CxSH(Djbh(ii), False) = False Then Exit For
+                If JJJJF.DJ_CxSH(Djbh(ii), False) = False Then
+                    JJJJF.Dispose()
+                    Exit For
+                End If
                 JJJJF.Dispose()
             Next ii
             Find_sp("sql")
