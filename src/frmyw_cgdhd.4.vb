@@ -187,8 +187,8 @@ Partial Public Class frmyw_cgdhd
     End Sub
 
     Public Sub Prn_Dj(Optional ByVal _PrinterName As String = "", Optional ByVal _Edit_Flag As Boolean = False, Optional ByVal _FrxFilename As String = "")
-        Dim prndj As frmprndj
-        Dim rpt As FastReport.Report
+        Dim prndj As frmprndj = Nothing
+        Dim rpt As FastReport.Report = Nothing
         Dim ds As DataSet
         Dim dt_dwxx As DataTable
         Dim dt_gysxx As DataTable
@@ -206,6 +206,7 @@ Partial Public Class frmyw_cgdhd
                     Mdl_公共子程序.cpbh_set_picpath_to_DGV(DGV, True)
                 End If
             Else
+                prndj.Dispose()
                 prndj = Nothing
             End If
             ds = New DataSet
@@ -267,6 +268,9 @@ Partial Public Class frmyw_cgdhd
             End If
         Catch ex As Exception
             MessageBox.Show("打印失败！" & ControlChars.CrLf & ex.Message)
+        Finally
+            If Not IsNothing(rpt) Then rpt.Dispose()
+            If Not IsNothing(prndj) Then prndj.Dispose()
         End Try
     End Sub
 
@@ -284,6 +288,7 @@ Partial Public Class frmyw_cgdhd
             ' The form is cleared only when Save_dj returns a non-empty result.
             If Save_dj() <> "" Then Call Clear_val()
         Catch ex As Exception
+            MessageBox.Show("保存单据失败！" & vbCrLf & ex.Message)
         Finally
             Me.BtnSave.Enabled = True
         End Try
