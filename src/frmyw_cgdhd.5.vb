@@ -6,8 +6,8 @@ Partial Public Class frmyw_cgdhd
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Approves an arrival note. The order-quantity update (Dj_Do) runs before the transaction
-    ''' opens, and the inspection note is created only after the commit.
+    ''' Approves an arrival note. The order-quantity update (Dj_Do) runs inside the transaction,
+    ''' and the inspection note is created only after the commit.
     ''' </summary>
     Public Function DJ_SH(ByVal Djbh As String, ByVal Prompt_Sh_Select_Window_Flag As Boolean, ByVal Check_Dj_State_Flag As Boolean, ByVal Check_FKC_Flag As Boolean) As Boolean
         Dim MyDR As OleDb.OleDbDataReader = Nothing
@@ -22,13 +22,13 @@ Partial Public Class frmyw_cgdhd
                 If Ywdj_Read_State(Djbh, "采购到货单", "已审核") Then MessageBox.Show("单据已经是审核状态，不可以再次审核！") : Return False
             End If
 
+            ' The order update, the state flag and the history entry are written inside this transaction.
+            CNmain.BeginTransaction()
+            Tran_flag = True
+
             ' Check_FKC_Flag is False when Save_dj calls this, because Save_dj has already checked
             ' the order lines before saving.
             If Dj_Do(Djbh, Check_FKC_Flag) = False Then Return False
-
-            ' Only the state flag and the history entry are written inside this transaction.
-            CNmain.BeginTransaction()
-            Tran_flag = True
 
             If Ywdj_Set_State(Djbh, "采购到货单", "已审核", True) = False Then Return False
             If Dj_Operation_History_Add("采购到货单", Djbh, "审核单据", "") = False Then Return False
@@ -107,11 +107,10 @@ Partial Public Class frmyw_cgdhd
             If Check_FKC_Flag Then
                 MyFKC_DDbh = MDebug2.DDbh
                 MyFKC_DD_Spbh = MDebug2.Spbh
-                ' The order check uses YkSL, not the arrival quantity SL used in the update loop
-                ' below.
-                MyFKC_DD_SL = MDebug2.YkSL
+                ' The order check uses the arrival quantity SL, as the update loop below does.
+                MyFKC_DD_SL = MDebug2.SL
                 Fcount = MDebug2.DDbh.GetUpperBound(0)
-                If Ywdj_SH_Check_DD(False, "采购验收", "采购订单", MyFKC_DDbh, MyFKC_DD_Spbh, MyFKC_DD_SL) = False Then Return False
+                If Ywdj_SH_Check_DD(False, "采购到货单", "采购订单", MyFKC_DDbh, MyFKC_DD_Spbh, MyFKC_DD_SL) = False Then Return False
             End If
 
             ' Rec_num is the last line index, and -1 means no lines were found. So the loop runs
@@ -302,7 +301,7 @@ Partial Public Class frmyw_cgdhd
                     If Dj_ZF(Sou_djbh) = False Then Return ""
                 End If
                 Dim DebugA(0) As String
-                DebugA(0) = TxtDjbh.Text
+                DebugA(0) = Sou_djbh
                 If Ywdj_Del(DebugA, "采购到货单", True, False, False) = False Then Return ""
             Else
                 ' For a new note, a generated number that collides is replaced by a fresh one.
@@ -324,7 +323,7 @@ Partial Public Class frmyw_cgdhd
             MyDj_ZB.Dwbh = Uc_Gys1.GetBh
             MyDj_ZB.Dwlx = "供应商"
             MyDj_ZB.ZF = Dj_ZF_Flag
-            MyDj_ZB.Already_SH_Flag = Dj_Sh_Flag
+            MyDj_ZB.Already_SH_Flag = False
             MyDj_ZB.rq = DTPrq.Value
             MyDj_ZB.Jhrq = DTPjhrq.Value.ToString(lanrinia.Mdl_全局变量.OC_format_Date)
             MyDj_ZB.Jsr = CmbJsr.GetGh
@@ -357,7 +356,7 @@ Partial Public Class frmyw_cgdhd
                 Ywdj_Mxb_Init(MyDj_mx(MxIndex))
                 MyDj_mx(MxIndex).djbh = MyDj_ZB.Djbh
                 MyDj_mx(MxIndex).Ywlx = "采购到货单"
-                MyDj_mx(MxIndex).Already_SH_Flag = Dj_Sh_Flag
+                MyDj_mx(MxIndex).Already_SH_Flag = False
                 MyDj_mx(MxIndex).Cpbh = MyCpBh
                 MyDj_mx(MxIndex).Sl = OC_DbFiledVal_Ret_DecimalVal(DGV.Rows(i).Cells("到货数量").Value.ToString)
                 MyDj_mx(MxIndex).Dj = 0
@@ -382,9 +381,9 @@ Partial Public Class frmyw_cgdhd
             Tran_flag = False
             ' Approval opens its own transaction, so it can only run after this commit. State
             ' checks and the order check are skipped here. A failure returns "" but the saved note
-            ' remains.
-            If MyDj_ZB.Already_SH_Flag Then
-                If DJ_SH(MyDj_ZB.Djbh, False, False, False) = False Then Return ""
+            ' remains as a draft.
+            If Dj_Sh_Flag Then
+                If DJ_SH(MyDj_ZB.Djbh, False, False, False) = False Then Sou_djbh = TxtDjbh.Text : Sou_Dj_Sh_Flag = False : Return ""
             End If
 
             Me.Cursor = Cursors.Default
@@ -455,6 +454,7 @@ Partial Public Class frmyw_cgdhd
     End Sub
 
     Private Sub 导入ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As EventArgs) Handles 导入ToolStripMenuItem.Click
+        If DGV.CurrentRow Is Nothing Then MsgBox("请先在表格中选中一行！", MsgBoxStyle.Information) : Exit Sub
         Dim MyInData As New Class_MyInData
         Dim FrmDebug As New frmIn_Data("采购到货单", MyInData)
         FrmDebug.Left = MousePosition.X
