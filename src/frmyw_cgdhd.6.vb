@@ -10,6 +10,7 @@ Partial Public Class frmyw_cgdhd
     ''' import or on an error. The totals are refreshed in every case.
     ''' </summary>
     Public Function 导入增加行(ByVal Start_Row As Integer, ByRef MyInData As Class_MyInData, ByVal Prompt_Flag As Boolean) As Boolean
+        Dim frm_Proc As frmproc_in = Nothing
         Try
             ' IN_Rec_num is the last index, not a count, so -1 means no records. Five records give
             ' 4, and the progress window is sized to 4 + 1.
@@ -21,7 +22,7 @@ Partial Public Class frmyw_cgdhd
             ' inserted or filled.
             DGV.CurrentCell = DGV.Rows(DGV.CurrentRow.Index).Cells("规格型号")
             DGV.EndEdit()
-            Dim frm_Proc = New frmproc_in(1, MyInData.IN_Rec_num + 1)
+            frm_Proc = New frmproc_in(1, MyInData.IN_Rec_num + 1)
 
             frm_Proc.Show(Me)
             MyInData.InData_Err_Init()
@@ -103,9 +104,12 @@ Partial Public Class frmyw_cgdhd
             End If
 
             ' After a full loop j is IN_Rec_num + 1, for example 5 with IN_Rec_num 4. It is
-            ' clamped back so the report gets the last index.
+            ' clamped back so the report gets the last index. After a stop, j is the first record not
+            ' read, so it steps back one.
             If j > MyInData.IN_Rec_num Then
                 j = MyInData.IN_Rec_num
+            Else
+                j = j - 1
             End If
             If Prompt_Flag = True Then
                 MyInData.InData_Err_Disp_Report(j, "")
@@ -115,6 +119,12 @@ Partial Public Class frmyw_cgdhd
             MessageBox.Show("导入记录数据失败!" + vbCrLf + ex.Message)
             导入增加行 = False
         Finally
+            If frm_Proc IsNot Nothing Then
+                If frm_Proc.Visible = True Then
+                    frm_Proc.Close()
+                End If
+                frm_Proc.Dispose()
+            End If
             ' Also runs after Exit Function and after an exception, so the totals always match the
             ' grid.
             Re_Cmp_HjVal()
@@ -272,6 +282,7 @@ Partial Public Class frmyw_cgdhd
         Show_Help("采购业务")
     End Sub
     Private Sub 导入采购订单的产品清单ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 导入采购订单的产品清单ToolStripMenuItem.Click
+        If DGV.CurrentRow Is Nothing Then MsgBox("请先在表格中选中一行！", MsgBoxStyle.Information) : Exit Sub
         Dim MyInData = New Class_MyInData
 
         If MyInData.InData_From_Djbh("采购到货单", "采购订单", "") = False Then
