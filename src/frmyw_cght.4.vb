@@ -205,7 +205,7 @@ Partial Public Class frmyw_cght
         For i As Integer = 0 To Me.DGV.Rows.Count - 1
             ' Rows with no product code, such as the blank new-entry row, are skipped, so Rc
             ' counts only exported lines.
-            Dim c As String = OC_DbFiledVal_Ret_StrVal(Me.DGV.Rows(i).Cells("产品编号").Value.ToString)
+            Dim c As String = OC_DbFiledVal_Ret_StrVal(Convert.ToString(Me.DGV.Rows(i).Cells("产品编号").Value))
             If c = "" Then Continue For
             Rc += 1
             ' All six arrays grow together, so index Rc points at the same line in each of them.
