@@ -8,14 +8,16 @@ Partial Public Class frmyw_cght
     Inherits System.Windows.Forms.Form
 
     Public Sub Prn_Dj(Optional ByVal _PrinterName As String = "", Optional ByVal _Edit_Flag As Boolean = False, Optional ByVal _FrxFilename As String = "")
+        Dim prnform As frmprndj = Nothing
         Try
-            Dim prnform As New frmprndj(DGV, LOC_Str_PrnFile_Cght, "采购合同")
+            prnform = New frmprndj(DGV, LOC_Str_PrnFile_Cght, "采购合同")
             Dim ds As New DataSet, dt_dj As New DataTable, dt_group As New DataTable, dt_cpmx As New DataTable, dt_gys As New DataTable
 
             If _Edit_Flag = False And _PrinterName = "" Then
                 If prnform.ShowDialog <> Windows.Forms.DialogResult.OK Then Exit Sub
                 If prnform.chkpic.Checked = True Then cpbh_set_picpath_to_DGV(DGV, True)
             Else
+                prnform.Dispose()
                 prnform = Nothing
             End If
 
@@ -90,6 +92,8 @@ Partial Public Class frmyw_cght
 
         Catch ex As Exception
             MessageBox.Show("打印失败！" + vbCrLf + ex.Message)
+        Finally
+            If IsNothing(prnform) = False Then prnform.Dispose()
         End Try
 
 
@@ -117,6 +121,7 @@ Partial Public Class frmyw_cght
             End If
 
         Catch ex As Exception
+            MessageBox.Show("保存单据失败！" & vbCrLf & ex.Message)
         Finally
             BtnSave.Enabled = True
         End Try
