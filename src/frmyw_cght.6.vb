@@ -97,7 +97,7 @@ Partial Public Class frmyw_cght
 
                 ' An edit is saved as delete plus re-insert inside the same transaction, so a
                 ' failure later on restores the old record on rollback.
-                If MyDJ.Mdl_金额_收款单_付款单.Ywdj_Del(New String() {TxtDjbh.Text}, "采购合同", True, False, False) = False Then
+                If MyDJ.Mdl_金额_收款单_付款单.Ywdj_Del(New String() {Sou_djbh}, "采购合同", True, False, False) = False Then
                     Return ""
                 End If
             Else
@@ -336,6 +336,7 @@ Partial Public Class frmyw_cght
 
 #End Region
     Private Sub 导入ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 导入ToolStripMenuItem.Click
+        If DGV.CurrentRow Is Nothing Then MsgBox("请先在表格中选中一行！", MsgBoxStyle.Information) : Exit Sub
         Dim MyInData As New Class_MyInData
 
         Dim Frm_InDate As New frmIn_Data("采购合同", MyInData)
@@ -346,7 +347,9 @@ Partial Public Class frmyw_cght
             Frm_InDate.Top = Screen.PrimaryScreen.Bounds.Height - Frm_InDate.Height - 50
         End If
 
-        If Frm_InDate.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then
+        Dim Frm_InDate_Ret As System.Windows.Forms.DialogResult = Frm_InDate.ShowDialog()
+        Frm_InDate.Dispose()
+        If Frm_InDate_Ret <> System.Windows.Forms.DialogResult.OK Then
             Exit Sub
         End If
 
@@ -358,7 +361,7 @@ Partial Public Class frmyw_cght
 
 
     Public Function 导入增加行(ByVal Start_Row As Integer, ByRef MyInData As Class_MyInData, Optional ByVal Prompt_Flag As Boolean = True) As Boolean
-        Dim JdyTs As frmproc_in
+        Dim JdyTs As frmproc_in = Nothing
 
         Dim RCnt As Integer
         Dim sou_Row As Integer
@@ -456,9 +459,12 @@ Partial Public Class frmyw_cght
 
 
             ' A loop that runs to the end leaves RCnt one past the last index. For example, with 5
-            ' records (IN_Rec_num = 4) it ends at 5 and is clamped back to 4.
+            ' records (IN_Rec_num = 4) it ends at 5 and is clamped back to 4. After a stop, RCnt is
+            ' the first record not read, so it steps back one.
             If RCnt > MyInData.IN_Rec_num Then
                 RCnt = MyInData.IN_Rec_num
+            Else
+                RCnt = RCnt - 1
             End If
 
             If Prompt_Flag = True Then
@@ -467,6 +473,9 @@ Partial Public Class frmyw_cght
 
             Return True
         Catch ex As Exception
+            If JdyTs IsNot Nothing AndAlso JdyTs.IsDisposed = False Then
+                JdyTs.Close()
+            End If
             MessageBox.Show("导入记录数据失败!" & vbCrLf & ex.Message)
             Return False
         Finally
