@@ -248,6 +248,7 @@ Partial Public Class frmyw_cght
         If MyForm.ShowDialog = Windows.Forms.DialogResult.OK Then
             TxtOther_ydsx.Text = MyForm.Ret_Bz
         End If
+        MyForm.Dispose()
 
     End Sub
 
@@ -264,6 +265,7 @@ Partial Public Class frmyw_cght
         MyForm = New frmInput_txm("采购合同", Uc_Gys1.GetBh, DGV, "数量", "不含税单价")
 
         MyForm.ShowDialog()
+        MyForm.Dispose()
 
         For R As Integer = 0 To DGV.Rows.Count - 1
             Re_Cmp_RowVal(R, "数量")
@@ -301,6 +303,7 @@ Partial Public Class frmyw_cght
 
         ' Nothing is imported when the selection is cancelled or fails. Rows are added at the
         ' current row, so a current row must exist.
+        If DGV.CurrentRow Is Nothing Then Exit Sub
         If Not Tmp_MyInData.InData_From_Djbh("采购合同", "采购询价", "") Then Exit Sub
 
         导入增加行(DGV.CurrentRow.Index, Tmp_MyInData, True)
