@@ -14,8 +14,10 @@ Partial Public Class frmyw_cgrkd
 
 #Region "打印"
     Sub sou_Prn_Dj(Optional ByVal _PrinterName As String = "", Optional ByVal _Edit_Flag As Boolean = False, Optional _FrxFilename As String = "")
+        Dim form_prndj As frmprndj = Nothing
+        Dim fr As FastReport.Report = Nothing
         Try
-            Dim form_prndj As New frmprndj(DGV, LOC_Str_PrnFile_Cgrkd, "采购入库单")
+            form_prndj = New frmprndj(DGV, LOC_Str_PrnFile_Cgrkd, "采购入库单")
             ' The options dialog opens only for an interactive print. Template editing and
             ' printing to a named printer skip it, and form_prndj is then Nothing.
             If _Edit_Flag = False And _PrinterName = "" Then
@@ -28,6 +30,7 @@ Partial Public Class frmyw_cgrkd
                     Call cpbh_set_picpath_to_DGV(DGV, True)
                 End If
             Else
+                form_prndj.Dispose()
                 form_prndj = Nothing
             End If
             '-------------------------------
@@ -120,7 +123,7 @@ Partial Public Class frmyw_cgrkd
 
             Prn_Fill_Dgv_To_DataTable(dtmx, DGV, LOC_Int_Prn_Emp_Row <> 0, "产品编号")
             '-------------------------------
-            Dim fr As New FastReport.Report
+            fr = New FastReport.Report
             fr.RegisterData(dsprn)
             fr.PrintSettings.ShowDialog = False
             ' Edit mode opens the designer on the given file with the data already registered, so
@@ -152,12 +155,17 @@ Partial Public Class frmyw_cgrkd
             fr.Print()
         Catch ex As Exception
             MessageBox.Show("打印失败！" & vbCrLf & ex.Message)
+        Finally
+            If fr IsNot Nothing Then fr.Dispose()
+            If form_prndj IsNot Nothing Then form_prndj.Dispose()
         End Try
     End Sub
 
     Sub Prn_Dj(Optional ByVal _PrinterName As String = "", Optional ByVal _Edit_Flag As Boolean = False, Optional _FrxFilename As String = "")
+        Dim form_prndj As frmprndj = Nothing
+        Dim fr As FastReport.Report = Nothing
         Try
-            Dim form_prndj As New frmprndj(DGV, LOC_Str_PrnFile_Cgrkd, "采购入库单")
+            form_prndj = New frmprndj(DGV, LOC_Str_PrnFile_Cgrkd, "采购入库单")
             If _Edit_Flag = False And _PrinterName = "" Then
                 If form_prndj.ShowDialog() <> Windows.Forms.DialogResult.OK Then
                     Exit Sub
@@ -166,6 +174,7 @@ Partial Public Class frmyw_cgrkd
                     Call cpbh_set_picpath_to_DGV(DGV, True)
                 End If
             Else
+                form_prndj.Dispose()
                 form_prndj = Nothing
             End If
             '-------------------------------
@@ -250,7 +259,7 @@ Partial Public Class frmyw_cgrkd
 
             Prn_Fill_Dgv_To_DataTable(dtmx, DGV, LOC_Int_Prn_Emp_Row <> 0, "产品编号")
             '-------------------------------
-            Dim fr As New FastReport.Report
+            fr = New FastReport.Report
             fr.RegisterData(dsprn)
             fr.PrintSettings.ShowDialog = False
             If _Edit_Flag Then
@@ -274,6 +283,9 @@ Partial Public Class frmyw_cgrkd
             fr.Print()
         Catch ex As Exception
             MessageBox.Show("打印失败！" & vbCrLf & ex.Message)
+        Finally
+            If fr IsNot Nothing Then fr.Dispose()
+            If form_prndj IsNot Nothing Then form_prndj.Dispose()
         End Try
     End Sub
 #End Region
@@ -298,6 +310,7 @@ Partial Public Class frmyw_cgrkd
                 Me.Clear_val()
             End If
         Catch ex As Exception
+            MessageBox.Show("保存单据失败！" & vbCrLf & ex.Message)
         Finally
             BtnSave.Enabled = True
         End Try
