@@ -107,7 +107,7 @@ Partial Public Class frmyw_cgrkd
             ''=======================================================================
             If Check_FKC_Flag = True Then
                 ''====================检查采购入库单超卖===============================
-                If Mdl_金额_收款单_付款单.Ywdj_SH_Check_DD(Dj_TH_Flag, "采购入库单", "采购订单", ddr.DDbh, ddr.Spbh, ddr.SL) = False Then Return False
+                If Mdl_金额_收款单_付款单.Ywdj_SH_Check_DD(ddr.Ret_TH_Flag, "采购入库单", "采购订单", ddr.DDbh, ddr.Spbh, ddr.SL) = False Then Return False
             End If
 
             ' The list is cleared so the supplier prices saved below come only from this receipt.
