@@ -158,11 +158,11 @@ Partial Public Class frmyw_cgrkd
                         GoTo Enddd
                     End If
                 End If
-                ' The number in the text box is what gets deleted. Ywdj_Add below writes the
-                ' receipt again under that same number.
+                ' The original number is what gets deleted. Ywdj_Add below writes the
+                ' receipt again under the number in the text box.
                 Dim al_djbh(0) As String
 
-                al_djbh(0) = TxtDjbh.Text
+                al_djbh(0) = Sou_djbh
                 If Ywdj_Del(al_djbh, "采购入库单", True, False, False) = False Then
                     Save_dj = ""
                     GoTo Enddd
@@ -307,6 +307,7 @@ Xh_Continue:
             CNmain.Commit()
 
             Cancel_Flag = False
+            Sou_djbh = TxtDjbh.Text
 
             ' Approval runs after the Commit, so Cancel_Flag is already False. If DJ_SH fails, the
             ' receipt stays saved as written and the function still returns "".
@@ -426,6 +427,7 @@ ENd1:
     End Sub
 
     Private Sub 导入ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 导入ToolStripMenuItem.Click
+        If DGV.CurrentRow Is Nothing Then MsgBox("请先在表格中选中一行！", MsgBoxStyle.Information) : Exit Sub
         Dim MyData As New Class_MyInData
 
         Dim Frmin As frmIn_Data = New frmIn_Data("采购入库单", MyData)
@@ -439,7 +441,9 @@ ENd1:
             Frmin.Top = Screen.PrimaryScreen.Bounds.Height - Frmin.Height - 50
         End If
 
-        If Frmin.ShowDialog <> Windows.Forms.DialogResult.OK Then
+        Dim In_Ret As DialogResult = Frmin.ShowDialog
+        Frmin.Dispose()
+        If In_Ret <> Windows.Forms.DialogResult.OK Then
             Exit Sub
         End If
 
