@@ -216,6 +216,7 @@ Public Class frmyw_cgrkd_Find
     Private Sub DGV_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles DGV.KeyDown
         If e.KeyCode = 13 Then
             If Me.BtnSelect_djbh.Visible Then '当设置了 选择单据窗体功能时  要接受选择单据编号
+                If Check_Btn_Allow() = False Then Exit Sub
                 If Ret_djbh() Then
                     Me.DialogResult = Windows.Forms.DialogResult.OK
                 End If
@@ -1102,6 +1103,7 @@ Public Class frmyw_cgrkd_Find
         Dim Frm_prn As New Frmprndj_mult("采购入库单")
 
         Frm_prn.ShowDialog()
+        Frm_prn.Dispose()
 
     End Sub
 #End Region
@@ -1124,6 +1126,7 @@ Public Class frmyw_cgrkd_Find
             For i = 0 To Orderbh_arr.GetUpperBound(0)
                 FB = New frmyw_cgrkd(True)
                 If Not FB.DJ_SH(Orderbh_arr(i), True, True, True) Then
+                    FB.Dispose()
                     Exit For
                 End If
                 FB.Dispose()
@@ -1154,6 +1157,7 @@ Public Class frmyw_cgrkd_Find
             For i = 0 To Orderbh_arr.GetUpperBound(0)
                 FB = New frmyw_cgrkd(True)
                 If Not FB.DJ_CxSH(Orderbh_arr(i), False) Then
+                    FB.Dispose()
                     Exit For
                 End If
                 FB.Dispose()
