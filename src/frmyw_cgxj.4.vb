@@ -131,9 +131,10 @@ Partial Public Class frmyw_cgxj
     End Sub
 
     Public Sub Prn_Dj(Optional ByVal _PrinterName As String = "", Optional ByVal _Edit_Flag As Boolean = False, Optional ByVal _FrxFilename As String = "")
+        Dim FrmPrn As frmprndj = Nothing
         Try
             '初始化数据--------------------------------------------------------------------------------------------------------------------
-            Dim FrmPrn = New frmprndj(DGV, LOC_Str_PrnFile_Cgxj, "采购询价")
+            FrmPrn = New frmprndj(DGV, LOC_Str_PrnFile_Cgxj, "采购询价")
             ' The dialog is shown only for interactive printing. A given printer name or edit
             ' mode skips it, and cancelling prints nothing.
             If Not _Edit_Flag And _PrinterName = "" Then
@@ -144,6 +145,7 @@ Partial Public Class frmyw_cgxj
                     cpbh_set_picpath_to_DGV(DGV, True)
                 End If
             Else
+                FrmPrn.Dispose()
                 FrmPrn = Nothing
             End If
             Dim dataset As New DataSet
@@ -187,7 +189,7 @@ Partial Public Class frmyw_cgxj
             Dt_Add_ColAndVal_Str(dt_djhz, "不含税金额合计", OC_DbFiledVal_Ret_DecimalVal(lbhjsqje.Text).ToString(LOC_Str_Prn_JE_Xsd))
             Dt_Add_ColAndVal_Str(dt_djhz, "重量合计", lbhjzl.Text)
             Prn_Fill_Dgv_To_DataTable(dt_mxjl, DGV, LOC_Int_Prn_Emp_Row, "产品编号")
-            Dim rpt As New FastReport.Report()
+            Using rpt As New FastReport.Report()
             rpt.RegisterData(dataset)
             rpt.PrintSettings.ShowDialog = False
             '设置报表源------------------------------------------------------------------------------------------------------------------------------------------------------
@@ -216,8 +218,11 @@ Partial Public Class frmyw_cgxj
                 End If
                 rpt.Print()
             End If
+            End Using
         Catch ex As Exception
             MessageBox.Show("打印失败！" & vbCrLf & ex.Message)
+        Finally
+            If FrmPrn IsNot Nothing Then FrmPrn.Dispose()
         End Try
     End Sub
 
@@ -236,7 +241,7 @@ Partial Public Class frmyw_cgxj
             ' cleared.
             If Save_dj() <> "" Then Clear_val()
         Catch ex As Exception
-
+            MessageBox.Show("保存单据失败！" & vbCrLf & ex.Message)
         Finally
             BtnSave.Enabled = True
         End Try
