@@ -177,9 +177,9 @@ Partial Public Class frmyw_cgxj
                 If Sou_Dj_Sh_Flag Then
                     If Dj_ZF(Sou_djbh) = False Then Return ""
                 End If
-                ' Saving is delete-then-insert: any rows under the current number are removed and
-                ' rewritten by Ywdj_Add below, all inside one transaction.
-                If mydj.Ywdj_Del({TxtDjbh.Text}, "采购询价", True, False, False) = False Then Return ""
+                ' Saving is delete-then-insert: the rows under the original number are removed and
+                ' rewritten by Ywdj_Add below under the current number, all inside one transaction.
+                If mydj.Ywdj_Del({Sou_djbh}, "采购询价", True, False, False) = False Then Return ""
             Else
                 ' For a new document a taken number is silently replaced by a fresh one; otherwise
                 ' the typed number advances the running serial.
@@ -331,6 +331,7 @@ Partial Public Class frmyw_cgxj
     End Sub
 
     Private Sub 导入ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 导入ToolStripMenuItem.Click
+        If DGV.CurrentRow Is Nothing Then MsgBox("请先在表格中选中一行！", MsgBoxStyle.Information) : Exit Sub
         Dim MyInData As New Class_MyInData
         Dim mdl As New frmIn_Data("采购询价", MyInData)
         mdl.Left = MousePosition.X
@@ -342,6 +343,7 @@ Partial Public Class frmyw_cgxj
         导入增加行(DGV.CurrentRow.Index, MyInData, True)
     End Sub
     Function 导入增加行(ByVal Start_Row As Integer, ByRef MyInData As Class_MyInData, ByVal Prompt_Flag As Boolean) As Boolean
+        Dim mdl As frmproc_in = Nothing
         Try
             ' IN_Rec_num is the last record index, so -1 means nothing to import and the progress
             ' total is IN_Rec_num + 1.
@@ -350,7 +352,7 @@ Partial Public Class frmyw_cgxj
             ' rows are inserted.
             DGV.CurrentCell = DGV.Rows(DGV.CurrentRow.Index).Cells("规格型号")
             DGV.EndEdit()
-            Dim mdl As New frmproc_in(1, MyInData.IN_Rec_num + 1)
+            mdl = New frmproc_in(1, MyInData.IN_Rec_num + 1)
             mdl.Show(Me)
 
             MyInData.InData_Err_Init()
@@ -402,14 +404,16 @@ Partial Public Class frmyw_cgxj
                 DGV.CurrentCell = DGV.Rows(Row).Cells(DGV.Columns(DGV.CurrentCell.ColumnIndex).Name)
             End If
             ' After a full run i is IN_Rec_num + 1; e.g. 3 records (IN_Rec_num 2) end with i = 3,
-            ' clamped to 2 for the report.
-            If i > MyInData.IN_Rec_num Then i = MyInData.IN_Rec_num
+            ' clamped to 2 for the report. After a stop, i is the first record not read, so it steps
+            ' back one.
+            If i > MyInData.IN_Rec_num Then i = MyInData.IN_Rec_num Else i = i - 1
             If Prompt_Flag Then MyInData.InData_Err_Disp_Report(i, "")
             Return True
         Catch ex As Exception
             MessageBox.Show("导入记录数据失败!" & vbCrLf & ex.Message)
             Return False
         Finally
+            If mdl IsNot Nothing Then mdl.Dispose()
             ' Totals are recomputed even when the import throws part way.
             Re_Cmp_HjVal()
         End Try
