@@ -328,6 +328,7 @@ Partial Public Class frmyw_cgxj
             TxtOther_ydsx.Text = Frmhf.Ret_Bz()
 
         End If
+        Frmhf.Dispose()
     End Sub
 
     Private Sub BtnLook_History_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnLook_History.Click
@@ -348,6 +349,7 @@ Partial Public Class frmyw_cgxj
         Frmtxm = New frmInput_txm("采购询价", Uc_Gys1.GetBh, DGV, "数量", "不含税单价")
 
         Frmtxm.ShowDialog()
+        Frmtxm.Dispose()
         ' The barcode dialog may add or change rows, so every row is recalculated as if its
         ' quantity had changed, and then the totals are redone.
         For i As Integer = 0 To DGV.Rows.Count - 1
