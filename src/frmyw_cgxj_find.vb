@@ -157,6 +157,7 @@ Public Class frmyw_cgxj_find
     Private Sub DGV_KeyDown(sender As Object, e As KeyEventArgs) Handles DGV.KeyDown
         If e.KeyCode = Keys.Enter Then
             If BtnSelect_djbh.Visible = True Then '单选状态
+                If Not Check_Btn_Allow() Then Exit Sub
                 If Ret_djbh() Then
                     DialogResult = Windows.Forms.DialogResult.OK
                 End If
@@ -228,6 +229,7 @@ Public Class frmyw_cgxj_find
         If Not Check_Start_Find_Condition() Then
             Exit Sub
         End If
+        _Outform_in_Sqlstr = ""
         If Optdispmode_dj.Checked Then '按单汇总方式
             Find_sp_hz(Find_Type, Outform_in_Sqlstr)
         End If
@@ -764,6 +766,7 @@ Public Class frmyw_cgxj_find
     Private Sub btnprn_mult_Click(sender As Object, e As EventArgs) Handles btnprn_mult.Click
         Dim xsdd_objs As New Frmprndj_mult("采购询价")
         xsdd_objs.ShowDialog()
+        xsdd_objs.Dispose()
     End Sub
 
     Private Sub BtnDjsh_Click(sender As Object, e As EventArgs) Handles BtnDjsh.Click
@@ -774,6 +777,7 @@ Public Class frmyw_cgxj_find
             For n_i As Integer = 0 To Djbh.GetUpperBound(0)
                 Objs_DJ = New frmyw_cgxj(True)
                 If Not Objs_DJ.DJ_SH(Djbh(n_i), True, True) Then
+                    Objs_DJ.Dispose()
                     Exit For
                 End If
                 Objs_DJ.Dispose()
@@ -792,6 +796,7 @@ Public Class frmyw_cgxj_find
             For n_i As Integer = 0 To Djbh.GetUpperBound(0)
                 OBj_Dj = New frmyw_cgxj(True)
                 If Not OBj_Dj.DJ_CxSH(Djbh(n_i), False) Then
+                    OBj_Dj.Dispose()
                     Exit For
                 End If
                 OBj_Dj.Dispose()
