@@ -138,7 +138,7 @@ Partial Public Class frmyw_cgys
                     End If
                 End If
                 '删除原子据
-                If Ywdj_Del(New String() {TxtDjbh.Text}, "采购验收", True, False, False) = False Then Return ""
+                If Ywdj_Del(New String() {Sou_djbh}, "采购验收", True, False, False) = False Then Return ""
             Else
                 ' For a new voucher, a number already in use is replaced by a freshly generated
                 ' one. Otherwise the serial counter is advanced from the typed number.
@@ -166,7 +166,7 @@ Partial Public Class frmyw_cgys
                 .Dwbh = Uc_Gys1.GetBh()
                 .Dwlx = "供应商"
                 .ZF = Me.Dj_ZF_Flag
-                .Already_SH_Flag = Me.Dj_Sh_Flag
+                .Already_SH_Flag = False
                 .rq = DTPrq.Value
                 .Yxrq = (DTPyxrq.Value).ToString(OC_format_Date)
                 .Jsr = CmbJsr.GetGh()
@@ -202,7 +202,7 @@ Partial Public Class frmyw_cgys
                     With Mx(Index)
                         .djbh = Dj.Djbh
                         .Ywlx = "采购验收"
-                        .Already_SH_Flag = Me.Dj_Sh_Flag
+                        .Already_SH_Flag = False
                         .Cpbh = LastCpbh
                         .Sl = OC_DbFiledVal_Ret_DecimalVal(DGV.Rows(DRIndex).Cells("总数量").Value.ToString)
                         ' PD_Qsl holds the rejected quantity and PD_yksl the qualified one,
@@ -238,9 +238,11 @@ Partial Public Class frmyw_cgys
 
             ' DJ_SH begins its own transaction, so approval runs only after this save is
             ' committed. State checks and the order-quantity check are turned off because the
-            ' quantity check already ran before the save.
-            If Dj.Already_SH_Flag = True Then
+            ' quantity check already ran before the save. A failure leaves the voucher saved as
+            ' pending.
+            If Me.Dj_Sh_Flag = True Then
                 If DJ_SH(Dj.Djbh, False, False, False) = False Then
+                    Sou_djbh = TxtDjbh.Text : Sou_Dj_Sh_Flag = False
                     Return ""
                 End If
 
