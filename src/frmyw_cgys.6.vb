@@ -19,6 +19,7 @@ Partial Public Class frmyw_cgys
     End Sub
 
     Private Sub 导入ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 导入ToolStripMenuItem.Click
+        If DGV.CurrentRow Is Nothing Then MsgBox("请先在表格中选中一行！", MsgBoxStyle.Information) : Exit Sub
         Dim MyInData As New Class_MyInData()
 
         Dim frm As New frmIn_Data("采购验收", MyInData)
@@ -43,6 +44,7 @@ Partial Public Class frmyw_cgys
     ''' True.
     ''' </summary>
     Public Function 导入增加行(ByVal Start_Row As Integer, ByRef MyInData As Class_MyInData, ByVal Prompt_Flag As Boolean) As Boolean
+        Dim Frm_Process_In As frmproc_in = Nothing
         Try
             ' IN_Rec_num is the index of the last record, not the count: -1 means nothing to
             ' import, and 0 To IN_Rec_num covers IN_Rec_num + 1 records. The Return still runs the
@@ -55,7 +57,7 @@ Partial Public Class frmyw_cgys
             ' rows are inserted beneath it.
             Me.DGV.CurrentCell = Me.DGV.Rows(Me.DGV.CurrentRow.Index).Cells("规格型号")
             Me.DGV.EndEdit()
-            Dim Frm_Process_In As New frmproc_in(1, MyInData.IN_Rec_num + 1)
+            Frm_Process_In = New frmproc_in(1, MyInData.IN_Rec_num + 1)
 
             Frm_Process_In.Show(Me)
             MyInData.InData_Err_Init()
@@ -140,6 +142,8 @@ Partial Public Class frmyw_cgys
                             ' Only the remaining quantity is accepted, e.g. IN_SL 100 with
                             ' IN_Pd_Qje 30 gives 70 total and 70 passed.
                             Me.DGV.Rows(R).Cells("合格数量").Value = Me.DGV.Rows(R).Cells("总数量").Value
+                            Me.Re_Cmp_RowVal(R, "总数量")
+                            Me.Re_Cmp_RowVal(R, "合格数量")
                         Else
                             Me.DGV.Rows(R).Cells("订单数").Value = 0
                             Me.DGV.Rows(R).Cells("已累计验收总数").Value = 0
@@ -161,8 +165,8 @@ Partial Public Class frmyw_cgys
                 Me.DGV.CurrentCell = Me.DGV.Rows(R).Cells(Me.DGV.Columns(Me.DGV.CurrentCell.ColumnIndex).Name)
             End If
             ' A full loop leaves i at IN_Rec_num + 1. It is clamped back to the last valid index
-            ' for the report.
-            If i > MyInData.IN_Rec_num Then i = MyInData.IN_Rec_num
+            ' for the report. After a stop, i is the first record not read, so it steps back one.
+            If i > MyInData.IN_Rec_num Then i = MyInData.IN_Rec_num Else i = i - 1
             If Prompt_Flag = True Then MyInData.InData_Err_Disp_Report(i, "")
 
             Return (True)
@@ -172,6 +176,9 @@ Partial Public Class frmyw_cgys
         Finally
             ' Runs on success, failure and early return alike, so the summary labels always match
             ' the grid.
+            If Frm_Process_In IsNot Nothing AndAlso Frm_Process_In.Visible = True Then
+                Frm_Process_In.Close()
+            End If
             Re_Cmp_HjVal()
         End Try
     End Function
@@ -420,6 +427,7 @@ Partial Public Class frmyw_cgys
     End Sub
 
     Private Sub 导入采购订单的产品清单ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 导入采购订单的产品清单ToolStripMenuItem.Click
+        If DGV.CurrentRow Is Nothing Then MsgBox("请先在表格中选中一行！", MsgBoxStyle.Information) : Exit Sub
         Dim My_InData As New Class_MyInData()
 
         ' False means the user cancelled or no order was read. Nothing is imported in that case.
@@ -433,6 +441,7 @@ Partial Public Class frmyw_cgys
     End Sub
 
     Private Sub 导入采购到货单的产品清单ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 导入采购到货单的产品清单ToolStripMenuItem.Click
+        If DGV.CurrentRow Is Nothing Then MsgBox("请先在表格中选中一行！", MsgBoxStyle.Information) : Exit Sub
         Dim My_InData As New Class_MyInData()
 
         If My_InData.InData_From_Djbh("采购验收", "采购到货单", "") = False Then
