@@ -19,21 +19,21 @@ Public Class frmyw_cgys_admin
             Me.llbwwcdj.Text = MyState.Mdl_state.Get_Djnum_NO_WC(Ywlx).ToString
             Me.llbdshdj.Text = MyState.Mdl_state.Get_Djnum_DSH(Ywlx).ToString
             Dim D1 As Date = Now, D2 As Date = Now
-            ' The day runs from 00:00:01 to 23:59:59, so a record stamped exactly at midnight
-            ' falls in no count. D2 stays at the end of today for all three windows.
-            D1 = CDate(Now.ToString(OC_format_Date) & " 00:00:01")
-            D2 = CDate(Now.ToString(OC_format_Date) & " 23:59:59")
+            ' The day runs from midnight to the last tick before the next midnight.
+            ' D2 stays at the end of today for all three windows.
+            D1 = Now.Date
+            D2 = Now.Date.AddDays(1).AddTicks(-1)
             Me.llb1new.Text = MyState.Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, D1, D2).ToString
             Me.llb1sh.Text = MyState.Mdl_state.Get_Djnum_Time_SH(Ywlx, D1, D2).ToString
             Me.llb1wc.Text = MyState.Mdl_state.Get_Djnum_Time_WC(Ywlx, D1, D2).ToString
             ' Going back 2 days gives a 3-day window that includes today. For example, on the 10th
-            ' it covers the 8th 00:00:01 to the 10th 23:59:59.
-            D1 = CDate(Now.AddDays(-2).ToString(OC_format_Date) & " 00:00:01")
+            ' it covers the 8th from midnight to the end of the 10th.
+            D1 = Now.Date.AddDays(-2)
             Me.llb3new.Text = MyState.Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, D1, D2).ToString
             Me.llb3sh.Text = MyState.Mdl_state.Get_Djnum_Time_SH(Ywlx, D1, D2).ToString
             Me.llb3wc.Text = MyState.Mdl_state.Get_Djnum_Time_WC(Ywlx, D1, D2).ToString
             ' Going back 6 days gives 7 calendar days, today included.
-            D1 = CDate(Now.AddDays(-6).ToString(OC_format_Date) & " 00:00:01")
+            D1 = Now.Date.AddDays(-6)
             Me.llb7new.Text = MyState.Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, D1, D2).ToString
             Me.llb7sh.Text = MyState.Mdl_state.Get_Djnum_Time_SH(Ywlx, D1, D2).ToString
             Me.llb7wc.Text = MyState.Mdl_state.Get_Djnum_Time_WC(Ywlx, D1, D2).ToString
