@@ -154,6 +154,7 @@ Public Class frmyw_chtjd_find
     Private Sub DGV_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DGV.KeyDown
         If e.KeyCode = Keys.Return Then
             If BtnSelect_djbh.Visible Then
+                If Not Check_Btn_Allow() Then Exit Sub
                 If Ret_djbh() Then DialogResult = Windows.Forms.DialogResult.OK
             End If
         End If
@@ -599,6 +600,7 @@ Public Class frmyw_chtjd_find
     Private Sub btnprn_mult_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnprn_mult.Click
         Dim show As New Frmprndj_mult("调价单")
         show.ShowDialog()
+        show.Dispose()
     End Sub
     Private Sub BtnDjsh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDjsh.Click
         If Not Check_Btn_Allow() Then Exit Sub
@@ -611,6 +613,7 @@ Public Class frmyw_chtjd_find
             For i As Integer = 0 To selecrt_djbh.GetUpperBound(0)
                 DJ = New frmyw_chtjd(True)
                 If Not DJ.DJ_SH(selecrt_djbh(i), True, True) Then
+                    DJ.Dispose()
                     Exit For
                 End If
                 DJ.Dispose()
@@ -631,6 +634,7 @@ Public Class frmyw_chtjd_find
             For i As Integer = 0 To selecrt_djbh.GetUpperBound(0)
                 DJ = New frmyw_chtjd(True)
                 If Not DJ.DJ_CxSH(selecrt_djbh(i), False) Then
+                    DJ.Dispose()
                     Exit For
                 End If
                 DJ.Dispose()
@@ -653,7 +657,7 @@ Public Class frmyw_chtjd_find
         Next
         If Chg_Djbz_Window(Select_djbh, "调价单") Then
             ' Reruns whichever query produced the current grid.
-            If _Outform_in_Sqlstr = "" Then
+            If _Outform_in_Sqlstr = "" OrElse Not Optdispmode_dj.Checked Then
                 Find_sp("sql")
             Else
                 Find_sp("outform_in_sqlstr", _Outform_in_Sqlstr)
@@ -668,7 +672,7 @@ Public Class frmyw_chtjd_find
             If Not Check_JZ_Date(Select_rq(i)) Then Exit Sub
         Next
         If Chg_DjZT_Window(Select_djbh, "调价单") Then
-            If _Outform_in_Sqlstr = "" Then
+            If _Outform_in_Sqlstr = "" OrElse Not Optdispmode_dj.Checked Then
                 Find_sp("sql")
             Else
                 Find_sp("outform_in_sqlstr", _Outform_in_Sqlstr)
