@@ -368,6 +368,7 @@ Public Class frmyw_fk
 
             Call save_dj()
         Catch ex As Exception
+            MessageBox.Show("保存单据失败！" & vbCrLf & ex.Message)
         Finally
             BtnSave.Enabled = True
         End Try
@@ -510,8 +511,7 @@ Public Class frmyw_fk
                     .Je = JsDj.Je * -1
                 End With
                 If JEB_Add(sru, False) = False Then
-                    save_dj = False
-                    Exit Function
+                    GoTo jsdj_errs
                 End If
 
                 Dim Gys_je As New Class_GYS
