@@ -124,12 +124,12 @@ Partial Public Class frmyw_fyzc
 
             End If
             txthjje.Text = OC_DbFiledVal_Ret_DecimalVal(dr("合计金额")).ToString(LOA_Str_dj_xsd)
-            cmbDj_State.Text = dr("单据状态")
-            txtfp_code.Text = dr("发票单号")
+            cmbDj_State.Text = OC_DbFiledVal_Ret_StrVal(dr("单据状态"))
+            txtfp_code.Text = OC_DbFiledVal_Ret_StrVal(dr("发票单号"))
             chkdk_flag.Checked = OC_DbFiledVal_Ret_BooleanVal(dr("结款"))
-            txtsfkd_djbh.Text = dr("收付款单号")
-            cmbfp_lx.Text = dr("发票类型")
-            txtfp_rq.Text = dr("开票日期")
+            txtsfkd_djbh.Text = OC_DbFiledVal_Ret_StrVal(dr("收付款单号"))
+            cmbfp_lx.Text = OC_DbFiledVal_Ret_StrVal(dr("发票类型"))
+            txtfp_rq.Text = OC_DbFiledVal_Ret_StrVal(dr("开票日期"))
 
             '读取收入费用的明细
             SqlStr = "select 业务类型,单据编号,类别,摘要,金额 "
@@ -218,8 +218,9 @@ Partial Public Class frmyw_fyzc
         ' before rows are read or removed.
         DGV.CurrentCell = Nothing
         Dim myds As New DataSet
+        Dim frmprn As frmprndj = Nothing
         Try
-            Dim frmprn As New frmprndj(DGV, LOC_Str_PrnFile_Fyzc, "费用支出")
+            frmprn = New frmprndj(DGV, LOC_Str_PrnFile_Fyzc, "费用支出")
 
             ' The selection dialog is shown only for an interactive print. In design mode or with
             ' a named printer, frmprn is Nothing, so it is read only in the branch where no
@@ -230,6 +231,7 @@ Partial Public Class frmyw_fyzc
                     Exit Sub
                 End If
             Else
+                frmprn.Dispose()
                 frmprn = Nothing
             End If
 
@@ -346,6 +348,8 @@ Partial Public Class frmyw_fyzc
 
         Catch ex As Exception
             MessageBox.Show("打印失败！" & vbCrLf & ex.Message)
+        Finally
+            If frmprn IsNot Nothing Then frmprn.Dispose()
         End Try
 
     End Sub
@@ -439,7 +443,7 @@ Partial Public Class frmyw_fyzc
             End If
 
         Catch ex As Exception
-
+            MessageBox.Show("保存单据失败！" & vbCrLf & ex.Message)
         Finally
             BtnSave.Enabled = True
         End Try
