@@ -398,9 +398,9 @@ Partial Public Class frmyw_fyzc
                     Return ""
                 End If
 
-                ' Only Sou_djbh is upper-cased before the comparison, so the duplicate check also
-                ' runs when the two numbers differ only in case.
-                If Sou_djbh.ToUpper <> Txtdjbh.Text Then
+                ' Both numbers are upper-cased before the comparison, so the duplicate check runs
+                ' only when the two numbers differ beyond case.
+                If Sou_djbh.ToUpper <> Txtdjbh.Text.ToUpper Then
                     If Mdl_公共子程序.Check_Djbh_Exist_Flag("费用支出", Txtdjbh.Text, -1) Then
                         MessageBox.Show("当前单据编号已经有被使用，不可以重复！")
                         Return ""
@@ -424,7 +424,7 @@ Partial Public Class frmyw_fyzc
                     If Dj_ZF(Sou_djbh) = False Then Return ""
                 End If
                 '把原单据编号的单据整单及对应的明细全部Del
-                If Mdl_金额_收款单_付款单.Ywdj_Del({Txtdjbh.Text}, "费用支出", True, False, False) = False Then Return ""
+                If Mdl_金额_收款单_付款单.Ywdj_Del({Sou_djbh}, "费用支出", True, False, False) = False Then Return ""
 
             Else
                 '不是修改单据,就要新增一个单据编号
