@@ -51,7 +51,7 @@ Partial Public Class frmyw_fyzc
             For Each row In Me.DGV.Rows
                 ' Only 费用类别 decides whether a row counts as entered, because every pre-filled row
                 ' has it as "". A row with only an amount or note does not trigger the question.
-                If row.Cells("费用类别").Value <> "" Then '表格里已录入了记录,则询问是否确认关闭本窗口
+                If Convert.ToString(row.Cells("费用类别").Value) <> "" Then '表格里已录入了记录,则询问是否确认关闭本窗口
                     Tmp_Rows_Flag = True
                     Exit For
                 End If
