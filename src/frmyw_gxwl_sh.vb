@@ -150,6 +150,11 @@ Public Class frmyw_gxwl_sh
             Return False
         End If
 
+        If get_hgsl < 0 Then
+            MessageBox.Show("数量不能为负数!")
+            Return False
+        End If
+
         If cmbgx.Text = "" Then
             MessageBox.Show("工序不能为空!")
             Return False
@@ -185,7 +190,7 @@ Public Class frmyw_gxwl_sh
                 Me.clear_val()
             End If
         Catch ex As Exception
-
+            MessageBox.Show("保存单据失败！" & vbCrLf & ex.Message)
         Finally
             Me.BtnSave.Enabled = True
         End Try
