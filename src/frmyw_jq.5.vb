@@ -337,7 +337,7 @@ Partial Public Class frmyw_jq
                 End If
                 ' Only a changed number needs the any-state existence check; keeping the same
                 ' number is allowed.
-                If Sou_djbh.ToUpper <> TxtDjbh.Text Then
+                If Sou_djbh.ToUpper <> TxtDjbh.Text.ToUpper Then
                     If Check_Djbh_Exist_Flag(DjYwlx, TxtDjbh.Text, -1L) Then
                         MessageBox.Show("当前单据编号已经有被使用，不可以重复！")
                         Return ""
@@ -364,8 +364,8 @@ Partial Public Class frmyw_jq
 
 
                 Dim Djbhs(0) As String
-                Djbhs(0) = TxtDjbh.Text
-                ' Existing rows under this number are removed first so Ywdj_Add can insert them
+                Djbhs(0) = Sou_djbh
+                ' Existing rows under the original number are removed first so Ywdj_Add can insert them
                 ' afresh.
                 If Ywdj_Del(Djbhs, DjYwlx, True, False, False) = False Then
                     Return ""
@@ -579,6 +579,7 @@ Partial Public Class frmyw_jq
     End Sub
 
     Private Sub 导入ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 导入ToolStripMenuItem.Click
+        If DGV.CurrentRow Is Nothing Then MsgBox("请先在表格中选中一行！", MsgBoxStyle.Information) : Exit Sub
         Dim MyDr As New Class_MyInData
 
         Dim WW0 As New frmIn_Data(Me.DjYwlx, MyDr)
@@ -590,7 +591,9 @@ Partial Public Class frmyw_jq
         If WW0.Top + WW0.Height > Screen.PrimaryScreen.Bounds.Height Then
             WW0.Top = Screen.PrimaryScreen.Bounds.Height - WW0.Height - 50
         End If
-        If WW0.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
+        Dim Dlg_Result As DialogResult = WW0.ShowDialog()
+        WW0.Dispose()
+        If Dlg_Result <> Windows.Forms.DialogResult.OK Then Exit Sub
 
         ' Imported rows go in at the current row's index, so a row must be selected.
         Me.导入增加行(Me.DGV.CurrentRow.Index, MyDr, True)
