@@ -11,13 +11,14 @@ Partial Public Class frmyw_jq
     ''' records, so it returns False at once, though the Finally block still recomputes the totals.
     ''' </summary>
     Public Function 导入增加行(ByVal Start_Row As Integer, ByRef MyInData As Class_MyInData, ByVal Prompt_Flag As Boolean) As Boolean
+        Dim Jdt As frmproc_in = Nothing
         Try
             导入增加行 = False
             If MyInData.IN_Rec_num = -1 Then Exit Function
             Me.DGV.CurrentCell = DGV.Rows(DGV.CurrentRow.Index).Cells("规格型号")  '需要通过选定单元格使DGV获得焦点, 否则在取值时, 如果当前选定单元格为修改的单元格时, 将会发生错误.
             DGV.EndEdit()
             ' The progress window has IN_Rec_num + 1 steps, one for each record.
-            Dim Jdt As New frmproc_in(1, MyInData.IN_Rec_num + 1)
+            Jdt = New frmproc_in(1, MyInData.IN_Rec_num + 1)
             Jdt.Show(Me)
             MyInData.InData_Err_Init()  '初始化导入错误记录变量
             Dim R As Integer, Irow As Integer = Start_Row
@@ -48,11 +49,12 @@ Partial Public Class frmyw_jq
             End If
             ' After a full loop, the For leaves R at IN_Rec_num + 1, so it is clamped to the last
             ' index. For example, 5 records (IN_Rec_num = 4) end with R = 5, which becomes 4. If
-            ' the import stops early, R stays at the record where it stopped.
-            If R > MyInData.IN_Rec_num Then R = MyInData.IN_Rec_num
+            ' the import stops early, R is the first record not read, so it steps back one.
+            If R > MyInData.IN_Rec_num Then R = MyInData.IN_Rec_num Else R = R - 1
             If Prompt_Flag = True Then Call MyInData.InData_Err_Disp_Report(R, "")  '显示导入错误报告
             导入增加行 = True
         Catch ex As Exception
+            If Jdt IsNot Nothing AndAlso Jdt.Visible = True Then Jdt.Close() '当进度条窗口没有关闭时, 关闭进度条窗口.
             MessageBox.Show("导入记录数据失败!" & vbNewLine & ex.Message)
             导入增加行 = False
         Finally
