@@ -150,10 +150,10 @@ Partial Public Class frmyw_llckd
     '====================================================================================================================================================
     Public Sub Prn_Dj(Optional ByVal _PrinterName As String = "", Optional ByVal _Edit_Flag As Boolean = False, Optional ByVal _FrxFilename As String = "")
         '获取报表对象
+        Dim prnform As frmprndj = Nothing
+        '声明一个变量
+        Dim report As FastReport.Report = Nothing
         Try    '创建一个新的fastreport报表的instance
-            Dim prnform As frmprndj
-            '声明一个变量
-            Dim report As FastReport.Report
 
             Dim ds As DataSet
             Dim dtbiaotou As DataTable
@@ -166,6 +166,7 @@ Partial Public Class frmyw_llckd
                 If prnform.ShowDialog <> Windows.Forms.DialogResult.OK Then Exit Sub
                 If prnform.chkpic.Checked Then Call cpbh_set_picpath_to_DGV(DGV, True)
             Else
+                prnform.Dispose()
                 prnform = Nothing
             End If
             ds = New DataSet
@@ -248,7 +249,8 @@ Partial Public Class frmyw_llckd
         Catch ex As Exception
             MessageBox.Show("打印失败！" & vbCrLf & ex.Message)
         Finally
-
+            If report IsNot Nothing Then report.Dispose()
+            If prnform IsNot Nothing Then prnform.Dispose()
         End Try
     End Sub
     '====================================================================================================================================================
@@ -267,6 +269,7 @@ Partial Public Class frmyw_llckd
             ' The form is cleared only when Save_dj returns a non-empty string.
             If Not (Save_dj("") = "") Then Call Clear_val()
         Catch ex As Exception
+            MessageBox.Show("保存单据失败！" & vbCrLf & ex.Message)
         Finally
             BtnSave.Enabled = True
         End Try
