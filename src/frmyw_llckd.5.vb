@@ -87,7 +87,7 @@ Partial Public Class frmyw_llckd
                     If new_dj.dtb_add(new_dj.gxwldtb) = False Then Return False
                 End If
             Next
-            Mdl_金额_收款单_付款单.Ywdj_State_get_and_update("领料出库单", djbh, "sh", Nothing, Nothing, Nothing, Nothing, Nothing, Me.txtscrwdh.Text, Nothing)
+            Mdl_金额_收款单_付款单.Ywdj_State_get_and_update("领料出库单", djbh, "sh", Nothing, Nothing, Nothing, Nothing, Nothing, Frm_From_djbh_In.Ret_Scrwd_Djbh, Nothing)
             Return True
         Catch myerr As System.Exception
             MessageBox.Show("【" & djbh & "】 的DO操作失败！" & vbCrLf & myerr.Message)
