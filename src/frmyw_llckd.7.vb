@@ -174,5 +174,7 @@ Partial Public Class frmyw_llckd
             Re_Cmp_RowVal(j, "数量")
             j = j + 1
         Next
+
+        Re_Cmp_HjVal()
     End Sub
 End Class
