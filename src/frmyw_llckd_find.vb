@@ -182,6 +182,7 @@ Public Class frmyw_llckd_find
     Private Sub DGV_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DGV.KeyDown
         If e.KeyCode = Keys.Enter Then
             If BtnSelect_djbh.Visible = True Then
+                If Not Check_Btn_Allow() Then Exit Sub
                 If Ret_djbh() = True Then
                     Me.DialogResult = Windows.Forms.DialogResult.OK
                 End If
@@ -969,6 +970,7 @@ Public Class frmyw_llckd_find
     Private Sub btnprn_mult_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnprn_mult.Click
         Dim frm As New Frmprndj_mult("领料出库单")
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub BtnDjsh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDjsh.Click
@@ -983,7 +985,10 @@ Public Class frmyw_llckd_find
             ' they were, and the grid is refreshed either way.
             For i As Integer = 0 To djbh.GetUpperBound(0)
                 Dim wintArg As New frmyw_llckd(True)
-                If wintArg.DJ_SH(djbh(i), True, True, True) = False Then Exit For
+                If wintArg.DJ_SH(djbh(i), True, True, True) = False Then
+                    wintArg.Dispose()
+                    Exit For
+                End If
                 wintArg.Dispose()
             Next
 
@@ -1006,7 +1011,10 @@ Public Class frmyw_llckd_find
             ' either way.
             For i As Integer = 0 To djbh.GetUpperBound(0)
                 Dim wintArg As New frmyw_llckd(True)
-                If wintArg.DJ_CxSH(djbh(i), False) = False Then Exit For
+                If wintArg.DJ_CxSH(djbh(i), False) = False Then
+                    wintArg.Dispose()
+                    Exit For
+                End If
                 wintArg.Dispose()
             Next
 
@@ -1031,7 +1039,7 @@ Public Class frmyw_llckd_find
         Next
 
         If Chg_Djbz_Window(Me.Select_djbh, "领料出库单") = True Then
-            If _Outform_in_Sqlstr = "" Then
+            If _Outform_in_Sqlstr = "" OrElse Not Optdispmode_dj.Checked Then
                 Find_sp("sql")
             Else
                 Find_sp("outform_in_sqlstr", _Outform_in_Sqlstr)
@@ -1048,7 +1056,7 @@ Public Class frmyw_llckd_find
             If Check_JZ_Date(Me.Select_rq(i)) = False Then Exit Sub
         Next
         If Chg_DjZT_Window(Me.Select_djbh, "领料出库单") = True Then
-            If _Outform_in_Sqlstr = "" Then
+            If _Outform_in_Sqlstr = "" OrElse Not Optdispmode_dj.Checked Then
                 Find_sp("sql")
             Else
                 Find_sp("outform_in_sqlstr", _Outform_in_Sqlstr)
