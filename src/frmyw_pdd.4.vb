@@ -169,8 +169,8 @@ Partial Public Class frmyw_pdd
     ''' in the designer.
     ''' </summary>
     Public Sub Prn_Dj(Optional ByVal _PrinterName As String = "", Optional ByVal _Edit_Flag As Boolean = False, Optional ByVal _FrxFilename As String = "")
-        Dim Zy_Prn_Frm As frmprndj
-        Dim PrnRpt As FastReport.Report
+        Dim Zy_Prn_Frm As frmprndj = Nothing
+        Dim PrnRpt As FastReport.Report = Nothing
         Dim DSPrn As DataSet
         Dim dt_main As DataTable
         Dim dt_mx As DataTable
@@ -183,6 +183,7 @@ Partial Public Class frmyw_pdd
             Else
                 ' No dialog is created on the direct-print and edit paths, so Zy_Prn_Frm must not
                 ' be read there.
+                Zy_Prn_Frm.Dispose()
                 Zy_Prn_Frm = Nothing
             End If
             DSPrn = New DataSet()
@@ -259,6 +260,9 @@ Partial Public Class frmyw_pdd
 
         Catch ex As Exception
             MessageBox.Show("打印失败！" & vbCrLf & ex.Message)
+        Finally
+            If Zy_Prn_Frm IsNot Nothing Then Zy_Prn_Frm.Dispose()
+            If PrnRpt IsNot Nothing Then PrnRpt.Dispose()
         End Try
     End Sub
 
@@ -282,6 +286,7 @@ Partial Public Class frmyw_pdd
             End If
 
         Catch ex As Exception
+            MessageBox.Show("保存单据失败！" & vbCrLf & ex.Message)
         Finally
             BtnSave.Enabled = True
         End Try
