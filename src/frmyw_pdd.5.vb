@@ -366,7 +366,7 @@ Partial Public Class frmyw_pdd
                 End If
 
                 ' A renamed sheet must not take a number used by any other sheet (-1 = any state).
-                If Sou_djbh.ToUpper() <> TxtDjbh.Text Then
+                If Sou_djbh.ToUpper() <> TxtDjbh.Text.ToUpper() Then
                     If Check_Djbh_Exist_Flag("盘点单", TxtDjbh.Text, -1) Then
                         MessageBox.Show("当前单据编号已经有被使用，不可以重复！")
                         Return ""
@@ -388,9 +388,9 @@ Partial Public Class frmyw_pdd
                 End If
 
 
-                ' Clears what is stored under the current number, so Ywdj_Add below can write the
+                ' Clears what is stored under the source number, so Ywdj_Add below can write the
                 ' sheet again.
-                If Ywdj_Del({TxtDjbh.Text}, "盘点单", True, False, False) = False Then Return ""
+                If Ywdj_Del({Sou_djbh}, "盘点单", True, False, False) = False Then Return ""
             Else
                 ' For a new sheet, a taken number is replaced by a freshly generated one.
                 ' Otherwise the typed number updates the current serial.
