@@ -21,16 +21,18 @@ Partial Public Class frmyw_pdd
             frmIn.Top = Screen.PrimaryScreen.Bounds.Height - frmIn.Height - 50
         End If
 
-        If frmIn.ShowDialog <> Windows.Forms.DialogResult.OK Then Return
+        Dim In_Result As DialogResult = frmIn.ShowDialog
+        frmIn.Dispose()
+        If In_Result <> Windows.Forms.DialogResult.OK Then Return
 
         '读取成功将数据导入到单据
 
-        导入增加行(DGV.CurrentRow.Index, MyInData, True)
+        导入增加行(If(DGV.CurrentRow Is Nothing, 0, DGV.CurrentRow.Index), MyInData, True)
     End Sub
     '导入增加行
     Public Function 导入增加行(ByVal Start_Row As Integer, ByRef MyInData As Class_MyInData, ByVal Prompt_Flag As Boolean) As Boolean
+        Dim frmP As frmproc_in = Nothing
         Try
-            Dim frmP As frmproc_in
             Dim R_Cnt As Integer
             Dim Start_Row_Old As Integer
             ' IN_Rec_num is the last index, so -1 means there is nothing to import. The progress
@@ -82,14 +84,16 @@ Partial Public Class frmyw_pdd
 
             ' When the loop runs to the end, the For counter stops one past the last index, so it
             ' is pulled back. For example, 5 records give an IN_Rec_num of 4 and a counter of 5,
-            ' and the report then gets 4.
-            If R_Cnt > MyInData.IN_Rec_num Then R_Cnt = MyInData.IN_Rec_num
+            ' and the report then gets 4. After a stop the counter is the first record not read,
+            ' so it steps back one.
+            If R_Cnt > MyInData.IN_Rec_num Then R_Cnt = MyInData.IN_Rec_num Else R_Cnt = R_Cnt - 1
 
             If Prompt_Flag = True Then MyInData.InData_Err_Disp_Report(R_Cnt, "")
 
             Return True
 
         Catch ex As Exception
+            If frmP IsNot Nothing AndAlso frmP.Visible = True Then frmP.Close()
             MessageBox.Show("导入记录数据失败!" & vbNewLine & ex.Message)
             Return False
         Finally
@@ -406,6 +410,7 @@ Partial Public Class frmyw_pdd
             i = i + 1
 
         Next
+        Call Re_Cmp_HjVal()
     End Sub
 
 #End Region
