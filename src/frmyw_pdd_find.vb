@@ -146,6 +146,7 @@ Public Class frmyw_pdd_find
         If e.KeyCode = Keys.Enter Then
             ' Outside pick mode Enter does nothing here.
             If BtnSelect_djbh.Visible Then
+                If Not Check_Btn_Allow() Then Exit Sub
                 If Ret_djbh() Then Me.DialogResult = Windows.Forms.DialogResult.OK
             End If
             Exit Sub
@@ -692,6 +693,7 @@ Public Class frmyw_pdd_find
     Private Sub btnprn_mult_Click(sender As Object, e As EventArgs) Handles btnprn_mult.Click
         Dim Frm As Frmprndj_mult = New Frmprndj_mult("盘点单")
         Frm.ShowDialog()
+        Frm.Dispose()
     End Sub
 
     Private Sub BtnDjsh_Click(sender As Object, e As EventArgs) Handles BtnDjsh.Click
@@ -703,6 +705,7 @@ Public Class frmyw_pdd_find
             For I = 0 To Djbh_List.GetUpperBound(0)
                 Dim frmpf As New frmyw_pdd(True)
                 If frmpf.DJ_SH(Djbh_List(I), True, True) = False Then
+                    frmpf.Dispose()
                     Exit For
                 Else
                     frmpf.Dispose()
@@ -723,6 +726,7 @@ Public Class frmyw_pdd_find
             For I = 0 To Djbh_List.GetUpperBound(0)
                 Dim frmpf As New frmyw_pdd(True)
                 If frmpf.DJ_CxSH(Djbh_List(I), False) = False Then
+                    frmpf.Dispose()
                     Exit For
                 Else
                     frmpf.Dispose()
@@ -747,9 +751,9 @@ Public Class frmyw_pdd_find
             If Not MyProg.Mdl_公共子程序.Check_JZ_Date(Select_rq(I)) Then Exit Sub
         Next
         If MyDJ.Mdl_金额_收款单_付款单.Chg_Djbz_Window(Select_djbh, "盘点单") Then
-            ' Repeats the outside query when the last document search came from one; otherwise it
-            ' reruns the form filters.
-            If _Outform_in_Sqlstr = "" Then
+            ' Repeats the outside query when the last document search came from one and the
+            ' per-document mode is still shown; otherwise it reruns the form filters.
+            If _Outform_in_Sqlstr = "" OrElse Not Optdispmode_dj.Checked Then
                 Find_sp("sql")
             Else
                 Find_sp("outform_in_sqlstr", _Outform_in_Sqlstr)
@@ -765,7 +769,7 @@ Public Class frmyw_pdd_find
             If Not MyProg.Mdl_公共子程序.Check_JZ_Date(Select_rq(I)) Then Exit Sub
         Next
         If MyDJ.Mdl_金额_收款单_付款单.Chg_DjZT_Window(Select_djbh, "盘点单") Then
-            If _Outform_in_Sqlstr = "" Then
+            If _Outform_in_Sqlstr = "" OrElse Not Optdispmode_dj.Checked Then
                 Find_sp("sql")
             Else
                 Find_sp("outform_in_sqlstr", _Outform_in_Sqlstr)
