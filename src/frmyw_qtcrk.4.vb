@@ -150,8 +150,8 @@ Partial Public Class frmyw_qtcrk
     ''' prints directly, and with _Edit_Flag it opens _FrxFilename in the designer.
     ''' </summary>
     Sub Prn_Dj(Optional ByVal _PrinterName As String = "", Optional ByVal _Edit_Flag As Boolean = False, Optional ByVal _FrxFilename As String = "")
-        Dim Prn_dlg As frmprndj
-        Dim frxrpt As FastReport.Report
+        Dim Prn_dlg As frmprndj = Nothing
+        Dim frxrpt As FastReport.Report = Nothing
         Dim sds As DataSet
         Dim DtGs, DtDjhz, DtDjDetail As DataTable, PrnFileName As String = ""
 
@@ -172,6 +172,7 @@ Partial Public Class frmyw_qtcrk
             Else
                 ' Prn_dlg is used later only when no printer name is given in print mode, and that
                 ' is the dialog case.
+                Prn_dlg.Dispose()
                 Prn_dlg = Nothing
             End If
             '建立dataset和三个datatable用来装入打印数据
@@ -241,6 +242,9 @@ Partial Public Class frmyw_qtcrk
             End If
         Catch ex As Exception
             MessageBox.Show("打印失败！" & vbCrLf & ex.Message)
+        Finally
+            If Not IsNothing(frxrpt) Then frxrpt.Dispose()
+            If Not IsNothing(Prn_dlg) Then Prn_dlg.Dispose()
         End Try
     End Sub
 
@@ -258,6 +262,7 @@ Partial Public Class frmyw_qtcrk
             ' The form is cleared only when Save_dj returns a non-empty string.
             If Save_dj() <> "" Then Call Clear_val()
         Catch ex As Exception
+            MessageBox.Show("保存单据失败！" & vbCrLf & ex.Message)
         Finally
             BtnSave.Enabled = True
         End Try
