@@ -65,6 +65,47 @@ Namespace lanrinia.Tests
         End Sub
 
         <Fact>
+        Public Sub Product_With_A_Second_Unit_Needs_A_Ratio_Above_Zero()
+            Dim SP As New Class_SP
+            SP.SP_Init(SP.Spxx)
+            SP.Spxx.Cpbh = "T1" : SP.Spxx.Cpmc = "产品T1" : SP.Spxx.Dw = "个" : SP.Spxx.Lb = "配件"
+            SP.Spxx.Dw2 = "箱" : SP.Spxx.Dw2_Hs = 0
+            Assert.False(SP.SP_Add("新增"))
+            Assert.False(SP.is_Exist_Spbh("T1"))
+
+            SP = Add_Sp("T2")
+            SP.Spxx.Dw2 = "箱" : SP.Spxx.Dw2_Hs = 0
+            Assert.False(SP.SP_Chg("T2", "更改"))
+            Assert.True(SP.SP_Read("T2", False))
+            Assert.Equal("", SP.Spxx.Dw2)
+        End Sub
+
+        <Fact>
+        Public Sub Customer_Price_With_A_Quote_In_Its_Remark_Is_Kept_When_The_Product_Changes()
+            Dim SP = Add_Sp("T1")
+            SP.Xsjg(0).Cpbh = "T1" : SP.Xsjg(0).Dwlx_Dwbh = "C1" : SP.Xsjg(0).Dj = 11D
+            SP.Xsjg(0).Rq_Str = "2026-01-05" : SP.Xsjg(0).Bz = "老客户's 价"
+            Assert.True(SP.SP_Chg("T1", "更改"))
+            Dim Dj As Decimal, Sl As Decimal
+            Assert.True(SP.Get_kh_dj("T1", "C1", Dj, Sl))
+            Assert.Equal(11D, Dj)
+        End Sub
+
+        <Fact>
+        Public Sub Disabled_Product_Is_Not_Found_By_Its_Auxiliary_Code()
+            Dim SP As New Class_SP
+            For Each Bh As String In New String() {"T1", "T2"}
+                SP.SP_Init(SP.Spxx)
+                SP.Spxx.Cpbh = Bh : SP.Spxx.Cpmc = "产品" & Bh : SP.Spxx.Dw = "个" : SP.Spxx.Lb = "配件"
+                SP.Spxx.Fzbh1 = "F" & Bh : SP.Spxx.Stop_Flag = (Bh = "T1")
+                Assert.True(SP.SP_Add("新增"))
+            Next
+            Dim Table As New Class_Ywdj_Table
+            Assert.Equal("T2", Table.Get_Sp_Cpbh("FT2", "", True)(0))
+            Assert.Null(Table.Get_Sp_Cpbh("FT1", "", True))
+        End Sub
+
+        <Fact>
         Public Sub Product_Window_Adds_Then_Changes_Price_And_Keeps_Customer_Price()
             Mdl_填充.SysVal_read()
             Dim Kh As New Class_Kh
