@@ -184,6 +184,15 @@ Namespace lanrinia.Tests
         End Sub
 
         <Fact>
+        Public Sub Serials_Cleared_From_A_Delivery_Line_Are_Removed_On_Save()
+            Dim SP As New Class_SP
+            Assert.True(SP.Xlh_Sale_save("P2", "D1", New String() {"X1", "X2"}))
+            Assert.True(SP.Xlh_Check_Exist("", "P2", "X1"))
+            Assert.True(SP.Xlh_Sale_save("P2", "D1", Nothing))
+            Assert.False(SP.Xlh_Check_Exist("", "P2", "X1"))
+        End Sub
+
+        <Fact>
         Public Sub Sales_Delivery_Without_Customer_Is_Refused()
             Dim Djbh As String = Save_Xsckd(False, "", Line1("P2", 4, 25))
             Assert.False(Ywdj_Check_Djbh_Exist(Djbh, "销售出库单"))
