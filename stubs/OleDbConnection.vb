@@ -1,6 +1,7 @@
 ' Stand-in for OLE DB / Jet over SQLite: OleDbConnection and OleDbTransaction.
 ' "Data Source=x.mdb" (Jet) opens the SQLite file of that name (backslashes turned into '/', relative
-' to the current directory). A SQL Server string (Provider=SQLOLEDB..., Initial Catalog=X) is served by
+' to the current directory). A SQL Server string (Provider=SQLOLEDB..., Initial Catalog=X, or
+' AttachDbFilename=X for SQLExpress) is served by
 ' the SQLite file X (X.mdf when X has no extension) in the program's folder; as a server set up for the
 ' program, it holds a missing catalog as a copy of the program's empty database (kcdb_emp.mdb beside it).
 ' The password is not used.
@@ -50,7 +51,7 @@ Namespace Global.System.Data.OleDb
             Next
             Dim baseDir As String = AppDomain.CurrentDomain.BaseDirectory
             Dim file As String = Nothing
-            If keys.TryGetValue("Initial Catalog", file) Then
+            If keys.TryGetValue("Initial Catalog", file) OrElse keys.TryGetValue("AttachDbFilename", file) Then
                 file = file.Replace("|DataDirectory|", baseDir)
                 If Path.GetExtension(file) = "" Then file &= ".mdf"
                 file = Path.Combine(baseDir, file.Replace("\"c, "/"c))
@@ -66,7 +67,7 @@ Namespace Global.System.Data.OleDb
             If State = ConnectionState.Open Then Return
             Dim file As String = FileOf(_connStr)
             Dim empty As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "kcdb_emp.mdb")
-            If Not IO.File.Exists(file) AndAlso _connStr.IndexOf("Initial Catalog", StringComparison.OrdinalIgnoreCase) >= 0 AndAlso IO.File.Exists(empty) Then
+            If Not IO.File.Exists(file) AndAlso (_connStr.IndexOf("Initial Catalog", StringComparison.OrdinalIgnoreCase) >= 0 OrElse _connStr.IndexOf("AttachDbFilename", StringComparison.OrdinalIgnoreCase) >= 0) AndAlso IO.File.Exists(empty) Then
                 IO.File.Copy(empty, file)
             End If
             If Not IO.File.Exists(file) Then Throw New FileNotFoundException("Could not find file '" & file & "'.", file)
