@@ -21,22 +21,22 @@ Public Class frmyw_bfd_admin
 
             Dim DtSt As Date = Now
             Dim DtEn As Date = Now
-            ' Today's window runs from 00:00:01 to 23:59:59, built as strings in OC_format_Date
+            ' Today's window runs from 00:00:00 to 23:59:59, built as strings in OC_format_Date
             ' and converted implicitly to Date.
-            DtSt = Now.ToString(OC_format_Date) & " 00:00:01"
+            DtSt = Now.ToString(OC_format_Date) & " 00:00:00"
             DtEn = Now.ToString(OC_format_Date) & " 23:59:59"
             llb1new.Text = MyState.Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, DtSt, DtEn).ToString
             llb1sh.Text = MyState.Mdl_state.Get_Djnum_Time_SH(Ywlx, DtSt, DtEn).ToString
             llb1wc.Text = MyState.Mdl_state.Get_Djnum_Time_WC(Ywlx, DtSt, DtEn).ToString
             ' AddDays(-2) makes a three-day window including today, reusing today's end time; e.g.
-            ' on the 10th it runs from the 8th 00:00:01 to the 10th 23:59:59.
-            DtSt = Now.AddDays(-2).ToString(OC_format_Date) & " 00:00:01"
+            ' on the 10th it runs from the 8th 00:00:00 to the 10th 23:59:59.
+            DtSt = Now.AddDays(-2).ToString(OC_format_Date) & " 00:00:00"
             llb3new.Text = MyState.Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, DtSt, DtEn).ToString
             llb3sh.Text = MyState.Mdl_state.Get_Djnum_Time_SH(Ywlx, DtSt, DtEn).ToString
             llb3wc.Text = MyState.Mdl_state.Get_Djnum_Time_WC(Ywlx, DtSt, DtEn).ToString
             ' AddDays(-6) likewise gives seven days including today, e.g. the 4th through the
             ' 10th.
-            DtSt = Now.AddDays(-6).ToString(OC_format_Date) & " 00:00:01"
+            DtSt = Now.AddDays(-6).ToString(OC_format_Date) & " 00:00:00"
             llb7new.Text = MyState.Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, DtSt, DtEn).ToString
             llb7sh.Text = MyState.Mdl_state.Get_Djnum_Time_SH(Ywlx, DtSt, DtEn).ToString
             llb7wc.Text = MyState.Mdl_state.Get_Djnum_Time_WC(Ywlx, DtSt, DtEn).ToString
