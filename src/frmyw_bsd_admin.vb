@@ -20,15 +20,15 @@ Public Class frmyw_bsd_admin
 
             ' The date text plus a time is implicitly converted to Date, so OC_format_Date must
             ' yield a format that conversion can parse.
-            Time_Start = Now.ToString(Mdl_全局变量.OC_format_Date) & " 00:00:01"
+            Time_Start = Now.ToString(Mdl_全局变量.OC_format_Date) & " 00:00:00"
             Time_End = Now.ToString(Mdl_全局变量.OC_format_Date) & " 23:59:59"
             llb1new.Text = MyState.Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, Time_Start, Time_End).ToString
             llb1sh.Text = MyState.Mdl_state.Get_Djnum_Time_SH(Ywlx, Time_Start, Time_End).ToString
             llb1wc.Text = MyState.Mdl_state.Get_Djnum_Time_WC(Ywlx, Time_Start, Time_End).ToString
 
             ' Time_End is still today's 23:59:59, so the window spans three days; e.g. on the 10th
-            ' it runs from the 8th 00:00:01 to the 10th 23:59:59.
-            Time_Start = Now.AddDays(-2).ToString(Mdl_全局变量.OC_format_Date) & " 00:00:01" '包括今天共3日
+            ' it runs from the 8th 00:00:00 to the 10th 23:59:59.
+            Time_Start = Now.AddDays(-2).ToString(Mdl_全局变量.OC_format_Date) & " 00:00:00" '包括今天共3日
             llb3new.Text = MyState.Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, Time_Start, Time_End).ToString
             llb3sh.Text = MyState.Mdl_state.Get_Djnum_Time_SH(Ywlx, Time_Start, Time_End).ToString
             llb3wc.Text = MyState.Mdl_state.Get_Djnum_Time_WC(Ywlx, Time_Start, Time_End).ToString
@@ -36,7 +36,7 @@ Public Class frmyw_bsd_admin
 
             ' AddDays(-6) with the same end gives seven days including today; e.g. on the 10th it
             ' starts on the 4th.
-            Time_Start = Now.AddDays(-6).ToString(Mdl_全局变量.OC_format_Date) & " 00:00:01" '包括今天共7日
+            Time_Start = Now.AddDays(-6).ToString(Mdl_全局变量.OC_format_Date) & " 00:00:00" '包括今天共7日
             llb7new.Text = MyState.Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, Time_Start, Time_End).ToString
             llb7sh.Text = MyState.Mdl_state.Get_Djnum_Time_SH(Ywlx, Time_Start, Time_End).ToString
             llb7wc.Text = MyState.Mdl_state.Get_Djnum_Time_WC(Ywlx, Time_Start, Time_End).ToString
