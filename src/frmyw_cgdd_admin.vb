@@ -26,24 +26,24 @@ Public Class frmyw_cgdd_admin
 
             Dim dtime As Date = Now()
             Dim dtime2 As Date = Now()
-            ' The day window runs from 00:00:01 to 23:59:59 of today, and its end (dtime2) is
+            ' The day window runs from 00:00:00 to 23:59:59 of today, and its end (dtime2) is
             ' reused unchanged for the 3-day and 7-day counts below.
-            dtime = CDate(Now.ToString(OC_format_Date) & " 00:00:01")
+            dtime = CDate(Now.ToString(OC_format_Date) & " 00:00:00")
             dtime2 = CDate(Now.ToString(OC_format_Date) & " 23:59:59")
             llb1new.Text = Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, dtime, dtime2).ToString()
             llb1sh.Text = Mdl_state.Get_Djnum_Time_SH(Ywlx, dtime, dtime2).ToString()
             llb1wc.Text = Mdl_state.Get_Djnum_Time_WC(Ywlx, dtime, dtime2).ToString()
 
             ' AddDays(-2) covers three calendar days including today. For example, on the 10th the
-            ' range is the 8th 00:00:01 to the 10th 23:59:59.
-            dtime = CDate(Now.AddDays(-2).ToString(OC_format_Date) & " 00:00:01")
+            ' range is the 8th 00:00:00 to the 10th 23:59:59.
+            dtime = CDate(Now.AddDays(-2).ToString(OC_format_Date) & " 00:00:00")
             llb3new.Text = Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, dtime, dtime2).ToString()
             llb3sh.Text = Mdl_state.Get_Djnum_Time_SH(Ywlx, dtime, dtime2).ToString()
             llb3wc.Text = Mdl_state.Get_Djnum_Time_WC(Ywlx, dtime, dtime2).ToString()
 
             ' AddDays(-6) covers seven days including today. On the 10th it starts at the 4th
-            ' 00:00:01.
-            dtime = CDate(Now.AddDays(-6).ToString(OC_format_Date) & " 00:00:01")
+            ' 00:00:00.
+            dtime = CDate(Now.AddDays(-6).ToString(OC_format_Date) & " 00:00:00")
             llb7new.Text = Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, dtime, dtime2).ToString()
             llb7sh.Text = Mdl_state.Get_Djnum_Time_SH(Ywlx, dtime, dtime2).ToString()
             llb7wc.Text = Mdl_state.Get_Djnum_Time_WC(Ywlx, dtime, dtime2).ToString()
