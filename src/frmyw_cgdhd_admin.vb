@@ -22,9 +22,9 @@ Public Class frmyw_cgdhd_admin
             Dim D1, D2 As DateTime
             D1 = Now
             D2 = Now
-            ' The today window runs from 00:00:01 to 23:59:59. The string converts to DateTime
+            ' The today window runs from 00:00:00 to 23:59:59. The string converts to DateTime
             ' implicitly, so it must parse in the current culture.
-            D1 = Now.ToString(OC_format_Date) & " 00:00:01"
+            D1 = Now.ToString(OC_format_Date) & " 00:00:00"
             D2 = Now.ToString(OC_format_Date) & " 23:59:59"
 
             llb1new.Text = Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, D1, D2).ToString
@@ -33,13 +33,13 @@ Public Class frmyw_cgdhd_admin
 
             ' D2 stays at the end of today. AddDays(-2) makes a 3-day window including today, e.g.
             ' on day 10 it runs from day 8 to day 10.
-            D1 = CDate(Now.AddDays(-2).ToString(OC_format_Date) & " 00:00:01")
+            D1 = CDate(Now.AddDays(-2).ToString(OC_format_Date) & " 00:00:00")
             llb3new.Text = Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, D1, D2).ToString
             llb3sh.Text = Mdl_state.Get_Djnum_Time_SH(Ywlx, D1, D2).ToString
             llb3wc.Text = Mdl_state.Get_Djnum_Time_WC(Ywlx, D1, D2).ToString
 
             ' AddDays(-6) gives 7 days including today.
-            D1 = CDate(Now.AddDays(-6).ToString(OC_format_Date) & " 00:00:01")
+            D1 = CDate(Now.AddDays(-6).ToString(OC_format_Date) & " 00:00:00")
             llb7new.Text = Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, D1, D2).ToString
             llb7sh.Text = Mdl_state.Get_Djnum_Time_SH(Ywlx, D1, D2).ToString
             llb7wc.Text = Mdl_state.Get_Djnum_Time_WC(Ywlx, D1, D2).ToString
