@@ -15,22 +15,22 @@ Public Class frmyw_cght_admin
             Dim Bg As Date, Ed As Date
             Bg = Now
             Ed = Now
-            ' Each window runs from 00:00:01 of its first day to 23:59:59 today. The date string
+            ' Each window runs from 00:00:00 of its first day to 23:59:59 today. The date string
             ' is turned back into a Date when assigned.
-            Bg = Now.ToString(Mdl_全局变量.OC_format_Date) & " " & "00:00:01"
+            Bg = Now.ToString(Mdl_全局变量.OC_format_Date) & " " & "00:00:00"
             Ed = Now.ToString(Mdl_全局变量.OC_format_Date) & " " & "23:59:59"
             llb1new.Text = MyState.Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, Bg, Ed).ToString()
             llb1sh.Text = MyState.Mdl_state.Get_Djnum_Time_SH(Ywlx, Bg, Ed).ToString()
             llb1wc.Text = MyState.Mdl_state.Get_Djnum_Time_WC(Ywlx, Bg, Ed).ToString()
 
             ' Going back 2 days gives three days in all: on day 10 the window starts at day 8.
-            Bg = Now.AddDays(-2).ToString(Mdl_全局变量.OC_format_Date) & " " & "00:00:01"
+            Bg = Now.AddDays(-2).ToString(Mdl_全局变量.OC_format_Date) & " " & "00:00:00"
             llb3new.Text = MyState.Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, Bg, Ed).ToString()
             llb3sh.Text = MyState.Mdl_state.Get_Djnum_Time_SH(Ywlx, Bg, Ed).ToString()
             llb3wc.Text = MyState.Mdl_state.Get_Djnum_Time_WC(Ywlx, Bg, Ed).ToString()
 
             ' Going back 6 days covers seven days, today included.
-            Bg = Now.AddDays(-6).ToString(Mdl_全局变量.OC_format_Date) & " " & "00:00:01"
+            Bg = Now.AddDays(-6).ToString(Mdl_全局变量.OC_format_Date) & " " & "00:00:00"
             llb7new.Text = MyState.Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, Bg, Ed).ToString()
             llb7sh.Text = MyState.Mdl_state.Get_Djnum_Time_SH(Ywlx, Bg, Ed).ToString()
             llb7wc.Text = MyState.Mdl_state.Get_Djnum_Time_WC(Ywlx, Bg, Ed).ToString()
