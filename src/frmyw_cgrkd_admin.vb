@@ -18,20 +18,20 @@ Public Class frmyw_cgrkd_admin
             Dim d1 As Date = Now()
             ' The date string plus a time of day is converted to Date implicitly, so
             ' OC_format_Date must produce text that this conversion can parse.
-            d = Now().ToString(Mdl_全局变量.OC_format_Date) & " 00:00:01" '今日
+            d = Now().ToString(Mdl_全局变量.OC_format_Date) & " 00:00:00" '今日
             d1 = Now().ToString(Mdl_全局变量.OC_format_Date) & " 23:59:59" '今日
             llb1new.Text = MyState.Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, d, d1).ToString()
             llb1sh.Text = MyState.Mdl_state.Get_Djnum_Time_SH(Ywlx, d, d1).ToString()
             llb1wc.Text = MyState.Mdl_state.Get_Djnum_Time_WC(Ywlx, d, d1).ToString()
             ' AddDays(-2) makes "last 3 days" include today. For example, on the 10th the range
-            ' runs from the 8th at 00:00:01 to the end of the 10th. The end time d1 is still
+            ' runs from the 8th at 00:00:00 to the end of the 10th. The end time d1 is still
             ' today's 23:59:59.
-            d = Now().AddDays(-2).ToString(Mdl_全局变量.OC_format_Date) & " 00:00:01" '最近3天
+            d = Now().AddDays(-2).ToString(Mdl_全局变量.OC_format_Date) & " 00:00:00" '最近3天
             llb3new.Text = MyState.Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, d, d1).ToString()
             llb3sh.Text = MyState.Mdl_state.Get_Djnum_Time_SH(Ywlx, d, d1).ToString()
             llb3wc.Text = MyState.Mdl_state.Get_Djnum_Time_WC(Ywlx, d, d1).ToString()
             ' AddDays(-6) covers 7 calendar days including today, and uses the same end time d1.
-            d = Now().AddDays(-6).ToString(Mdl_全局变量.OC_format_Date) & " 00:00:01" '最近7天
+            d = Now().AddDays(-6).ToString(Mdl_全局变量.OC_format_Date) & " 00:00:00" '最近7天
             llb7new.Text = MyState.Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, d, d1).ToString()
             llb7sh.Text = MyState.Mdl_state.Get_Djnum_Time_SH(Ywlx, d, d1).ToString()
             llb7wc.Text = MyState.Mdl_state.Get_Djnum_Time_WC(Ywlx, d, d1).ToString()
