@@ -33,7 +33,7 @@ Public Class frmyw_cgxj_admin
 
             ' The concatenated string is converted back to a Date, so OC_format_Date must give a
             ' form the current culture can parse.
-            Start_time = Now.ToString(OC_format_Date) & " 00:00:01"
+            Start_time = Now.ToString(OC_format_Date) & " 00:00:00"
             end_time = Now.ToString(OC_format_Date) & " 23:59:59"
 
             Me.llb1new.Text = Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, Start_time, end_time).ToString
@@ -41,15 +41,15 @@ Public Class frmyw_cgxj_admin
             Me.llb1wc.Text = Mdl_state.Get_Djnum_Time_WC(Ywlx, Start_time, end_time).ToString
 
             ' end_time stays at today 23:59:59. AddDays(-2) covers today plus two earlier days:
-            ' run on the 10th, the range starts the 8th at 00:00:01.
-            Start_time = Now.AddDays(-2).ToString(OC_format_Date) & " 00:00:01"
+            ' run on the 10th, the range starts the 8th at 00:00:00.
+            Start_time = Now.AddDays(-2).ToString(OC_format_Date) & " 00:00:00"
 
             Me.llb3new.Text = Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, Start_time, end_time).ToString
             Me.llb3sh.Text = Mdl_state.Get_Djnum_Time_SH(Ywlx, Start_time, end_time).ToString
             Me.llb3wc.Text = Mdl_state.Get_Djnum_Time_WC(Ywlx, Start_time, end_time).ToString
 
             ' Seven days back to front: run on the 10th, the range starts the 4th.
-            Start_time = Now.AddDays(-6).ToString(OC_format_Date) & " 00:00:01"
+            Start_time = Now.AddDays(-6).ToString(OC_format_Date) & " 00:00:00"
 
             Me.llb7new.Text = Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, Start_time, end_time).ToString
             Me.llb7sh.Text = Mdl_state.Get_Djnum_Time_SH(Ywlx, Start_time, end_time).ToString
