@@ -28,7 +28,7 @@ Public Class frmyw_chtjd_admin
             Dim sjend As DateTime = Now
             ' The bounds are built as text and converted implicitly to DateTime, so OC_format_Date
             ' must produce a date string that converts back.
-            sjstart = Now.ToString(OC_format_Date) & " 00:00:01"
+            sjstart = Now.ToString(OC_format_Date) & " 00:00:00"
             sjend = Now.ToString(OC_format_Date) & " 23:59:59"
             llb1new.Text = MyState.Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, sjstart, sjend).ToString
             llb1sh.Text = MyState.Mdl_state.Get_Djnum_Time_SH(Ywlx, sjstart, sjend).ToString
@@ -36,13 +36,13 @@ Public Class frmyw_chtjd_admin
 
             ' sjend is still the end of today, so this window covers today plus the two days
             ' before it: three calendar days.
-            sjstart = Now.AddDays(-2).ToString(OC_format_Date) & " 00:00:01"
+            sjstart = Now.AddDays(-2).ToString(OC_format_Date) & " 00:00:00"
             llb3new.Text = MyState.Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, sjstart, sjend).ToString
             llb3sh.Text = MyState.Mdl_state.Get_Djnum_Time_SH(Ywlx, sjstart, sjend).ToString
             llb3wc.Text = MyState.Mdl_state.Get_Djnum_Time_WC(Ywlx, sjstart, sjend).ToString
 
             ' AddDays(-6) covers today plus six earlier days, seven calendar days in all.
-            sjstart = Now.AddDays(-6).ToString(OC_format_Date) & " 00:00:01"
+            sjstart = Now.AddDays(-6).ToString(OC_format_Date) & " 00:00:00"
             llb7new.Text = MyState.Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, sjstart, sjend).ToString
             llb7sh.Text = MyState.Mdl_state.Get_Djnum_Time_SH(Ywlx, sjstart, sjend).ToString
             llb7wc.Text = MyState.Mdl_state.Get_Djnum_Time_WC(Ywlx, sjstart, sjend).ToString
