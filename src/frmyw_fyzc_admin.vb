@@ -30,22 +30,22 @@ Public Class frmyw_fyzc_admin
             dtime_stat = Now
             dtime_end = Now
             ' Both bounds are built as text and converted to Date, so the window runs from
-            ' 00:00:01 to 23:59:59 of today.
-            dtime_stat = Now.ToString(OC_format_Date) & " 00:00:01"
+            ' 00:00:00 to 23:59:59 of today.
+            dtime_stat = Now.ToString(OC_format_Date) & " 00:00:00"
             dtime_end = Now.ToString(OC_format_Date) & " 23:59:59"
 
             Me.llb1new.Text = MyState.Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, dtime_stat, dtime_end)
             Me.llb1sh.Text = MyState.Mdl_state.Get_Djnum_Time_SH(Ywlx, dtime_stat, dtime_end)
             Me.llb1wc.Text = MyState.Mdl_state.Get_Djnum_Time_WC(Ywlx, dtime_stat, dtime_end)
             '三天
-            dtime_stat = Now.AddDays(-2).ToString(OC_format_Date) & " 00:00:01"
+            dtime_stat = Now.AddDays(-2).ToString(OC_format_Date) & " 00:00:00"
 
             Me.llb3new.Text = MyState.Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, dtime_stat, dtime_end)
             Me.llb3sh.Text = MyState.Mdl_state.Get_Djnum_Time_SH(Ywlx, dtime_stat, dtime_end)
             Me.llb3wc.Text = MyState.Mdl_state.Get_Djnum_Time_WC(Ywlx, dtime_stat, dtime_end)
 
             '七天
-            dtime_stat = Now.AddDays(-6).ToString(OC_format_Date) & " 00:00:01"
+            dtime_stat = Now.AddDays(-6).ToString(OC_format_Date) & " 00:00:00"
 
             Me.llb7new.Text = MyState.Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, dtime_stat, dtime_end)
             Me.llb7sh.Text = MyState.Mdl_state.Get_Djnum_Time_SH(Ywlx, dtime_stat, dtime_end)
