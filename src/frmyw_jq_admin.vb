@@ -26,9 +26,9 @@ Public Class frmyw_jq_admin
 
             Dim bdate As DateTime = Now
             Dim edate As DateTime = Now
-            ' Today's window runs from 00:00:01 to 23:59:59 and is built as text, so
+            ' Today's window runs from 00:00:00 to 23:59:59 and is built as text, so
             ' OC_format_Date must give a date that CDate can parse back in the current culture.
-            bdate = CDate(Now.ToString(OC_format_Date) & " " & "00:00:01")
+            bdate = CDate(Now.ToString(OC_format_Date) & " " & "00:00:00")
             edate = CDate(Now.ToString(OC_format_Date) & " " & "23:59:59")
 
             Me.llb1new.Text = Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, bdate, edate).ToString
@@ -36,15 +36,15 @@ Public Class frmyw_jq_admin
             Me.llb1wc.Text = Mdl_state.Get_Djnum_Time_WC(Ywlx, bdate, edate).ToString
 
             ' Only the start moves back; edate stays at the end of today. For example, on the 10th
-            ' the window is the 8th 00:00:01 to the 10th 23:59:59, which is three calendar days
+            ' the window is the 8th 00:00:00 to the 10th 23:59:59, which is three calendar days
             ' including today.
-            bdate = CDate(Now.AddDays(-2).ToString(OC_format_Date) & " " & "00:00:01")
+            bdate = CDate(Now.AddDays(-2).ToString(OC_format_Date) & " " & "00:00:00")
             Me.llb3new.Text = Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, bdate, edate).ToString
             Me.llb3sh.Text = Mdl_state.Get_Djnum_Time_SH(Ywlx, bdate, edate).ToString
             Me.llb3wc.Text = Mdl_state.Get_Djnum_Time_WC(Ywlx, bdate, edate).ToString
 
             ' AddDays(-6) gives seven calendar days including today, ending at today's edate.
-            bdate = CDate(Now.AddDays(-6).ToString(OC_format_Date) & " " & "00:00:01")
+            bdate = CDate(Now.AddDays(-6).ToString(OC_format_Date) & " " & "00:00:00")
             Me.llb7new.Text = Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, bdate, edate).ToString
             Me.llb7sh.Text = Mdl_state.Get_Djnum_Time_SH(Ywlx, bdate, edate).ToString
             Me.llb7wc.Text = Mdl_state.Get_Djnum_Time_WC(Ywlx, bdate, edate).ToString
