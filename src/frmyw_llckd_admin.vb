@@ -34,23 +34,23 @@ Public Class frmyw_llckd_admin
             t1 = Now()
             t2 = Now()
             '
-            t1 = Now().ToString(Mdl_全局变量.OC_format_Date) + " 00:00:01"
+            t1 = Now().ToString(Mdl_全局变量.OC_format_Date) + " 00:00:00"
             ' t2 is the end of today and is also the end of the 3-day and 7-day windows. If today
             ' is the 10th, the 3-day window starts on the 8th (AddDays(-2)) and the 7-day window
-            ' on the 4th (AddDays(-6)), both at 00:00:01.
+            ' on the 4th (AddDays(-6)), both at 00:00:00.
             t2 = Now().ToString(Mdl_全局变量.OC_format_Date) + " 23:59:59"
             llb1new.Text = MyState.Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, t1, t2).ToString
             llb1sh.Text = MyState.Mdl_state.Get_Djnum_Time_SH(Ywlx, t1, t2).ToString
             llb1wc.Text = MyState.Mdl_state.Get_Djnum_Time_WC(Ywlx, t1, t2).ToString
             '
-            t1 = CDate(Now().AddDays(-2).ToString(Mdl_全局变量.OC_format_Date) + " 00:00:01")
+            t1 = CDate(Now().AddDays(-2).ToString(Mdl_全局变量.OC_format_Date) + " 00:00:00")
             '
             '-----------------------
             llb3new.Text = MyState.Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, t1, t2).ToString
             llb3sh.Text = MyState.Mdl_state.Get_Djnum_Time_SH(Ywlx, t1, t2).ToString
             llb3wc.Text = MyState.Mdl_state.Get_Djnum_Time_WC(Ywlx, t1, t2).ToString
             '
-            t1 = CDate(Now().AddDays(-6).ToString(Mdl_全局变量.OC_format_Date) + " 00:00:01")
+            t1 = CDate(Now().AddDays(-6).ToString(Mdl_全局变量.OC_format_Date) + " 00:00:00")
             llb7new.Text = MyState.Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, t1, t2).ToString
             llb7sh.Text = MyState.Mdl_state.Get_Djnum_Time_SH(Ywlx, t1, t2).ToString
             llb7wc.Text = MyState.Mdl_state.Get_Djnum_Time_WC(Ywlx, t1, t2).ToString
