@@ -28,23 +28,23 @@ Public Class frmyw_pdd_admin
             Dim q_d1 As Date = Now
             Dim q_d2 As Date = Now
 
-            ' Today's window runs from 00:00:01 to 23:59:59, built as text and converted to Date,
+            ' Today's window runs from 00:00:00 to 23:59:59, built as text and converted to Date,
             ' so OC_format_Date must give a date part that converts back to a Date.
-            q_d1 = Now.ToString(OC_format_Date) & " 00:00:01"
+            q_d1 = Now.ToString(OC_format_Date) & " 00:00:00"
             q_d2 = Now.ToString(OC_format_Date) & " 23:59:59"
             llb1new.Text = MyState.Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, q_d1, q_d2).ToString
             llb1sh.Text = MyState.Mdl_state.Get_Djnum_Time_SH(Ywlx, q_d1, q_d2).ToString
             llb1wc.Text = MyState.Mdl_state.Get_Djnum_Time_WC(Ywlx, q_d1, q_d2).ToString
 
             ' Back two days plus today makes three. For example, on the 10th the window is the 8th
-            ' 00:00:01 to the 10th 23:59:59; q_d2 keeps today's end.
-            q_d1 = Now.AddDays(-2).ToString(OC_format_Date) & " 00:00:01"
+            ' 00:00:00 to the 10th 23:59:59; q_d2 keeps today's end.
+            q_d1 = Now.AddDays(-2).ToString(OC_format_Date) & " 00:00:00"
             llb3new.Text = MyState.Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, q_d1, q_d2).ToString
             llb3sh.Text = MyState.Mdl_state.Get_Djnum_Time_SH(Ywlx, q_d1, q_d2).ToString
             llb3wc.Text = MyState.Mdl_state.Get_Djnum_Time_WC(Ywlx, q_d1, q_d2).ToString
 
             ' Back six days plus today makes seven.
-            q_d1 = Now.AddDays(-6).ToString(OC_format_Date) & " 00:00:01"
+            q_d1 = Now.AddDays(-6).ToString(OC_format_Date) & " 00:00:00"
             llb7new.Text = MyState.Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, q_d1, q_d2).ToString
             llb7sh.Text = MyState.Mdl_state.Get_Djnum_Time_SH(Ywlx, q_d1, q_d2).ToString
             llb7wc.Text = MyState.Mdl_state.Get_Djnum_Time_WC(Ywlx, q_d1, q_d2).ToString
