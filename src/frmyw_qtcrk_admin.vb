@@ -30,24 +30,24 @@ Public Class frmyw_qtcrk_admin
             rq1 = Now
             rq2 = Now
 
-            ' Each count window runs from 00:00:01 on its first day to 23:59:59 today. The strings
+            ' Each count window runs from 00:00:00 on its first day to 23:59:59 today. The strings
             ' convert to Date implicitly, so OC_format_Date must yield a date the current culture
             ' can parse.
-            rq1 = Now.ToString(Mdl_全局变量.OC_format_Date) & " 00:00:01"
+            rq1 = Now.ToString(Mdl_全局变量.OC_format_Date) & " 00:00:00"
             rq2 = Now.ToString(Mdl_全局变量.OC_format_Date) & " 23:59:59"
             llb1new.Text = MyState.Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, rq1, rq2).ToString()
             llb1sh.Text = MyState.Mdl_state.Get_Djnum_Time_SH(Ywlx, rq1, rq2).ToString()
             llb1wc.Text = MyState.Mdl_state.Get_Djnum_Time_WC(Ywlx, rq1, rq2).ToString()
 
             ' AddDays(-2) gives three calendar days including today, and rq2 keeps today's end.
-            ' For example, on the 10th the window is the 8th 00:00:01 to the 10th 23:59:59.
-            rq1 = Now.AddDays(-2).ToString(Mdl_全局变量.OC_format_Date) & " 00:00:01"
+            ' For example, on the 10th the window is the 8th 00:00:00 to the 10th 23:59:59.
+            rq1 = Now.AddDays(-2).ToString(Mdl_全局变量.OC_format_Date) & " 00:00:00"
             llb3new.Text = MyState.Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, rq1, rq2).ToString()
             llb3sh.Text = MyState.Mdl_state.Get_Djnum_Time_SH(Ywlx, rq1, rq2).ToString()
             llb3wc.Text = MyState.Mdl_state.Get_Djnum_Time_WC(Ywlx, rq1, rq2).ToString()
 
             ' AddDays(-6) covers seven calendar days including today.
-            rq1 = Now.AddDays(-6).ToString(Mdl_全局变量.OC_format_Date) & " 00:00:01"
+            rq1 = Now.AddDays(-6).ToString(Mdl_全局变量.OC_format_Date) & " 00:00:00"
             llb7new.Text = MyState.Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, rq1, rq2).ToString()
             llb7sh.Text = MyState.Mdl_state.Get_Djnum_Time_SH(Ywlx, rq1, rq2).ToString()
             llb7wc.Text = MyState.Mdl_state.Get_Djnum_Time_WC(Ywlx, rq1, rq2).ToString()
