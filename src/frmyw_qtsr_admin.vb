@@ -20,20 +20,20 @@ Public Class frmyw_qtsr_admin
             Dim myt2 As DateTime
             myt = Now
             myt2 = Now
-            ' Today's window runs from 00:00:01 to 23:59:59. myt2 keeps today's end for all three
+            ' Today's window runs from 00:00:00 to 23:59:59. myt2 keeps today's end for all three
             ' windows, and only the start moves back.
-            myt = CDate(Now.ToString(OC_format_Date) & " 00:00:01")
+            myt = CDate(Now.ToString(OC_format_Date) & " 00:00:00")
             myt2 = CDate(Now.ToString(OC_format_Date) & " 23:59:59")
             llb1new.Text = MyState.Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, myt, myt2).ToString
             llb1sh.Text = MyState.Mdl_state.Get_Djnum_Time_SH(Ywlx, myt, myt2).ToString
             llb1wc.Text = MyState.Mdl_state.Get_Djnum_Time_WC(Ywlx, myt, myt2).ToString
             ' Going back 2 days covers 3 calendar days including today. On the 10th, the window
-            ' starts on the 8th at 00:00:01.
-            myt = CDate(Now.AddDays(-2).ToString(OC_format_Date) & " 00:00:01")
+            ' starts on the 8th at 00:00:00.
+            myt = CDate(Now.AddDays(-2).ToString(OC_format_Date) & " 00:00:00")
             llb3new.Text = MyState.Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, myt, myt2).ToString
             llb3sh.Text = MyState.Mdl_state.Get_Djnum_Time_SH(Ywlx, myt, myt2).ToString
             llb3wc.Text = MyState.Mdl_state.Get_Djnum_Time_WC(Ywlx, myt, myt2).ToString
-            myt = CDate(Now.AddDays(-6).ToString(OC_format_Date) & " 00:00:01")
+            myt = CDate(Now.AddDays(-6).ToString(OC_format_Date) & " 00:00:00")
             llb7new.Text = MyState.Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, myt, myt2).ToString
             llb7sh.Text = MyState.Mdl_state.Get_Djnum_Time_SH(Ywlx, myt, myt2).ToString
             llb7wc.Text = MyState.Mdl_state.Get_Djnum_Time_WC(Ywlx, myt, myt2).ToString
