@@ -26,22 +26,22 @@ Public Class frmyw_sclcb_admin
             '显示今日的操作情况
             Dim from_inputtime As Date = Now()
             Dim to_inputtime As Date = Now()
-            ' The day runs from 00:00:01 to 23:59:59, so anything stamped at exactly midnight or
-            ' inside the last second falls outside every count.
-            from_inputtime = CDate(Now.ToString(OC_format_Date) & " 00:00:01")
+            ' The day runs from 00:00:00 to 23:59:59, so anything stamped inside the last second
+            ' falls outside every count.
+            from_inputtime = CDate(Now.ToString(OC_format_Date) & " 00:00:00")
             to_inputtime = CDate(Now.ToString(OC_format_Date) & " 23:59:59")
             llb1new.Text = Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, from_inputtime, to_inputtime).ToString
             llb1sh.Text = Mdl_state.Get_Djnum_Time_SH(Ywlx, from_inputtime, to_inputtime).ToString
             llb1wc.Text = Mdl_state.Get_Djnum_Time_WC(Ywlx, from_inputtime, to_inputtime).ToString
             '显示三天的操作情况
-            from_inputtime = CDate(Now.AddDays(-2).ToString(OC_format_Date) & " 00:00:01")
+            from_inputtime = CDate(Now.AddDays(-2).ToString(OC_format_Date) & " 00:00:00")
             ' AddDays(-2) covers today plus the two days before. For example, on the 10th it spans
-            ' the 8th 00:00:01 to the 10th 23:59:59. The end time from the today window is reused.
+            ' the 8th 00:00:00 to the 10th 23:59:59. The end time from the today window is reused.
             llb3new.Text = Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, from_inputtime, to_inputtime).ToString
             llb3sh.Text = Mdl_state.Get_Djnum_Time_SH(Ywlx, from_inputtime, to_inputtime).ToString
             llb3wc.Text = Mdl_state.Get_Djnum_Time_WC(Ywlx, from_inputtime, to_inputtime).ToString
             '显示七天的操作情况
-            from_inputtime = CDate(Now.AddDays(-6).ToString(OC_format_Date) & " 00:00:01")
+            from_inputtime = CDate(Now.AddDays(-6).ToString(OC_format_Date) & " 00:00:00")
             ' AddDays(-6) gives a seven-day span, e.g. the 4th to the 10th when run on the 10th.
             llb7new.Text = Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, from_inputtime, to_inputtime).ToString
             llb7sh.Text = Mdl_state.Get_Djnum_Time_SH(Ywlx, from_inputtime, to_inputtime).ToString
