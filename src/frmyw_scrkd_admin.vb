@@ -20,10 +20,9 @@ Public Class frmyw_scrkd_admin
 
             Dim tmptime1, tmptime2 As Date
             tmptime1 = Now : tmptime2 = Now
-            ' The window starts one second after midnight, so a slip stamped exactly 00:00:00
-            ' falls outside every count. The string only converts back to a Date if OC_format_Date
-            ' parses under the current culture.
-            tmptime1 = Now.ToString(OC_format_Date) & " 00:00:01"
+            ' The window starts at midnight. The string only converts back to a Date if
+            ' OC_format_Date parses under the current culture.
+            tmptime1 = Now.ToString(OC_format_Date) & " 00:00:00"
             tmptime2 = Now.ToString(OC_format_Date) & " 23:59:59"
             llb1new.Text = MyState.Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, tmptime1, tmptime2)
             llb1sh.Text = MyState.Mdl_state.Get_Djnum_Time_SH(Ywlx, tmptime1, tmptime2)
@@ -32,13 +31,13 @@ Public Class frmyw_scrkd_admin
 
             ' tmptime2 is still today's 23:59:59, so going back 2 days spans 3 calendar days. For
             ' example, on the 10th the window is the 8th through the 10th.
-            tmptime1 = Now.AddDays(-2).ToString(OC_format_Date) & " 00:00:01"
+            tmptime1 = Now.AddDays(-2).ToString(OC_format_Date) & " 00:00:00"
             llb3new.Text = MyState.Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, tmptime1, tmptime2)
             llb3sh.Text = MyState.Mdl_state.Get_Djnum_Time_SH(Ywlx, tmptime1, tmptime2)
             llb3wc.Text = MyState.Mdl_state.Get_Djnum_Time_WC(Ywlx, tmptime1, tmptime2)
 
             ' Going back 6 days gives 7 days including today.
-            tmptime1 = Now.AddDays(-6).ToString(OC_format_Date) & " 00:00:01"
+            tmptime1 = Now.AddDays(-6).ToString(OC_format_Date) & " 00:00:00"
             llb7new.Text = MyState.Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, tmptime1, tmptime2)
             llb7sh.Text = MyState.Mdl_state.Get_Djnum_Time_SH(Ywlx, tmptime1, tmptime2)
             llb7wc.Text = MyState.Mdl_state.Get_Djnum_Time_WC(Ywlx, tmptime1, tmptime2)
