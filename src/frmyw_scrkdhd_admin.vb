@@ -23,23 +23,22 @@ Public Class frmyw_scrkdhd_admin
             Dim DTime_begin, DTime_end As DateTime
             DTime_begin = Now
             DTime_end = Now
-            ' The day window runs from 00:00:01 to 23:59:59, so a time stamped exactly 00:00:00
-            ' falls outside every window.
-            DTime_begin = CDate(Now.ToString(OC_format_Date) & " 00:00:01")
+            ' The day window runs from 00:00:00 to 23:59:59.
+            DTime_begin = CDate(Now.ToString(OC_format_Date) & " 00:00:00")
             DTime_end = CDate(Now.ToString(OC_format_Date) & " 23:59:59")
             Me.llb1new.Text = MyState.Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, DTime_begin, DTime_end).ToString
             Me.llb1sh.Text = MyState.Mdl_state.Get_Djnum_Time_SH(Ywlx, DTime_begin, DTime_end).ToString
             Me.llb1wc.Text = MyState.Mdl_state.Get_Djnum_Time_WC(Ywlx, DTime_begin, DTime_end).ToString
 
-            ' The end stays at today 23:59:59, so on the 10th this counts the 8th 00:00:01 to the
+            ' The end stays at today 23:59:59, so on the 10th this counts the 8th 00:00:00 to the
             ' 10th 23:59:59, which is three days including today.
-            DTime_begin = CDate(Now.AddDays(-2).ToString(OC_format_Date) & " 00:00:01")
+            DTime_begin = CDate(Now.AddDays(-2).ToString(OC_format_Date) & " 00:00:00")
             Me.llb3new.Text = MyState.Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, DTime_begin, DTime_end).ToString
             Me.llb3sh.Text = MyState.Mdl_state.Get_Djnum_Time_SH(Ywlx, DTime_begin, DTime_end).ToString
             Me.llb3wc.Text = MyState.Mdl_state.Get_Djnum_Time_WC(Ywlx, DTime_begin, DTime_end).ToString
 
             ' AddDays(-6) with the same end gives seven days including today.
-            DTime_begin = CDate(Now.AddDays(-6).ToString(OC_format_Date) & " 00:00:01")
+            DTime_begin = CDate(Now.AddDays(-6).ToString(OC_format_Date) & " 00:00:00")
             Me.llb7new.Text = MyState.Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, DTime_begin, DTime_end).ToString
             Me.llb7sh.Text = MyState.Mdl_state.Get_Djnum_Time_SH(Ywlx, DTime_begin, DTime_end).ToString
             Me.llb7wc.Text = MyState.Mdl_state.Get_Djnum_Time_WC(Ywlx, DTime_begin, DTime_end).ToString
