@@ -25,8 +25,8 @@ Public Class frmyw_scrkys_admin
             dtbegin = Now
             dtend = Now
             ' The date text plus a time is converted to Date implicitly, so it must parse under
-            ' the current culture. Today runs from 00:00:01 to 23:59:59.
-            dtbegin = Now.ToString(Mdl_全局变量.OC_format_Date) & " 00:00:01"
+            ' the current culture. Today runs from 00:00:00 to 23:59:59.
+            dtbegin = Now.ToString(Mdl_全局变量.OC_format_Date) & " 00:00:00"
             dtend = Now.ToString(Mdl_全局变量.OC_format_Date) & " 23:59:59"
             '当日的新添 审核 完成的单据数
             llb1new.Text = MyState.Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, dtbegin, dtend).ToString()
@@ -36,7 +36,7 @@ Public Class frmyw_scrkys_admin
 
             ' Two days back plus today gives three calendar days; on the 10th this begins on the
             ' 8th. dtend stays at the end of today.
-            dtbegin = Now.AddDays(-2).ToString(Mdl_全局变量.OC_format_Date) & " 00:00:01"
+            dtbegin = Now.AddDays(-2).ToString(Mdl_全局变量.OC_format_Date) & " 00:00:00"
             '最近3天的新添 审核 完成的单据数
             llb3new.Text = MyState.Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, dtbegin, dtend).ToString()
             llb3sh.Text = MyState.Mdl_state.Get_Djnum_Time_SH(Ywlx, dtbegin, dtend).ToString()
@@ -44,7 +44,7 @@ Public Class frmyw_scrkys_admin
 
 
             ' Six days back gives seven calendar days, e.g. the 4th through the 10th.
-            dtbegin = Now.AddDays(-6).ToString(Mdl_全局变量.OC_format_Date) & " 00:00:01"
+            dtbegin = Now.AddDays(-6).ToString(Mdl_全局变量.OC_format_Date) & " 00:00:00"
 
 
             '最近7天的新添 审核 完成的单据数
