@@ -27,22 +27,22 @@ Public Class frmyw_scrwd_admin
             Dim dt1 As Date = Now
             Dim dt2 As Date = Now
             '今天
-            dt1 = Now.ToString(OC_format_Date) & " 00:00:01"        '开始日期
+            dt1 = Now.ToString(OC_format_Date) & " 00:00:00"        '开始日期
             dt2 = Now.ToString(OC_format_Date) & " 23:59:59"        '截止日期
             llb1new.Text = Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, dt1, dt2).ToString
             llb1sh.Text = Mdl_state.Get_Djnum_Time_SH(Ywlx, dt1, dt2).ToString
             llb1wc.Text = Mdl_state.Get_Djnum_Time_WC(Ywlx, dt1, dt2).ToString
 
             '3天内
-            dt1 = Now.AddDays(-2).ToString(OC_format_Date) & " 00:00:01"
+            dt1 = Now.AddDays(-2).ToString(OC_format_Date) & " 00:00:00"
             ' dt2 still holds today's end time, so this window covers three calendar days. For
-            ' example, on the 10th it runs from the 8th 00:00:01 to the 10th 23:59:59.
+            ' example, on the 10th it runs from the 8th 00:00:00 to the 10th 23:59:59.
             llb3new.Text = Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, dt1, dt2).ToString
             llb3sh.Text = Mdl_state.Get_Djnum_Time_SH(Ywlx, dt1, dt2).ToString
             llb3wc.Text = Mdl_state.Get_Djnum_Time_WC(Ywlx, dt1, dt2).ToString
 
             '7天内
-            dt1 = Now.AddDays(-6).ToString(OC_format_Date) & " 00:00:01"
+            dt1 = Now.AddDays(-6).ToString(OC_format_Date) & " 00:00:00"
             ' AddDays(-6) plus today gives seven calendar days. On the 10th this starts on the
             ' 4th.
             llb7new.Text = Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, dt1, dt2).ToString
