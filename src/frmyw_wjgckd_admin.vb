@@ -18,23 +18,23 @@ Public Class frmyw_wjgckd_admin
             llbdshdj.Text = Get_Djnum_DSH(Ywlx)
 
             Dim time_begin As Date = Now, time_end As Date = Now
-            ' Today's window runs from 00:00:01 to 23:59:59, and the strings are converted to Date
+            ' Today's window runs from 00:00:00 to 23:59:59, and the strings are converted to Date
             ' on assignment.
-            time_begin = Now.ToString(OC_format_Date) & " 00:00:01" : time_end = Now.ToString(OC_format_Date) & " 23:59:59"
+            time_begin = Now.ToString(OC_format_Date) & " 00:00:00" : time_end = Now.ToString(OC_format_Date) & " 23:59:59"
             llb1new.Text = Get_Djnum_Time_NewAdd(Ywlx, time_begin, time_end)
             llb1sh.Text = Get_Djnum_Time_SH(Ywlx, time_begin, time_end)
             llb1wc.Text = Get_Djnum_Time_WC(Ywlx, time_begin, time_end)
 
             ' AddDays(-2) gives three calendar days including today: on the 10th the window starts
             ' on the 8th. time_end keeps today's end.
-            time_begin = Now.AddDays(-2).ToString(OC_format_Date) & " 00:00:01"
+            time_begin = Now.AddDays(-2).ToString(OC_format_Date) & " 00:00:00"
             llb3new.Text = Get_Djnum_Time_NewAdd(Ywlx, time_begin, time_end)
             llb3sh.Text = Get_Djnum_Time_SH(Ywlx, time_begin, time_end)
             llb3wc.Text = Get_Djnum_Time_WC(Ywlx, time_begin, time_end)
 
             ' AddDays(-6) gives seven days including today: on the 10th the window starts on the
             ' 4th.
-            time_begin = Now.AddDays(-6).ToString(OC_format_Date) & " 00:00:01"
+            time_begin = Now.AddDays(-6).ToString(OC_format_Date) & " 00:00:00"
             llb7new.Text = Get_Djnum_Time_NewAdd(Ywlx, time_begin, time_end)
             llb7sh.Text = Get_Djnum_Time_SH(Ywlx, time_begin, time_end)
             llb7wc.Text = Get_Djnum_Time_WC(Ywlx, time_begin, time_end)
