@@ -29,24 +29,24 @@ Public Class frmyw_wjgdhd_admin
 
             Dim tstart As DateTime = Now
             Dim tend As DateTime = Now
-            ' Today's window runs from 00:00:01 to 23:59:59. The string is turned into a DateTime,
+            ' Today's window runs from 00:00:00 to 23:59:59. The string is turned into a DateTime,
             ' so OC_format_Date must give a date the current culture can parse back.
-            tstart = Now.ToString(OC_format_Date) & " 00:00:01"
+            tstart = Now.ToString(OC_format_Date) & " 00:00:00"
             tend = Now.ToString(OC_format_Date) & " 23:59:59"
             llb1new.Text = Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, tstart, tend).ToString()
             llb1sh.Text = Mdl_state.Get_Djnum_Time_SH(Ywlx, tstart, tend).ToString()
             llb1wc.Text = Mdl_state.Get_Djnum_Time_WC(Ywlx, tstart, tend).ToString()
 
             '刷新 近3天
-            tstart = Now.AddDays(-2).ToString(OC_format_Date) & " 00:00:01"
+            tstart = Now.AddDays(-2).ToString(OC_format_Date) & " 00:00:00"
             ' The 3-day window is today plus the two days before it, and tend still ends today. On
-            ' the 10th it runs from the 8th 00:00:01 to the 10th 23:59:59.
+            ' the 10th it runs from the 8th 00:00:00 to the 10th 23:59:59.
             llb3new.Text = Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, tstart, tend).ToString()
             llb3sh.Text = Mdl_state.Get_Djnum_Time_SH(Ywlx, tstart, tend).ToString()
             llb3wc.Text = Mdl_state.Get_Djnum_Time_WC(Ywlx, tstart, tend).ToString()
 
             '刷新 近7天
-            tstart = Now.AddDays(-6).ToString(OC_format_Date) & " 00:00:01"
+            tstart = Now.AddDays(-6).ToString(OC_format_Date) & " 00:00:00"
             ' The 7-day window is today plus the six days before it. On the 10th it starts on the
             ' 4th.
             llb7new.Text = Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, tstart, tend).ToString()
