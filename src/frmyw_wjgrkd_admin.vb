@@ -16,21 +16,21 @@ Public Class frmyw_wjgrkd_admin
             Dim ltime1 As Date = Now()
             Dim ltime2 As Date = Now()
             ' These date-time strings are converted back to Date, so they must parse under
-            ' OC_format_Date. The day window starts at 00:00:01, not midnight.
-            ltime1 = Now.ToString(OC_format_Date) & " 00:00:01"
+            ' OC_format_Date. The day window starts at midnight, 00:00:00.
+            ltime1 = Now.ToString(OC_format_Date) & " 00:00:00"
             ltime2 = Now.ToString(OC_format_Date) & " 23:59:59"
             llb1new.Text = MyState.Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, ltime1, ltime2).ToString
             llb1sh.Text = MyState.Mdl_state.Get_Djnum_Time_SH(Ywlx, ltime1, ltime2).ToString
             llb1wc.Text = MyState.Mdl_state.Get_Djnum_Time_WC(Ywlx, ltime1, ltime2).ToString
             ' AddDays(-2) plus today makes three calendar days, while ltime2 stays at the end of
-            ' today. For example, on the 10th the window runs from the 8th 00:00:01 to the 10th
+            ' today. For example, on the 10th the window runs from the 8th 00:00:00 to the 10th
             ' 23:59:59.
-            ltime1 = Now.AddDays(-2).ToString(OC_format_Date) & " 00:00:01"
+            ltime1 = Now.AddDays(-2).ToString(OC_format_Date) & " 00:00:00"
             llb3new.Text = MyState.Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, ltime1, ltime2).ToString
             llb3sh.Text = MyState.Mdl_state.Get_Djnum_Time_SH(Ywlx, ltime1, ltime2).ToString
             llb3wc.Text = MyState.Mdl_state.Get_Djnum_Time_WC(Ywlx, ltime1, ltime2).ToString
             ' Same rule for seven days: today and the six before it.
-            ltime1 = Now.AddDays(-6).ToString(OC_format_Date) & " 00:00:01"
+            ltime1 = Now.AddDays(-6).ToString(OC_format_Date) & " 00:00:00"
             llb7new.Text = MyState.Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, ltime1, ltime2).ToString
             llb7sh.Text = MyState.Mdl_state.Get_Djnum_Time_SH(Ywlx, ltime1, ltime2).ToString
             llb7wc.Text = MyState.Mdl_state.Get_Djnum_Time_WC(Ywlx, ltime1, ltime2).ToString
