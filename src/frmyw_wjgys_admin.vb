@@ -27,24 +27,24 @@ Public Class frmyw_wjgys_admin
             Dim t As DateTime = Now
             Dim t2 As DateTime = Now
             ' Implicit string-to-DateTime conversion, so OC_format_Date must produce text that
-            ' parses back under the current culture. The window runs from 00:00:01 to 23:59:59 of
+            ' parses back under the current culture. The window runs from 00:00:00 to 23:59:59 of
             ' today.
-            t = Now.ToString(OC_format_Date) & " 00:00:01"
+            t = Now.ToString(OC_format_Date) & " 00:00:00"
             t2 = Now.ToString(OC_format_Date) & " 23:59:59"
             llb1new.Text = Get_Djnum_Time_NewAdd(Ywlx, t, t2).ToString
             llb1sh.Text = Get_Djnum_Time_SH(Ywlx, t, t2).ToString
             llb1wc.Text = Get_Djnum_Time_WC(Ywlx, t, t2).ToString
 
             ' Only the start moves back and t2 stays at today's end. On the 10th this covers the
-            ' 8th 00:00:01 to the 10th 23:59:59, which is three calendar days.
-            t = Now.AddDays(-2).ToString(OC_format_Date) & " 00:00:01"
+            ' 8th 00:00:00 to the 10th 23:59:59, which is three calendar days.
+            t = Now.AddDays(-2).ToString(OC_format_Date) & " 00:00:00"
             llb3new.Text = Get_Djnum_Time_NewAdd(Ywlx, t, t2).ToString
             llb3sh.Text = Get_Djnum_Time_SH(Ywlx, t, t2).ToString
             llb3wc.Text = Get_Djnum_Time_WC(Ywlx, t, t2).ToString
 
 
             ' Six days back plus today gives seven days, e.g. the 4th to the 10th.
-            t = Now.AddDays(-6).ToString(OC_format_Date) & " 00:00:01"
+            t = Now.AddDays(-6).ToString(OC_format_Date) & " 00:00:00"
             llb7new.Text = Get_Djnum_Time_NewAdd(Ywlx, t, t2).ToString
             llb7sh.Text = Get_Djnum_Time_SH(Ywlx, t, t2).ToString
             llb7wc.Text = Get_Djnum_Time_WC(Ywlx, t, t2).ToString
