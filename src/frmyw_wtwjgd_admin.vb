@@ -22,7 +22,7 @@ Public Class frmyw_wtwjgd_admin
             dt1 = Now
             dt2 = Now
             '显示今日
-            dt1 = Now.ToString(OC_format_Date) & " 00:00:01"
+            dt1 = Now.ToString(OC_format_Date) & " 00:00:00"
             ' dt2 stays at today 23:59:59 and is reused as the upper bound for the 3-day and 7-day
             ' counts below, so it must be set before them. The string is parsed back into a Date,
             ' so OC_format_Date has to be readable under the current culture.
@@ -31,12 +31,12 @@ Public Class frmyw_wtwjgd_admin
             Me.llb1sh.Text = Get_Djnum_Time_SH(Ywlx, dt1, dt2).ToString
             Me.llb1wc.Text = Get_Djnum_Time_WC(Ywlx, dt1, dt2).ToString
             '显示最近三天
-            dt1 = Now.AddDays(-2).ToString(OC_format_Date) & " 00:00:01"
+            dt1 = Now.AddDays(-2).ToString(OC_format_Date) & " 00:00:00"
             Me.llb3new.Text = Get_Djnum_Time_NewAdd(Ywlx, dt1, dt2).ToString
             Me.llb3sh.Text = Get_Djnum_Time_SH(Ywlx, dt1, dt2).ToString
             Me.llb3wc.Text = Get_Djnum_Time_WC(Ywlx, dt1, dt2).ToString
             '显示最近7天
-            dt1 = Now.AddDays(-6).ToString(OC_format_Date) & " 00:00:01"
+            dt1 = Now.AddDays(-6).ToString(OC_format_Date) & " 00:00:00"
             Me.llb7new.Text = Get_Djnum_Time_NewAdd(Ywlx, dt1, dt2).ToString
             Me.llb7sh.Text = Get_Djnum_Time_SH(Ywlx, dt1, dt2).ToString
             Me.llb7wc.Text = Get_Djnum_Time_WC(Ywlx, dt1, dt2).ToString
