@@ -28,23 +28,23 @@ Public Class frmyw_xsbj_admin
             Dim DateEnd_Dim As Date = Now
 
             ' Dates are built as strings and converted implicitly, so OC_format_Date must parse
-            ' back. The window starts at 00:00:01, so a record stamped exactly at midnight is not
+            ' back. The window starts at 00:00:00, so a record stamped exactly at midnight is
             ' counted.
-            DateBegin_Dim = Now.ToString(OC_format_Date) & " 00:00:01"
+            DateBegin_Dim = Now.ToString(OC_format_Date) & " 00:00:00"
             DateEnd_Dim = Now.ToString(OC_format_Date) & " 23:59:59"
             Me.llb1new.Text = MyState.Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, DateBegin_Dim, DateEnd_Dim).ToString
             Me.llb1sh.Text = MyState.Mdl_state.Get_Djnum_Time_SH(Ywlx, DateBegin_Dim, DateEnd_Dim).ToString
             Me.llb1wc.Text = MyState.Mdl_state.Get_Djnum_Time_WC(Ywlx, DateBegin_Dim, DateEnd_Dim).ToString
 
             ' AddDays(-2) plus today covers 3 calendar days; the end stays today 23:59:59. On the
-            ' 10th this is the 8th 00:00:01 to the 10th 23:59:59.
-            DateBegin_Dim = Now.AddDays(-2).ToString(OC_format_Date) & " 00:00:01"
+            ' 10th this is the 8th 00:00:00 to the 10th 23:59:59.
+            DateBegin_Dim = Now.AddDays(-2).ToString(OC_format_Date) & " 00:00:00"
             Me.llb3new.Text = MyState.Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, DateBegin_Dim, DateEnd_Dim).ToString
             Me.llb3sh.Text = MyState.Mdl_state.Get_Djnum_Time_SH(Ywlx, DateBegin_Dim, DateEnd_Dim).ToString
             Me.llb3wc.Text = MyState.Mdl_state.Get_Djnum_Time_WC(Ywlx, DateBegin_Dim, DateEnd_Dim).ToString
 
             ' AddDays(-6) plus today covers 7 days, e.g. the 4th to the 10th.
-            DateBegin_Dim = Now.AddDays(-6).ToString(OC_format_Date) & " 00:00:01"
+            DateBegin_Dim = Now.AddDays(-6).ToString(OC_format_Date) & " 00:00:00"
             Me.llb7new.Text = MyState.Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, DateBegin_Dim, DateEnd_Dim).ToString
             Me.llb7sh.Text = MyState.Mdl_state.Get_Djnum_Time_SH(Ywlx, DateBegin_Dim, DateEnd_Dim).ToString
             Me.llb7wc.Text = MyState.Mdl_state.Get_Djnum_Time_WC(Ywlx, DateBegin_Dim, DateEnd_Dim).ToString
