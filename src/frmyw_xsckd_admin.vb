@@ -22,9 +22,9 @@ Public Class frmyw_xsckd_admin
             Dim timefrom, timeto As DateTime
             timefrom = Now
             timeto = Now
-            ' Each window runs from 00:00:01 of its first day to 23:59:59 today. The strings are
+            ' Each window runs from 00:00:00 of its first day to 23:59:59 today. The strings are
             ' converted to DateTime implicitly, so they must parse under OC_format_Date.
-            timefrom = Now.ToString(OC_format_Date) & " 00:00:01"
+            timefrom = Now.ToString(OC_format_Date) & " 00:00:00"
             timeto = Now.ToString(OC_format_Date) & " 23:59:59"
             llb1new.Text = Get_Djnum_Time_NewAdd(Ywlx, timefrom, timeto).ToString
             llb1sh.Text = Get_Djnum_Time_SH(Ywlx, timefrom, timeto).ToString
@@ -32,13 +32,13 @@ Public Class frmyw_xsckd_admin
 
             ' AddDays(-2) gives today plus the two days before, a 3-day window; timeto stays at
             ' the end of today.
-            timefrom = Now.AddDays(-2).ToString(OC_format_Date) & " 00:00:01"
+            timefrom = Now.AddDays(-2).ToString(OC_format_Date) & " 00:00:00"
             llb3new.Text = Get_Djnum_Time_NewAdd(Ywlx, timefrom, timeto).ToString
             llb3sh.Text = Get_Djnum_Time_SH(Ywlx, timefrom, timeto).ToString
             llb3wc.Text = Get_Djnum_Time_WC(Ywlx, timefrom, timeto).ToString
 
             ' AddDays(-6) gives a 7-day window that includes today.
-            timefrom = Now.AddDays(-6).ToString(OC_format_Date) & " 00:00:01"
+            timefrom = Now.AddDays(-6).ToString(OC_format_Date) & " 00:00:00"
             llb7new.Text = Get_Djnum_Time_NewAdd(Ywlx, timefrom, timeto).ToString
             llb7sh.Text = Get_Djnum_Time_SH(Ywlx, timefrom, timeto).ToString
             llb7wc.Text = Get_Djnum_Time_WC(Ywlx, timefrom, timeto).ToString
