@@ -26,8 +26,8 @@ Public Class frmyw_xsdd_admin
 
             Dim Date_S As Date = Now, Date_E As Date = Now
             ' The text is converted back to a Date, so OC_format_Date must be a format that
-            ' conversion can read. Today's range runs from 00:00:01 to 23:59:59.
-            Date_S = Now.ToString(Mdl_全局变量.OC_format_Date) + " 00:00:01"
+            ' conversion can read. Today's range runs from 00:00:00 to 23:59:59.
+            Date_S = Now.ToString(Mdl_全局变量.OC_format_Date) + " 00:00:00"
             Date_E = Now.ToString(Mdl_全局变量.OC_format_Date) + " 23:59:59"
             llb1new.Text = Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, Date_S, Date_E).ToString
             llb1sh.Text = Mdl_state.Get_Djnum_Time_SH(Ywlx, Date_S, Date_E).ToString
@@ -35,14 +35,14 @@ Public Class frmyw_xsdd_admin
 
 
             ' AddDays(-2) covers three calendar days including today; on the 10th the range starts
-            ' on the 8th at 00:00:01. Date_E stays at the end of today.
-            Date_S = Now.AddDays(-2).ToString(Mdl_全局变量.OC_format_Date) + " 00:00:01"
+            ' on the 8th at 00:00:00. Date_E stays at the end of today.
+            Date_S = Now.AddDays(-2).ToString(Mdl_全局变量.OC_format_Date) + " 00:00:00"
             llb3new.Text = Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, Date_S, Date_E).ToString
             llb3sh.Text = Mdl_state.Get_Djnum_Time_SH(Ywlx, Date_S, Date_E).ToString
             llb3wc.Text = Mdl_state.Get_Djnum_Time_WC(Ywlx, Date_S, Date_E).ToString
 
             ' AddDays(-6) covers seven calendar days including today.
-            Date_S = Now.AddDays(-6).ToString(Mdl_全局变量.OC_format_Date) + " 00:00:01"
+            Date_S = Now.AddDays(-6).ToString(Mdl_全局变量.OC_format_Date) + " 00:00:00"
             llb7new.Text = Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, Date_S, Date_E).ToString
             llb7sh.Text = Mdl_state.Get_Djnum_Time_SH(Ywlx, Date_S, Date_E).ToString
             llb7wc.Text = Mdl_state.Get_Djnum_Time_WC(Ywlx, Date_S, Date_E).ToString
