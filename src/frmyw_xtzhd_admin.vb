@@ -21,21 +21,21 @@ Public Class frmyw_xtzhd_admin
             Dim DateS As Date = Now
             Dim DateE As Date = Now
             ' The date strings are turned back into Date values implicitly, so OC_format_Date must
-            ' parse under the current culture. Today's window runs from 00:00:01 to 23:59:59.
-            DateS = Now.ToString(Mdl_全局变量.OC_format_Date) & " 00:00:01"
+            ' parse under the current culture. Today's window runs from 00:00:00 to 23:59:59.
+            DateS = Now.ToString(Mdl_全局变量.OC_format_Date) & " 00:00:00"
             DateE = Now.ToString(Mdl_全局变量.OC_format_Date) & " 23:59:59"
             llb1new.Text = MyState.Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, DateS, DateE).ToString
             llb1sh.Text = MyState.Mdl_state.Get_Djnum_Time_SH(Ywlx, DateS, DateE).ToString
             llb1wc.Text = MyState.Mdl_state.Get_Djnum_Time_WC(Ywlx, DateS, DateE).ToString
             ' DateE is still today's end. Going back 2 days covers three calendar days including
-            ' today: on the 10th the window starts on the 8th at 00:00:01.
-            DateS = Now.AddDays(-2).ToString(Mdl_全局变量.OC_format_Date) & " 00:00:01"
+            ' today: on the 10th the window starts on the 8th at 00:00:00.
+            DateS = Now.AddDays(-2).ToString(Mdl_全局变量.OC_format_Date) & " 00:00:00"
             llb3new.Text = MyState.Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, DateS, DateE).ToString
             llb3sh.Text = MyState.Mdl_state.Get_Djnum_Time_SH(Ywlx, DateS, DateE).ToString
             llb3wc.Text = MyState.Mdl_state.Get_Djnum_Time_WC(Ywlx, DateS, DateE).ToString
             ' Going back 6 days covers seven calendar days: on the 10th the window starts on the
             ' 4th.
-            DateS = Now.AddDays(-6).ToString(Mdl_全局变量.OC_format_Date) & " 00:00:01"
+            DateS = Now.AddDays(-6).ToString(Mdl_全局变量.OC_format_Date) & " 00:00:00"
             llb7new.Text = MyState.Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, DateS, DateE).ToString
             llb7sh.Text = MyState.Mdl_state.Get_Djnum_Time_SH(Ywlx, DateS, DateE).ToString
             llb7wc.Text = MyState.Mdl_state.Get_Djnum_Time_WC(Ywlx, DateS, DateE).ToString
