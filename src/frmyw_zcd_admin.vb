@@ -36,24 +36,24 @@ Public Class frmyw_zcd_admin
             Dim BegTime, EndTime As DateTime
             EndTime = Now : BegTime = Now
 
-            ' Today's window runs from 00:00:01 to 23:59:59. A record stamped exactly 00:00:00 or
-            ' within the last second of a day falls outside every window here.
-            BegTime = CDate(Now.ToString(OC_format_Date) & " 00:00:01")
+            ' Today's window runs from 00:00:00 to 23:59:59. A record stamped within the last
+            ' second of a day falls outside every window here.
+            BegTime = CDate(Now.ToString(OC_format_Date) & " 00:00:00")
             EndTime = CDate(Now.ToString(OC_format_Date) & " 23:59:59")
             llb1new.Text = MyState.Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, BegTime, EndTime).ToString
             llb1sh.Text = MyState.Mdl_state.Get_Djnum_Time_SH(Ywlx, BegTime, EndTime).ToString
             llb1wc.Text = MyState.Mdl_state.Get_Djnum_Time_WC(Ywlx, BegTime, EndTime).ToString
 
-            ' AddDays(-2) covers three calendar days including today, e.g. day N-2 00:00:01
+            ' AddDays(-2) covers three calendar days including today, e.g. day N-2 00:00:00
             ' through day N 23:59:59. EndTime is still today's from above.
-            BegTime = CDate(Now.AddDays(-2).ToString(OC_format_Date) & " 00:00:01")
+            BegTime = CDate(Now.AddDays(-2).ToString(OC_format_Date) & " 00:00:00")
             llb3new.Text = MyState.Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, BegTime, EndTime).ToString
             llb3sh.Text = MyState.Mdl_state.Get_Djnum_Time_SH(Ywlx, BegTime, EndTime).ToString
             llb3wc.Text = MyState.Mdl_state.Get_Djnum_Time_WC(Ywlx, BegTime, EndTime).ToString
 
 
             ' AddDays(-6) covers seven calendar days including today.
-            BegTime = CDate(Now.AddDays(-6).ToString(OC_format_Date) & " 00:00:01")
+            BegTime = CDate(Now.AddDays(-6).ToString(OC_format_Date) & " 00:00:00")
             llb7new.Text = MyState.Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, BegTime, EndTime).ToString
             llb7sh.Text = MyState.Mdl_state.Get_Djnum_Time_SH(Ywlx, BegTime, EndTime).ToString
             llb7wc.Text = MyState.Mdl_state.Get_Djnum_Time_WC(Ywlx, BegTime, EndTime).ToString
