@@ -88,4 +88,20 @@ Public Class DataEngineTests
             File.Delete(catFn)
         End Try
     End Sub
+
+    <Fact>
+    Public Sub SqlServerType_KeepsTheWordsTrueAndFalseInsideText()
+        Dim cat As String = "engine_" & Guid.NewGuid().ToString("N")
+        Dim catFn As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, cat & ".mdf")
+        File.Copy(Fn, catFn)
+        Dim sql As New MyDB
+        Try
+            sql.OpenDb("sqlserver", cat, "sa", "", "localhost")
+            sql.RunSql("insert into [单据] (编号,作废) values ('True or False',False)")
+            Assert.Equal("True or False", sql.GetOneData("select 编号 from 单据 where 作废=False and 编号 like 'True%'"))
+        Finally
+            sql.Close()
+            File.Delete(catFn)
+        End Try
+    End Sub
 End Class
