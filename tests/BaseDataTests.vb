@@ -168,6 +168,26 @@ Namespace lanrinia.Tests
         End Sub
 
         <Fact>
+        Public Sub Assembly_Import_Reads_A_Sheet_Whose_Table_Starts_In_Column_B()
+            Add_Sp("K1") : Add_Sp("P1")
+            Dim Wb As New NPOI.HSSF.UserModel.HSSFWorkbook
+            Dim Sh = Wb.CreateSheet()
+            Dim Cells()() As String = {New String() {"成品产品编号", "配件产品编号", "组装率", "备注"}, New String() {"K1", "P1", "2", ""}}
+            For r As Integer = 0 To 1
+                Dim Row = Sh.CreateRow(r)
+                For c As Integer = 0 To 3
+                    Row.CreateCell(c + 1).SetCellValue(Cells(r)(c))
+                Next
+            Next
+            Import_File = IO.Path.Combine(Dir, "from_b.xls")
+            Using Fs As New IO.FileStream(Import_File, IO.FileMode.Create)
+                Wb.Write(Fs)
+            End Using
+            Assert.True(New Class_SP().In_cp_zzgx())
+            Assert.Equal(1, frmDOC_Zzsq.Load_Zzqd_Table("K1").Rows.Count)
+        End Sub
+
+        <Fact>
         Public Sub Customer_Add_Find_And_Refuse_Duplicate()
             Dim Kh As New Class_Kh
             Kh.Khxx.Khbh = "C1" : Kh.Khxx.Khmc = "客户一"
