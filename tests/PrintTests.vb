@@ -191,5 +191,18 @@ Namespace lanrinia.Tests
             Mdl_读系统表.read_gsxx()
             Assert.Contains("打印格式: 打印格式_采购验收.frx", Print_From_Window(Save_Cgrkd()))
         End Sub
+
+        <Fact>
+        Public Sub Layout_Chosen_For_The_Production_Arrival_Slip_Is_Kept()
+            Using F As New frmset_prn
+                F.Show()
+                Dim Row As DataGridViewRow = F.DGV.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("单据名称").Value = "生产到货单")
+                Row.Cells("打印格式文件").Value = "打印格式_采购验收.frx"
+                F.Btnok.PerformClick()
+            End Using
+            LOC_Str_PrnFile_scrkdhd = ""
+            Mdl_读系统表.read_gsxx()
+            Assert.Equal("打印格式_采购验收.frx", LOC_Str_PrnFile_scrkdhd)
+        End Sub
     End Class
 End Namespace
