@@ -41,8 +41,8 @@ Public Class frmreport_khxshzb
         F.Set_Item_Type = "片区"
         F.Allow_Edit = False
         If F.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            If IsNothing(F.select_nodes) OrElse IsNothing(F.select_nodes(0).node_path) Then Exit Sub
-            If F.select_nodes(0).node_path.GetUpperBound(0) < 2 Then Exit Sub
+            If IsNothing(F.select_nodes) OrElse IsNothing(F.select_nodes(0).node_path) Then F.Dispose() : Exit Sub
+            If F.select_nodes(0).node_path.GetUpperBound(0) < 2 Then F.Dispose() : Exit Sub
             cmbpq_gb.Text = F.select_nodes(0).node_path(2)
             cmbpq_sf.Text = F.select_nodes(0).node_path(1)
             cmbpq_dq.Text = F.select_nodes(0).node_path(0)
