@@ -105,6 +105,16 @@ Namespace lanrinia.Tests
         End Sub
 
         <Fact>
+        Public Sub Sales_Summary_Hides_Cost_And_Profit_Without_The_Purchase_Price_Right()
+            OC_Curr_Gh_Qx = OC_Curr_Gh_Qx.Where(Function(q) q <> "查看进货价" AndAlso q <> "禁看所有单价金额").ToArray
+            Add_Dj("销售出库单", "X1", False, "P2", 4D, 25D)
+            Dim Hz As New frmreport_spxshzb : Hz.Show() : Hz.Find_sp()
+            Assert.True(Hz.DGV.Columns("出库金额").Visible)
+            Assert.False(Hz.DGV.Columns("出库成本").Visible)
+            Assert.False(Hz.DGV.Columns("毛利").Visible)
+        End Sub
+
+        <Fact>
         Public Sub Daily_Stock_Change_Carries_The_Balance()
             Add_Dj("采购入库单", "R1", False, "P1", 5D, 10D)
             Add_Dj("销售出库单", "X1", False, "P1", 2D, 20D, "P2", 4D, 20D)
