@@ -454,6 +454,16 @@ Namespace lanrinia.Tests
         End Sub
 
         <Fact>
+        Public Sub Outsourced_Report_Hide_Menus_Before_A_Search_Leave_The_Empty_Grid()
+            Dim Tj As New frmreport_wjgcptjb
+            Tj.Show()
+            Tj.隐藏未进行出入操作的产品ToolStripMenuItem.PerformClick()
+            Tj.隐藏结存0的产品ToolStripMenuItem.PerformClick()
+            Assert.Equal(0, Tj.DGV.Rows.Count)
+            Tj.Close()
+        End Sub
+
+        <Fact>
         Public Sub Outsourced_Arrival_And_Inspection_Are_Saved_And_Found()
             Dim Dh As String = Save(New frmyw_wjgdhd(True), Two(2, 3))
             Assert.True(Ywdj_Read_State(Dh, "外加工到货单", "已审核"))
