@@ -16,6 +16,8 @@ Namespace lanrinia.Tests
         Private ReadOnly Dir As String
         Private ReadOnly Closer As New Timer With {.Interval = 200}
         Private ReadOnly Old_Kcbz As Integer = LOA_Int_xskcbztx
+        ''' <summary>True: the save-type dialog is answered 待审核 instead of 正式单.</summary>
+        Private Pending As Boolean
 
         Public Sub New()
 
@@ -27,7 +29,9 @@ Namespace lanrinia.Tests
             AddHandler Closer.Tick, Sub()
                                         For Each f As Form In Application.OpenForms
                                             If TypeOf f Is Frmdjsavetype_select Then
-                                                CType(f, Frmdjsavetype_select).Btnzs.PerformClick() : Exit For
+                                                Dim T As Frmdjsavetype_select = f
+                                                Dim B As Button = If(Pending, T.btnyd, T.Btnzs)
+                                                B.PerformClick() : Exit For
                                             End If
                                             ' The assembly dialog: parts and kits in 主仓库, documents saved approved.
                                             If TypeOf f Is frmzzyl_select_kh_ck Then
@@ -168,6 +172,27 @@ Namespace lanrinia.Tests
         End Sub
 
         <Fact>
+        Public Sub Pending_Loss_Report_Saved_Under_A_New_Number_Leaves_No_Copy_Under_The_Old()
+            Pending = True
+            Dim Djbh As String = Save(New frmyw_bsd(True), Line("P2", 3))
+            Dim F As New frmyw_bsd(True)
+            Assert.True(F.Set_Window_Work_State("更改待审核单"))
+            F.Show()
+            Assert.True(F.Load_Dj(Djbh))
+            F.TxtDjbh.Text = Djbh & "X"
+            F.BtnSave.PerformClick()
+            F.Close()
+            Assert.True(MyProg.Mdl_公共子程序.Check_Djbh_Exist_Flag("报损单", Djbh & "X", -1))
+            Assert.False(MyProg.Mdl_公共子程序.Check_Djbh_Exist_Flag("报损单", Djbh, -1))
+        End Sub
+
+        <Fact>
+        Public Sub Loss_Report_List_Needs_The_Loss_Report_View_Right()
+            OC_Curr_Gh_Qx = OC_Curr_Gh_Qx.Where(Function(q) q <> "报损单_查看单据").ToArray
+            Assert.True(New frmyw_bsd_find().IsDisposed)
+        End Sub
+
+        <Fact>
         Public Sub Conversion_Consumes_One_Product_And_Makes_Another()
             Dim F As New frmyw_xtzhd(True)
             Assert.True(F.Set_Window_Work_State("新增"))
@@ -277,6 +302,31 @@ Namespace lanrinia.Tests
             Mx.Show() : Mx.Find_sp()
             Assert.Equal(4D, CDec(Row_Of(Mx.DGV, "单据编号", Lld).Cells("数量").Value))
             Mx.Close()
+        End Sub
+
+        <Fact>
+        Public Sub Issue_Approved_From_The_List_Sets_The_State_Of_Its_Task()
+            Dim Old_State As String = LOA_Str_state_scrwd_set_llckd_sh
+            LOA_Str_state_scrwd_set_llckd_sh = "生产中"
+            Try
+                Dim T As New frmyw_scrwd(True)
+                Dim Rwd As String = Save(T, Line("P1", 5), Sub() T.Uc_kh1.SetBh("C1"))
+                Pending = True
+                Dim L As New frmyw_llckd(True)
+                Dim Lld As String = Save(L, Line("P2", 4), Sub()
+                                                              L.txtscrwdh.Text = Rwd
+                                                              L.cmbllr.SetGh("T01")
+                                                          End Sub)
+                ' Approved as the list window does it, through a document window that is never loaded.
+                Using W As New frmyw_llckd(True)
+                    Assert.True(W.DJ_SH(Lld, True, True, True))
+                End Using
+                Dim Ds As DataSet = Nothing
+                CNmain.RunSql("select 单据状态 from 业务单据 where 单据编号='" & Rwd & "'", Ds)
+                Assert.Equal("生产中", Ds.Tables(0).Rows(0)(0).ToString)
+            Finally
+                LOA_Str_state_scrwd_set_llckd_sh = Old_State
+            End Try
         End Sub
 
         <Fact>
