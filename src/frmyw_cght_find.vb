@@ -157,6 +157,7 @@ Public Class frmyw_cght_find
     Private Sub DGV_KeyDown(sender As Object, e As KeyEventArgs) Handles DGV.KeyDown
         If e.KeyCode = Keys.Enter Then
             If BtnSelect_djbh.Visible = True Then '单选状态
+                If Not Check_Btn_Allow() Then Exit Sub
                 If Ret_djbh() Then
                     DialogResult = Windows.Forms.DialogResult.OK
                 End If
@@ -764,6 +765,7 @@ Public Class frmyw_cght_find
     Private Sub btnprn_mult_Click(sender As Object, e As EventArgs) Handles btnprn_mult.Click
         Dim xsdd_objs As New Frmprndj_mult("采购合同")
         xsdd_objs.ShowDialog()
+        xsdd_objs.Dispose()
     End Sub
 
     Private Sub BtnDjsh_Click(sender As Object, e As EventArgs) Handles BtnDjsh.Click
@@ -774,6 +776,7 @@ Public Class frmyw_cght_find
             For n_i As Integer = 0 To Djbh.GetUpperBound(0)
                 Objs_DJ = New frmyw_cght(True)
                 If Not Objs_DJ.DJ_SH(Djbh(n_i), True, True) Then
+                    Objs_DJ.Dispose()
                     Exit For
                 End If
                 Objs_DJ.Dispose()
@@ -792,6 +795,7 @@ Public Class frmyw_cght_find
             For n_i As Integer = 0 To Djbh.GetUpperBound(0)
                 OBj_Dj = New frmyw_cght(True)
                 If Not OBj_Dj.DJ_CxSH(Djbh(n_i), False) Then
+                    OBj_Dj.Dispose()
                     Exit For
                 End If
                 OBj_Dj.Dispose()
@@ -818,7 +822,7 @@ Public Class frmyw_cght_find
         If Chg_Djbz_Window(Select_djbh, "采购合同") = True Then
             ' Re-runs the same kind of query that produced the grid, so an externally supplied
             ' result set is kept.
-            If _Outform_in_Sqlstr = "" Then
+            If _Outform_in_Sqlstr = "" OrElse Not Optdispmode_dj.Checked Then
                 Find_sp("sql")
             Else
                 Find_sp("outform_in_sqlstr", _Outform_in_Sqlstr)
@@ -834,7 +838,7 @@ Public Class frmyw_cght_find
             If Not Check_JZ_Date(Select_rq(i)) Then Exit Sub '日期小于结账日则退出
         Next
         If Chg_DjZT_Window(Select_djbh, "采购合同") = True Then
-            If _Outform_in_Sqlstr = "" Then
+            If _Outform_in_Sqlstr = "" OrElse Not Optdispmode_dj.Checked Then
                 Find_sp("sql")
             Else
                 Find_sp("outform_in_sqlstr", _Outform_in_Sqlstr)
