@@ -208,6 +208,7 @@ Public Class frmyw_cgys_find
     Private Sub DGV_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles DGV.KeyDown
         If e.KeyCode = Keys.Enter Then
             If BtnSelect_djbh.Visible = True Then
+                If Not Check_Btn_Allow() Then Exit Sub
                 If Ret_djbh() = True Then
                     Me.DialogResult = Windows.Forms.DialogResult.OK
 
@@ -920,6 +921,7 @@ Public Class frmyw_cgys_find
     Private Sub btnprn_mult_Click(sender As Object, e As System.EventArgs) Handles btnprn_mult.Click
         Dim frmp As New Frmprndj_mult("采购验收")
         frmp.ShowDialog()
+        frmp.Dispose()
 
     End Sub
 
@@ -936,7 +938,10 @@ Public Class frmyw_cgys_find
                 Dim MyFrmDJ As New frmyw_cgys(True)
                 ' Stops at the first note that fails to approve. The remaining notes are left as
                 ' they are, but the grid is still refreshed.
-                If MyFrmDJ.DJ_SH(Del_DJbh(I), True, True, True) = False Then Exit For
+                If MyFrmDJ.DJ_SH(Del_DJbh(I), True, True, True) = False Then
+                    MyFrmDJ.Dispose()
+                    Exit For
+                End If
 
                 MyFrmDJ.Dispose()
             Next
@@ -960,7 +965,10 @@ Public Class frmyw_cgys_find
                 Dim MyFrmDJ As New frmyw_cgys(True)
                 ' Same as approval: the first failure ends the loop and the later notes stay
                 ' approved.
-                If MyFrmDJ.DJ_CxSH(Del_DJbh(I), False) = False Then Exit For
+                If MyFrmDJ.DJ_CxSH(Del_DJbh(I), False) = False Then
+                    MyFrmDJ.Dispose()
+                    Exit For
+                End If
 
                 MyFrmDJ.Dispose()
             Next
@@ -989,7 +997,7 @@ Public Class frmyw_cgys_find
         If Chg_Djbz_Window(Select_djbh, "采购验收") = True Then
             ' Refresh with the same kind of query that filled the grid, so an outside-supplied
             ' result set is not replaced by the form's filters.
-            If _Outform_in_Sqlstr = "" Then
+            If _Outform_in_Sqlstr = "" OrElse Not Optdispmode_dj.Checked Then
                 Find_sp("sql")
             Else
                 Find_sp("outform_in_sqlstr", _Outform_in_Sqlstr)
@@ -1007,7 +1015,7 @@ Public Class frmyw_cgys_find
             If Check_JZ_Date(Select_rq(i)) = False Then Exit Sub
         Next
         If Chg_DjZT_Window(Select_djbh, "采购验收") = True Then
-            If _Outform_in_Sqlstr = "" Then
+            If _Outform_in_Sqlstr = "" OrElse Not Optdispmode_dj.Checked Then
                 Find_sp("sql")
             Else
                 Find_sp("outform_in_sqlstr", _Outform_in_Sqlstr)
