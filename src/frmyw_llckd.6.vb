@@ -100,7 +100,7 @@ Partial Public Class frmyw_llckd
                     MessageBox.Show("请先录入单据编号！")
                     Return ""
                 Else
-                    If Sou_djbh.ToUpper <> Me.TxtDjbh.Text Then
+                    If Sou_djbh.ToUpper <> Me.TxtDjbh.Text.ToUpper Then
                         If MyProg.Mdl_公共子程序.Check_Djbh_Exist_Flag("领料出库单", Me.TxtDjbh.Text) Then
 
                             MessageBox.Show("当前单据编号已经有被使用，不可以重复！")
@@ -123,7 +123,7 @@ Partial Public Class frmyw_llckd
                         If Not Dj_ZF(Sou_djbh) Then Return ""
                     End If
 
-                    If Not MyDJ.Mdl_金额_收款单_付款单.Ywdj_Del(New String() {Me.TxtDjbh.Text}, "领料出库单", True, False, False) Then Return ""
+                    If Not MyDJ.Mdl_金额_收款单_付款单.Ywdj_Del(New String() {Sou_djbh}, "领料出库单", True, False, False) Then Return ""
 
                 End If
             Else
@@ -326,6 +326,7 @@ Partial Public Class frmyw_llckd
 
 
     Private Sub 导入ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 导入ToolStripMenuItem.Click
+        If DGV.CurrentRow Is Nothing Then MsgBox("请先在表格中选中一行！", MsgBoxStyle.Information) : Exit Sub
         Dim MyInData As New Class_MyInData
 
         Dim Frm As New frmIn_Data("领料出库单", MyInData)
@@ -349,6 +350,7 @@ Partial Public Class frmyw_llckd
     ''' </summary>
     Public Function 导入增加行(ByVal Start_Row As Integer, ByRef MyInData As Class_MyInData, Optional ByVal Prompt_Flag As Boolean = True) As Boolean
         Dim j As Integer
+        Dim Frm_in As frmproc_in = Nothing
         Try
 
 
@@ -359,7 +361,6 @@ Partial Public Class frmyw_llckd
             Me.DGV.CurrentCell = Me.DGV.Rows.Item(Me.DGV.CurrentRow.Index).Cells("规格型号")
             Me.DGV.EndEdit()
 
-            Dim Frm_in As frmproc_in
             Frm_in = New frmproc_in(1, MyInData.IN_Rec_num + 1)
             Call Frm_in.Show(Me)
 
@@ -417,8 +418,8 @@ Partial Public Class frmyw_llckd
             End If
 
             ' After a full loop, j is IN_Rec_num + 1, and it is clamped back here. After a stop, j
-            ' is the index of the line where the import stopped.
-            If j > MyInData.IN_Rec_num Then j = MyInData.IN_Rec_num
+            ' is the first line not read, so it steps back one.
+            If j > MyInData.IN_Rec_num Then j = MyInData.IN_Rec_num Else j = j - 1
 
             If Prompt_Flag = True Then
                 Call MyInData.InData_Err_Disp_Report(j)
@@ -426,6 +427,7 @@ Partial Public Class frmyw_llckd
 
             Return True
         Catch ex As Exception
+            If Frm_in IsNot Nothing AndAlso Frm_in.Visible Then Frm_in.Close()
             MessageBox.Show("导入记录数据失败!" & vbCrLf & ex.Message)
 
             Return False
