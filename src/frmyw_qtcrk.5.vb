@@ -62,7 +62,7 @@ Partial Public Class frmyw_qtcrk
                 End If
 
                 '单据编号已经被修改
-                If Sou_djbh.ToUpper <> TxtDjbh.Text Then
+                If Sou_djbh.ToUpper <> TxtDjbh.Text.ToUpper Then
                     '改变了单据编号
                     '是否当前单据编号已经存在
                     If Check_Djbh_Exist_Flag(DjYwlx, TxtDjbh.Text, -1) = True Then
@@ -90,9 +90,9 @@ Partial Public Class frmyw_qtcrk
 
                 '第二种情况
                 Dim Djh_Array(0) As String
-                Djh_Array(0) = TxtDjbh.Text
-                ' An edit is saved as delete-then-add: rows under the number now in the box are
-                ' removed here and written again by Ywdj_Add below.
+                Djh_Array(0) = Sou_djbh
+                ' An edit is saved as delete-then-add: rows under the source number are removed
+                ' here and written again by Ywdj_Add below.
                 If Ywdj_Del(Djh_Array, DjYwlx, True, False, False) = False Then
                     Return ""
                 End If
@@ -298,6 +298,7 @@ Partial Public Class frmyw_qtcrk
     End Sub
 
     Private Sub 导入ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 导入ToolStripMenuItem.Click
+        If DGV.CurrentRow Is Nothing Then MsgBox("请先在表格中选中一行！", MsgBoxStyle.Information) : Exit Sub
         Dim MyInData As New Class_MyInData
         Dim MyFrm As frmIn_Data
         MyFrm = New frmIn_Data(DjYwlx, MyInData)
@@ -386,15 +387,19 @@ Partial Public Class frmyw_qtcrk
             End If
 
             ' When the loop runs to the end, MX_Rec finishes one past IN_Rec_num; with 5 records
-            ' (0..4) it ends at 5 and is clamped to 4 for the report.
+            ' (0..4) it ends at 5 and is clamped to 4 for the report. After a stop, MX_Rec is the
+            ' first record not read, so it steps back one.
             If MX_Rec > MyInData.IN_Rec_num Then
                 MX_Rec = MyInData.IN_Rec_num
+            Else
+                MX_Rec = MX_Rec - 1
             End If
 
             If Prompt_Flag = True Then MyInData.InData_Err_Disp_Report(MX_Rec, "")
 
             Return True
         Catch ex As Exception
+            If TmpFrm IsNot Nothing AndAlso TmpFrm.Visible Then TmpFrm.Close()
             MessageBox.Show("导入记录数据失败!" & vbCrLf & ex.Message)
             Return False
         Finally
