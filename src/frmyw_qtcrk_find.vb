@@ -175,6 +175,7 @@ Public Class frmyw_qtcrk_find
         ' Enter returns the selection only in 单选 mode, and does nothing otherwise.
         If e.KeyCode = 13 Then
             If BtnSelect_djbh.Visible = True Then
+                If Not Check_Btn_Allow() Then Exit Sub
                 If Ret_djbh() Then
                     Me.DialogResult = Windows.Forms.DialogResult.OK
                 End If
@@ -853,7 +854,7 @@ Public Class frmyw_qtcrk_find
             ' An empty _Outform_in_Sqlstr means the list came from this form's own controls;
             ' otherwise the caller's filter is reused so the refreshed list matches the one the
             ' user acted on.
-            If _Outform_in_Sqlstr = "" Then
+            If _Outform_in_Sqlstr = "" OrElse Not Optdispmode_dj.Checked Then
                 Find_sp("Sql", "")
             Else
                 Find_sp("outform_in_sqlstr", _Outform_in_Sqlstr)
@@ -875,7 +876,7 @@ Public Class frmyw_qtcrk_find
         Next
 
         If Chg_DjZT_Window(Select_djbh, DjYwlx) Then
-            If _Outform_in_Sqlstr = "" Then
+            If _Outform_in_Sqlstr = "" OrElse Not Optdispmode_dj.Checked Then
                 Find_sp("Sql", "")
             Else
                 Find_sp("outform_in_sqlstr", _Outform_in_Sqlstr)
