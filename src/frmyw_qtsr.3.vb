@@ -128,12 +128,12 @@ Partial Public Class frmyw_qtsr
 
             End If
             txthjje.Text = OC_DbFiledVal_Ret_DecimalVal(dr("合计金额")).ToString(LOA_Str_dj_xsd)
-            cmbDj_State.Text = dr("单据状态")
-            txtfp_code.Text = dr("发票单号")
+            cmbDj_State.Text = OC_DbFiledVal_Ret_StrVal(dr("单据状态"))
+            txtfp_code.Text = OC_DbFiledVal_Ret_StrVal(dr("发票单号"))
             chkdk_flag.Checked = OC_DbFiledVal_Ret_BooleanVal(dr("结款"))
-            txtsfkd_djbh.Text = dr("收付款单号")
-            cmbfp_lx.Text = dr("发票类型")
-            txtfp_rq.Text = dr("开票日期")
+            txtsfkd_djbh.Text = OC_DbFiledVal_Ret_StrVal(dr("收付款单号"))
+            cmbfp_lx.Text = OC_DbFiledVal_Ret_StrVal(dr("发票类型"))
+            txtfp_rq.Text = OC_DbFiledVal_Ret_StrVal(dr("开票日期"))
 
             '读取收入费用的明细
             SqlStr = "select 业务类型,单据编号,类别,摘要,金额 "
@@ -443,7 +443,7 @@ Partial Public Class frmyw_qtsr
             End If
 
         Catch ex As Exception
-
+            MessageBox.Show("保存单据失败！" & vbCrLf & ex.Message)
         Finally
             BtnSave.Enabled = True
         End Try
@@ -897,9 +897,9 @@ Partial Public Class frmyw_qtsr
                     Return ""
                 End If
 
-                ' Only Sou_djbh is upper-cased before the comparison, so the duplicate check also
-                ' runs when the two numbers differ only in case.
-                If Sou_djbh.ToUpper <> Txtdjbh.Text Then
+                ' Both numbers are upper-cased before the comparison, so the duplicate check runs
+                ' only when the two numbers differ beyond case.
+                If Sou_djbh.ToUpper <> Txtdjbh.Text.ToUpper Then
                     If Mdl_公共子程序.Check_Djbh_Exist_Flag("其它收入", Txtdjbh.Text, -1) Then
                         MessageBox.Show("当前单据编号已经有被使用，不可以重复！")
                         Return ""
@@ -923,7 +923,7 @@ Partial Public Class frmyw_qtsr
                     If Dj_ZF(Sou_djbh) = False Then Return ""
                 End If
                 '把原单据编号的单据整单及对应的明细全部Del
-                If Mdl_金额_收款单_付款单.Ywdj_Del({Txtdjbh.Text}, "其它收入", True, False, False) = False Then Return ""
+                If Mdl_金额_收款单_付款单.Ywdj_Del({Sou_djbh}, "其它收入", True, False, False) = False Then Return ""
 
             Else
                 '不是修改单据,就要新增一个单据编号
