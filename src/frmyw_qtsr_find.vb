@@ -308,6 +308,7 @@ end_sub:
 
       SqlStr = "select  日期,单位类型,单位类型_单位编号 as 单位编号,收入费用.单据编号,已审核, 结算方式,合计金额,发票单号, 单据状态,类别,金额,摘要,作废"
       SqlStr += "  from 收入费用明细 left join 收入费用 on 收入费用明细.单据编号=收入费用.单据编号 "
+      Dim Base_SqlStr As String = SqlStr
       Me.SqlStr = Me.SqlStr &
         " where [日期] between ###" & DTPrq1.Value.ToString(OC_format_DateTime) & "### and ###" & DTPrq2.Value.ToString(OC_format_DateTime) & "###"
       SqlStr += " and 收入费用明细.业务类型='其它收入'"
@@ -383,6 +384,7 @@ end_sub:
         Case "sql"
         Case "outform_in_sqlstr"
           sumsqlstr = Outform_in_Sqlstr
+          SqlStr = Base_SqlStr & " where 收入费用.单据编号 in (select 单据编号 from 收入费用" & Outform_in_Sqlstr & ")"
       End Select
 
       SqlStr += " order by 日期 "
@@ -431,6 +433,7 @@ end_sub:
 
       SqlStr = "select 类别,sum(金额) as 金额 "
       SqlStr += " from 收入费用明细 left join 收入费用 on 收入费用明细.单据编号=收入费用.单据编号"
+      Dim Base_SqlStr As String = SqlStr
       Me.SqlStr = Me.SqlStr &
         " where [日期] between ###" & DTPrq1.Value.ToString(OC_format_DateTime) & "### and ###" & DTPrq2.Value.ToString(OC_format_DateTime) & "###"
       SqlStr += " and 收入费用明细.业务类型='其它收入'"
@@ -502,6 +505,7 @@ end_sub:
         Case "sql"
         Case "outform_in_sqlstr"
           sumsqlstr = Outform_in_Sqlstr
+          SqlStr = Base_SqlStr & " where 收入费用.单据编号 in (select 单据编号 from 收入费用" & Outform_in_Sqlstr & ")"
       End Select
 
       SqlStr += " group by 类别 "
