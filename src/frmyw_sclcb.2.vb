@@ -134,7 +134,7 @@ Partial Public Class frmyw_sclcb
 
                 ' If the number was changed while editing, the new number must not be in use in
                 ' any state (flag -1).
-                If Sou_djbh.ToUpper <> TxtDjbh.Text Then
+                If Sou_djbh.ToUpper <> TxtDjbh.Text.ToUpper Then
                     If MyProg.Mdl_公共子程序.Check_Djbh_Exist_Flag("生产流程表", TxtDjbh.Text, -1) = True Then
                         MessageBox.Show("当前单据编号已经有被使用，不可以重复！")
                         Return ""
@@ -159,8 +159,8 @@ Partial Public Class frmyw_sclcb
 
 
                 Dim str_djbh(0) As String
-                str_djbh(0) = TxtDjbh.Text
-                ' The edit is saved as delete-then-add under the number now in the box.
+                str_djbh(0) = Sou_djbh
+                ' The edit is saved as delete-then-add: the rows under the source number are deleted.
                 If MyDJ.Mdl_金额_收款单_付款单.Ywdj_Del(str_djbh, "生产流程表", True, False, False) = False Then Return ""
 
             Else
