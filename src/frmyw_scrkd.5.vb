@@ -103,7 +103,7 @@ Partial Public Class frmyw_scrkd
                     Return ""
                 End If
 
-                If Sou_djbh.ToUpper <> TxtDjbh.Text Then
+                If Sou_djbh.ToUpper <> TxtDjbh.Text.ToUpper Then
                     If Check_Djbh_Exist_Flag("生产入库单", TxtDjbh.Text, -1) = True Then
                         MessageBox.Show("当前单据编号已经有被使用，不可以重复！")
                         Return ""
@@ -129,7 +129,7 @@ Partial Public Class frmyw_scrkd
                 End If
 
                 '删除单据①
-                If Not Ywdj_Del({TxtDjbh.Text}, "生产入库单", True, False, False) Then Return ""
+                If Not Ywdj_Del({Sou_djbh}, "生产入库单", True, False, False) Then Return ""
 
             Else
                 '产生新的单据编号
@@ -331,6 +331,7 @@ Partial Public Class frmyw_scrkd
 
 
     Private Sub 导入ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 导入ToolStripMenuItem.Click
+        If DGV.CurrentRow Is Nothing Then MsgBox("请先在表格中选中一行！", MsgBoxStyle.Information) : Exit Sub
         Dim MyInData As New Class_MyInData
         Dim myfrmin_data As New frmIn_Data("生产入库单", MyInData)
 
@@ -353,7 +354,7 @@ Partial Public Class frmyw_scrkd
     Function 导入增加行(Start_Row As Integer,
                          ByRef MyInData As Class_MyInData,
                          Prompt_Flag As Boolean) As Boolean
-
+        Dim myfrmproc_in As frmproc_in = Nothing
         Try
 
             ' IN_Rec_num is the last index, so -1 means there is nothing to import.
@@ -368,7 +369,7 @@ Partial Public Class frmyw_scrkd
             DGV.EndEdit()
 
             ' The progress range runs from 1 to the record count.
-            Dim myfrmproc_in As New frmproc_in(1, MyInData.IN_Rec_num + 1)
+            myfrmproc_in = New frmproc_in(1, MyInData.IN_Rec_num + 1)
             myfrmproc_in.Show(Me)
             MyInData.InData_Err_Init()
 
@@ -427,9 +428,9 @@ Partial Public Class frmyw_scrkd
             End If
 
             ' A full loop leaves i one past the last index. For example, with IN_Rec_num = 2 the
-            ' loop ends at i = 3 and is clamped to 2. If the import is stopped early, i stays at
-            ' the row where it stopped.
-            If i > MyInData.IN_Rec_num Then i = MyInData.IN_Rec_num
+            ' loop ends at i = 3 and is clamped to 2. If the import is stopped early, i is the
+            ' first record not read, so it steps back one.
+            If i > MyInData.IN_Rec_num Then i = MyInData.IN_Rec_num Else i = i - 1
 
             If Prompt_Flag = True Then
                 MyInData.InData_Err_Disp_Report(i, "")
@@ -437,6 +438,7 @@ Partial Public Class frmyw_scrkd
 
             Return True
         Catch ex As Exception
+            If myfrmproc_in IsNot Nothing AndAlso myfrmproc_in.Visible Then myfrmproc_in.Close()
             MessageBox.Show("导入记录数据失败!" & vbCrLf & ex.Message)
             Return False
         Finally
