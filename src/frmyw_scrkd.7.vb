@@ -70,7 +70,7 @@ Partial Public Class frmyw_scrkd
                     If Mdl_金额_收款单_付款单.Xql_Add(Xql) = False Then Return False
                 End If
             Next
-            Mdl_金额_收款单_付款单.Ywdj_State_get_and_update("生产入库单", djbh, "sh", Frm_From_djbh_In.Spbh, Ls_sl, Nothing, Nothing, Nothing, Me.txtscrwdh.Text, Nothing)
+            Mdl_金额_收款单_付款单.Ywdj_State_get_and_update("生产入库单", djbh, "sh", Frm_From_djbh_In.Spbh, Ls_sl, Nothing, Nothing, Nothing, Frm_From_djbh_In.Ret_Scrwd_Djbh, Nothing)
             Return True
         Catch myerr As System.Exception
             MessageBox.Show("【" & djbh & "】 的DO操作失败！" & vbCrLf & myerr.Message)
