@@ -165,6 +165,7 @@ Public Class frmyw_scrkd_find
     Private Sub DGV_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles DGV.KeyDown
         If e.KeyCode = Keys.Enter Then
             If BtnSelect_djbh.Visible = True Then
+                If Not Check_Btn_Allow() Then Exit Sub
                 If Ret_djbh() Then
                     DialogResult = System.Windows.Forms.DialogResult.OK
                 End If
@@ -923,7 +924,7 @@ Public Class frmyw_scrkd_find
         Next
 
         If Chg_Djbz_Window(Select_djbh, "生产入库单") = True Then
-            If _Outform_in_Sqlstr = "" Then
+            If _Outform_in_Sqlstr = "" OrElse Not Optdispmode_dj.Checked Then
                 Find_sp("sql")
             Else
                 Find_sp("outform_in_sqlstr", _Outform_in_Sqlstr)
@@ -946,7 +947,7 @@ Public Class frmyw_scrkd_find
             End If
         Next
         If Chg_DjZT_Window(Select_djbh, "生产入库单") = True Then
-            If _Outform_in_Sqlstr = "" Then
+            If _Outform_in_Sqlstr = "" OrElse Not Optdispmode_dj.Checked Then
                 Find_sp("sql")
             Else
                 Find_sp("outform_in_sqlstr", _Outform_in_Sqlstr)
