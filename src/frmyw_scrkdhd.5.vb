@@ -88,15 +88,15 @@ Partial Public Class frmyw_scrkdhd
                     Return ""
                 End If     'If Me.TxtDjbh.Text = "" Then
 
-                ' The uniqueness check runs only when the number differs from the upper-cased
-                ' source number. A note kept under its own number is not rejected as a duplicate
+                ' The uniqueness check runs only when the number differs from the source number
+                ' beyond case. A note kept under its own number is not rejected as a duplicate
                 ' of itself.
-                If Sou_djbh.ToUpper <> Me.TxtDjbh.Text Then
+                If Sou_djbh.ToUpper <> Me.TxtDjbh.Text.ToUpper Then
                     If MyProg.Mdl_公共子程序.Check_Djbh_Exist_Flag("生产到货单", Me.TxtDjbh.Text, -1) = True Then
                         MessageBox.Show("当前单据编号已经有被使用，不可以重复！")
                         Return ""
                     End If     'If MyProg.Mdl_公共子程序.Check_Djbh_Exist_Flag("生产到货单",Me.TxtDjbh.text,-1)=True Then
-                End If     'If Sou_djbh.ToUpper <> Me.TxtDjbh.Text Then
+                End If     'If Sou_djbh.ToUpper <> Me.TxtDjbh.Text.ToUpper Then
 
                 ' If a pending note is now being approved, the number must not already belong to
                 ' an approved note (third argument 1). Otherwise the note could be approved twice.
@@ -123,7 +123,7 @@ Partial Public Class frmyw_scrkdhd
                 End If     'If Sou_Dj_Sh_Flag=True Then
 
                 Dim dj(0) As String
-                dj(0) = Me.TxtDjbh.Text
+                dj(0) = Sou_djbh
 
                 ' An edit is a delete followed by a fresh Ywdj_Add below. Both happen in one
                 ' transaction, so a later failure restores the old rows.
@@ -381,6 +381,7 @@ Partial Public Class frmyw_scrkdhd
     End Sub
 
     Private Sub 导入ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 导入ToolStripMenuItem.Click
+        If DGV.CurrentRow Is Nothing Then MsgBox("请先在表格中选中一行！", MsgBoxStyle.Information) : Exit Sub
         Dim F As frmIn_Data
         Dim Mydate As Class_MyInData = New Class_MyInData()
 
@@ -409,7 +410,7 @@ Partial Public Class frmyw_scrkdhd
     ''' </summary>
     Public Function 导入增加行(ByVal Start_Row As Integer, ByRef MyInData As Class_MyInData, ByVal Prompt_Flag As Boolean) As Boolean
 
-
+        Dim fj As frmproc_in = Nothing
         Try
 
 
@@ -419,8 +420,6 @@ Partial Public Class frmyw_scrkdhd
                 Return False
             End If     'If MyInData.IN_Rec_num=-1 Then
 
-
-            Dim fj As frmproc_in
 
             ' Moving the current cell and calling EndEdit commits any pending cell edit before
             ' rows are inserted around it.
@@ -504,9 +503,12 @@ Partial Public Class frmyw_scrkdhd
             End If     'If k>Me.DGV.rows.count-1 then
 
             ' After a full loop, i is IN_Rec_num + 1. For example, with 5 records IN_Rec_num is 4
-            ' and i ends at 5, so the report receives 4.
+            ' and i ends at 5, so the report receives 4. After a stop, i is the first record not read,
+            ' so it steps back one.
             If i > MyInData.IN_Rec_num Then
                 i = MyInData.IN_Rec_num
+            Else
+                i = i - 1
             End If     'If i>MyInData.IN_Rec_num Then
 
 
@@ -517,6 +519,7 @@ Partial Public Class frmyw_scrkdhd
             Return True
 
         Catch ex As Exception
+            If fj IsNot Nothing AndAlso fj.Visible Then fj.Close()
             MessageBox.Show("导入记录数据失败!" & vbCrLf & ex.Message)
             Return False
 
