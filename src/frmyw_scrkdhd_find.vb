@@ -178,6 +178,7 @@ Public Class frmyw_scrkdhd_find
         If e.KeyCode = Windows.Forms.Keys.Enter Then
             ' Enter only returns a selection in select mode. Otherwise it does nothing.
             If BtnSelect_djbh.Visible Then
+                If Not Check_Btn_Allow() Then Exit Sub
                 If Ret_djbh() = True Then
                     Me.DialogResult = Windows.Forms.DialogResult.OK
                 End If
@@ -896,7 +897,7 @@ Public Class frmyw_scrkdhd_find
         If Chg_Djbz_Window(Select_djbh, "生产到货单") Then
             ' Refreshes with the last document-mode query. An outside query string is reused as it
             ' was instead of being rebuilt from the form controls.
-            If _Outform_in_Sqlstr = "" Then
+            If _Outform_in_Sqlstr = "" OrElse Not Optdispmode_dj.Checked Then
                 Find_sp("sql")
             Else
                 Find_sp("outform_in_sqlstr", _Outform_in_Sqlstr)
@@ -915,7 +916,7 @@ Public Class frmyw_scrkdhd_find
             If Check_JZ_Date(Select_rq(i)) = False Then Exit Sub
         Next
         If Chg_DjZT_Window(Select_djbh, "生产到货单") Then
-            If _Outform_in_Sqlstr = "" Then
+            If _Outform_in_Sqlstr = "" OrElse Not Optdispmode_dj.Checked Then
                 Find_sp("sql")
             Else
                 Find_sp("outform_in_sqlstr", _Outform_in_Sqlstr)
