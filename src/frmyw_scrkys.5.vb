@@ -216,7 +216,7 @@ Partial Public Class frmyw_scrkys
 
             If Sou_djbh <> "" Then
                 If TxtDjbh.Text = "" Then MessageBox.Show("请先录入单据编号！") : Save_dj = "" : Exit Function
-                If Sou_djbh.ToUpper() <> TxtDjbh.Text Then
+                If Sou_djbh.ToUpper() <> TxtDjbh.Text.ToUpper() Then
                     If Check_Djbh_Exist_Flag("生产验收单", TxtDjbh.Text, -1) = True Then MessageBox.Show("当前单据编号已经有被使用，不可以重复！") : Save_dj = "" : Exit Function
                 End If
 
@@ -237,7 +237,7 @@ Partial Public Class frmyw_scrkys
                 End If
 
                 Dim Sou_djbh_s(0) As String
-                Sou_djbh_s(0) = TxtDjbh.Text '以选择的单据编号进行更新
+                Sou_djbh_s(0) = Sou_djbh
                 '删除原单据
                 '删除原单据
                 If Ywdj_Del(Sou_djbh_s, "生产验收单", True, False, False) = False Then Save_dj = "" : Exit Function
@@ -411,6 +411,7 @@ Partial Public Class frmyw_scrkys
     End Sub
 
     Private Sub 导入ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 导入ToolStripMenuItem.Click
+        If DGV.CurrentRow Is Nothing Then MsgBox("请先在表格中选中一行！", MsgBoxStyle.Information) : Exit Sub
         Dim MyInData As New Class_MyInData
         Dim Frm_In As New frmIn_Data("生产验收单", MyInData) '数据导入窗体
         Frm_In.Left = MousePosition.X
@@ -430,6 +431,7 @@ Partial Public Class frmyw_scrkys
     End Sub
     Public Function 导入增加行(ByVal Start_Row As Integer, _
                                ByRef MyInData As Class_MyInData, ByVal Prompt_Flag As Boolean) As Boolean
+        Dim Frm_ProC_In As frmproc_in = Nothing
         Try
             '数据表格中增加行
             If MyInData.IN_Rec_num = -1 Then 导入增加行 = False : Exit Function
@@ -437,7 +439,7 @@ Partial Public Class frmyw_scrkys
             ' rows are inserted.
             DGV.CurrentCell = DGV.Rows(DGV.CurrentRow.Index).Cells("规格型号")
             DGV.EndEdit()
-            Dim Frm_ProC_In As New frmproc_in(1, MyInData.IN_Rec_num + 1)
+            Frm_ProC_In = New frmproc_in(1, MyInData.IN_Rec_num + 1)
             Frm_ProC_In.Show(Me)
             Dim i As Integer, j As Integer
             MyInData.InData_Err_Init()
@@ -481,12 +483,13 @@ Partial Public Class frmyw_scrkys
             If j > DGV.Rows.Count - 1 Then j = DGV.Rows.Count - 1 : DGV.CurrentCell = DGV.Rows(j).Cells(DGV.Columns(DGV.CurrentCell.ColumnIndex).Name)
             ' After a full loop i is IN_Rec_num + 1. For example, 5 import rows give IN_Rec_num 4
             ' and i ends at 5, so i is pulled back to the last index before the report. A
-            ' cancelled run leaves i at the row where it stopped.
-            If i > MyInData.IN_Rec_num Then i = MyInData.IN_Rec_num
+            ' stopped run leaves i at the first record not read, so it steps back one.
+            If i > MyInData.IN_Rec_num Then i = MyInData.IN_Rec_num Else i = i - 1
             If Prompt_Flag = True Then MyInData.InData_Err_Disp_Report(i, "")
 
             导入增加行 = True
         Catch ex As Exception
+            If Frm_ProC_In IsNot Nothing AndAlso Frm_ProC_In.Visible Then Frm_ProC_In.Close()
             MessageBox.Show("导入记录数据失败!" & vbCrLf & ex.Message)
             导入增加行 = False
         Finally
