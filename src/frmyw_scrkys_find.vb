@@ -166,6 +166,7 @@ Public Class frmyw_scrkys_find
     Private Sub DGV_KeyDown(sender As Object, e As KeyEventArgs) Handles DGV.KeyDown
         If e.KeyCode = Keys.Enter Then
             If BtnSelect_djbh.Visible = True Then
+                If Not Check_Btn_Allow() Then Exit Sub
                 If Ret_djbh() = True Then
                     DialogResult = Windows.Forms.DialogResult.OK
                 End If
@@ -840,7 +841,7 @@ Public Class frmyw_scrkys_find
         If Chg_Djbz_Window(Select_djbh, "生产验收单") = True Then
             ' The refresh repeats the last document-mode search, including any filter passed in
             ' from outside.
-            If _Outform_in_Sqlstr = "" Then
+            If _Outform_in_Sqlstr = "" OrElse Not Optdispmode_dj.Checked Then
                 Find_sp("sql")
             Else
                 Find_sp("outform_in_sqlstr", _Outform_in_Sqlstr)
@@ -861,7 +862,7 @@ Public Class frmyw_scrkys_find
             End If
         Next
         If Chg_DjZT_Window(Select_djbh, "生产验收单") = True Then
-            If _Outform_in_Sqlstr = "" Then
+            If _Outform_in_Sqlstr = "" OrElse Not Optdispmode_dj.Checked Then
                 Find_sp("sql")
             Else
                 Find_sp("outform_in_sqlstr", _Outform_in_Sqlstr)
