@@ -250,7 +250,7 @@ Partial Public Class frmyw_scrwd
                     MessageBox.Show("请先录入单据编号！")
                     Return ""
                 End If
-                If Not Sou_djbh.ToUpper = TxtDjbh.Text Then
+                If Not Sou_djbh.ToUpper = TxtDjbh.Text.ToUpper Then
                     If MyProg.Check_Djbh_Exist_Flag("生产任务单", TxtDjbh.Text, -1) Then
                         MessageBox.Show("当前单据编号已经有被使用，不可以重复！")
                         Return ""
@@ -275,7 +275,7 @@ Partial Public Class frmyw_scrwd
                 End If
 
                 Dim C_Tmp(0) As String
-                C_Tmp(0) = TxtDjbh.Text
+                C_Tmp(0) = Sou_djbh
                 If Ywdj_Del(C_Tmp, "生产任务单", True, False, False) = False Then Return ""
             Else
                 ' For a new order, a typed number that already exists is replaced by a freshly
@@ -453,7 +453,7 @@ Partial Public Class frmyw_scrwd
         End If
 
         If Not frmDaoru.ShowDialog() = Windows.Forms.DialogResult.OK Then Exit Sub
-        导入增加行(DGV.CurrentRow.Index, Mydata, True)
+        导入增加行(If(DGV.CurrentRow Is Nothing, 0, DGV.CurrentRow.Index), Mydata, True)
 
     End Sub
 
