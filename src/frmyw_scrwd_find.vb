@@ -169,6 +169,7 @@ Public Class frmyw_scrwd_find
     Private Sub DGV_KeyDown(sender As Object, e As KeyEventArgs) Handles DGV.KeyDown
         If e.KeyCode = Keys.Enter Then
             If BtnSelect_djbh.Visible Then
+                If Not Check_Btn_Allow() Then Exit Sub
                 If Ret_djbh() Then
                     DialogResult = Windows.Forms.DialogResult.OK
                 End If
@@ -968,7 +969,7 @@ Public Class frmyw_scrwd_find
         Next
         If Chg_Djbz_Window(Select_djbh, "生产任务单") Then
             ' Refreshes with the outside query when the list was opened with one.
-            If _Outform_in_Sqlstr = "" Then
+            If _Outform_in_Sqlstr = "" OrElse Not Optdispmode_dj.Checked Then
                 Find_sp("sql")
             Else
                 Find_sp("outform_in_sqlstr", _Outform_in_Sqlstr)
@@ -983,7 +984,7 @@ Public Class frmyw_scrwd_find
         If Not Mdl_公共子程序.Check_JZ_Date(Select_rq(0)) Then Exit Sub
         If Chg_DjZT_Window(Select_djbh, "生产任务单") Then
 
-            If _Outform_in_Sqlstr = "" Then
+            If _Outform_in_Sqlstr = "" OrElse Not Optdispmode_dj.Checked Then
                 Find_sp("sql")
             Else
                 Find_sp("outform_in_sqlstr", _Outform_in_Sqlstr)
