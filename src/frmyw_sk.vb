@@ -358,6 +358,7 @@ Public Class frmyw_sk
             BtnSave.Enabled = False
             save_dj()
         Catch ex As Exception
+            MessageBox.Show("保存单据失败！" & vbCrLf & ex.Message)
         Finally
             BtnSave.Enabled = True
         End Try
@@ -483,8 +484,7 @@ Public Class frmyw_sk
             ' prepayment part is not included.
             jeb_dj.Je = ywdj.Je * -1
             If JEB_Add(jeb_dj, False) = False Then
-                save_dj = False
-                Exit Function
+                GoTo Err_Rtn
             End If
             '客户冲减预收款,并增加已欠款中(在出库时点击预算款时，并没有冲减欠款，而，也没有增加已欠款金额，在做此收款单的时候，要增加已欠款金额)
             Dim cls_kh = New Class_Kh
