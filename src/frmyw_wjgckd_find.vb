@@ -191,6 +191,7 @@ Public Class frmyw_wjgckd_find
         If e.KeyCode = Keys.Enter Then
             ' Enter returns a selection only in picking mode. In other modes it does nothing here.
             If BtnSelect_djbh.Visible Then
+                If Not Check_Btn_Allow() Then Exit Sub
                 If Me.Ret_djbh() = True Then
                     Me.DialogResult = Windows.Forms.DialogResult.OK
                 End If
@@ -931,7 +932,7 @@ Public Class frmyw_wjgckd_find
         ' The list is refreshed with the same source as the last slip-mode search: either the
         ' on-screen filters or the outside condition.
         If Chg_Djbz_Window(Select_djbh, "外加工出库单") = True Then
-            If Me._Outform_in_Sqlstr = "" Then
+            If Me._Outform_in_Sqlstr = "" OrElse Not Optdispmode_dj.Checked Then
                 Call Find_sp("sql", "")
             Else
                 Call Find_sp("outform_in_sqlstr", Me._Outform_in_Sqlstr)
@@ -949,7 +950,7 @@ Public Class frmyw_wjgckd_find
             If Check_JZ_Date(Select_rq(i)) = False Then Exit Sub
         Next
         If Chg_DjZT_Window(Select_djbh, "外加工出库单") = True Then
-            If Me._Outform_in_Sqlstr = "" Then
+            If Me._Outform_in_Sqlstr = "" OrElse Not Optdispmode_dj.Checked Then
                 Call Find_sp("sql", "")
             Else
                 Call Find_sp("outform_in_sqlstr", Me._Outform_in_Sqlstr)
