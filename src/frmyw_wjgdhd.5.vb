@@ -184,7 +184,7 @@ Partial Public Class frmyw_wjgdhd
                     Return ""
                 End If
                 '如果修改前后的编号一样，则不需要检测是否已存在
-                If Sou_djbh.ToUpper() <> TxtDjbh.Text Then
+                If Sou_djbh.ToUpper() <> TxtDjbh.Text.ToUpper() Then
                     If Check_Djbh_Exist_Flag("外加工到货单", TxtDjbh.Text, -1) Then
                         MessageBox.Show("当前单据编号已经有被使用，不可以重复！")
                         Return ""
@@ -202,12 +202,12 @@ Partial Public Class frmyw_wjgdhd
                 End If
 
                 ' An edited note is rewritten inside the transaction by deleting the rows under
-                ' the current number and adding them again. An approved source note first goes
+                ' the source number and adding them again. An approved source note first goes
                 ' through Dj_ZF.
                 If Sou_Dj_Sh_Flag Then
                     If Dj_ZF(Sou_djbh) = False Then Return ""
                 End If
-                If Ywdj_Del(New String() {TxtDjbh.Text}, "外加工到货单", True, False, False) = False Then Return ""
+                If Ywdj_Del(New String() {Sou_djbh}, "外加工到货单", True, False, False) = False Then Return ""
             Else
                 ' For a new note, a typed number that is already in use is silently replaced by a
                 ' generated one. Otherwise the typed number is kept.
@@ -374,6 +374,7 @@ Partial Public Class frmyw_wjgdhd
     End Sub
 
     Private Sub 导入ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 导入ToolStripMenuItem.Click
+        If DGV.CurrentRow Is Nothing Then MsgBox("请先在表格中选中一行！", MsgBoxStyle.Information) : Exit Sub
         Dim MyInData As New Class_MyInData
         Dim mfrmIn_Data As New frmIn_Data("外加工到货单", MyInData)
         mfrmIn_Data.Left = MousePosition.X
@@ -384,6 +385,7 @@ Partial Public Class frmyw_wjgdhd
     End Sub
 
     Public Function 导入增加行(ByVal Start_Row As Integer, ByRef MyInData As Class_MyInData, ByVal Prompt_Flag As Boolean) As Boolean
+        Dim mfrmproc_in As frmproc_in = Nothing
         Try
             Dim I As Integer
             ' IN_Rec_num is the last index, so -1 means no records and the count is IN_Rec_num +
@@ -394,7 +396,7 @@ Partial Public Class frmyw_wjgdhd
             ' rows are inserted.
             DGV.CurrentCell = DGV.Rows(DGV.CurrentRow.Index).Cells("规格型号")
             DGV.EndEdit()
-            Dim mfrmproc_in As New frmproc_in(1, MyInData.IN_Rec_num + 1)
+            mfrmproc_in = New frmproc_in(1, MyInData.IN_Rec_num + 1)
             mfrmproc_in.Show(Me)
             MyInData.InData_Err_Init()
             If MyInData.IN_Ret_Dwlx = "供应商" And MyInData.IN_Ret_Dwbh <> "" Then Uc_Gys1.SetBh(MyInData.IN_Ret_Dwbh)
@@ -428,12 +430,13 @@ Partial Public Class frmyw_wjgdhd
                 Row = DGV.Rows.Count - 1
                 DGV.CurrentCell = DGV.Rows(Row).Cells(DGV.Columns(DGV.CurrentCell.ColumnIndex).Name)
             End If
-            If I > MyInData.IN_Rec_num Then I = MyInData.IN_Rec_num
+            If I > MyInData.IN_Rec_num Then I = MyInData.IN_Rec_num Else I = I - 1
             If Prompt_Flag Then Call MyInData.InData_Err_Disp_Report(I, "")
 
             Return True
 
         Catch ex As Exception
+            If mfrmproc_in IsNot Nothing AndAlso mfrmproc_in.Visible Then mfrmproc_in.Close()
             MessageBox.Show("导入记录数据失败!" & vbCrLf & ex.Message)
             Return False
         Finally
