@@ -179,6 +179,7 @@ Public Class frmyw_wjgdhd_find
     Private Sub DGV_KeyDown(sender As Object, e As KeyEventArgs) Handles DGV.KeyDown
         If e.KeyCode = Keys.Enter Then
             If BtnSelect_djbh.Visible Then
+                If Not Check_Btn_Allow() Then Exit Sub
                 If Ret_djbh() = True Then
                     Me.DialogResult = Windows.Forms.DialogResult.OK
                 End If
@@ -859,7 +860,7 @@ Public Class frmyw_wjgdhd_find
         If Chg_Djbz_Window(Select_djbh, "外加工到货单") = True Then
             ' Refreshes with the same source as the last slip-mode search: the form filters, or
             ' the caller's SQL.
-            If _Outform_in_Sqlstr = "" Then
+            If _Outform_in_Sqlstr = "" OrElse Not Optdispmode_dj.Checked Then
                 Find_sp("sql")
             Else
                 Find_sp("outform_in_sqlstr", _Outform_in_Sqlstr)
@@ -875,7 +876,7 @@ Public Class frmyw_wjgdhd_find
             If Check_JZ_Date(Select_rq(flagindex)) = False Then Exit Sub
         Next
         If Chg_DjZT_Window(Select_djbh, "外加工到货单") = True Then
-            If _Outform_in_Sqlstr = "" Then
+            If _Outform_in_Sqlstr = "" OrElse Not Optdispmode_dj.Checked Then
                 Find_sp("sql")
             Else
                 Find_sp("outform_in_sqlstr", _Outform_in_Sqlstr)
