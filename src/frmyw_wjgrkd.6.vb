@@ -61,9 +61,9 @@ Partial Public Class frmyw_wjgrkd
 
             If Sou_djbh <> "" Then
                 If TxtDjbh.Text = "" Then MessageBox.Show("请先录入单据编号！") : Return ""
-                ' The number is checked for reuse only when it was changed. The stored number is
-                ' upper-cased, but the typed text is compared as entered.
-                If Sou_djbh.ToUpper <> TxtDjbh.Text Then
+                ' The number is checked for reuse only when it was changed. Both numbers are
+                ' upper-cased for the comparison.
+                If Sou_djbh.ToUpper <> TxtDjbh.Text.ToUpper Then
                     If Mdl_公共子程序.Check_Djbh_Exist_Flag("外加工入库单", TxtDjbh.Text, -1) Then
                         MessageBox.Show("当前单据编号已经有被使用，不可以重复！") : Return ""
                     End If
@@ -82,9 +82,9 @@ Partial Public Class frmyw_wjgrkd
                     If Dj_ZF(Sou_djbh) = False Then Return ""
                 End If
 
-                ' When editing, the rows already stored under this number are deleted before being
+                ' When editing, the rows stored under the source number are deleted before being
                 ' added again, so a save is delete-then-add inside one transaction.
-                If (lanrinia.MyDJ.Mdl_金额_收款单_付款单.Ywdj_Del(New String() {TxtDjbh.Text}, "外加工入库单", True, False, False)) = False Then Return ""
+                If (lanrinia.MyDJ.Mdl_金额_收款单_付款单.Ywdj_Del(New String() {Sou_djbh}, "外加工入库单", True, False, False)) = False Then Return ""
             Else
                 ' For a new document, a number that is already taken is replaced by a fresh one.
                 ' Otherwise the running serial is updated from the typed number.
@@ -261,6 +261,7 @@ Partial Public Class frmyw_wjgrkd
     End Sub
 
     Private Sub 导入ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles 导入ToolStripMenuItem.Click
+        If DGV.CurrentRow Is Nothing Then MsgBox("请先在表格中选中一行！", MsgBoxStyle.Information) : Exit Sub
 
 
         Dim MyInData As New Class_MyInData
@@ -281,7 +282,7 @@ Partial Public Class frmyw_wjgrkd
     End Sub
 
     Public Function 导入增加行(ByVal Start_Row As Integer, ByRef MyInData As Class_MyInData, ByVal Prompt_Flag As Boolean) As Boolean
-
+        Dim in201 As frmproc_in = Nothing
         Try
 
             ' A record count of -1 means there is nothing to import. Otherwise the loop handles
@@ -293,7 +294,7 @@ Partial Public Class frmyw_wjgrkd
             Me.DGV.CurrentCell = Me.DGV.Rows(Me.DGV.CurrentRow.Index).Cells("规格型号")
             Me.DGV.EndEdit()
 
-            Dim in201 As New frmproc_in(1, MyInData.IN_Rec_num + 1)
+            in201 = New frmproc_in(1, MyInData.IN_Rec_num + 1)
             in201.Show(Me)
 
             MyInData.InData_Err_Init()
@@ -345,12 +346,14 @@ Partial Public Class frmyw_wjgrkd
             End If
 
             ' After a full loop, i equals IN_Rec_num + 1, so it is clamped to the last record
-            ' index before the report.
-            If i > MyInData.IN_Rec_num Then i = MyInData.IN_Rec_num
+            ' index before the report. After a stop, i is the first record not read, so it steps
+            ' back one.
+            If i > MyInData.IN_Rec_num Then i = MyInData.IN_Rec_num Else i = i - 1
             If Prompt_Flag = True Then MyInData.InData_Err_Disp_Report(i, "")
 
             Return True
         Catch ex As Exception
+            If in201 IsNot Nothing AndAlso in201.Visible Then in201.Close()
             MessageBox.Show("导入记录数据失败!" + vbCrLf + ex.Message)
             Return False
         Finally
