@@ -173,6 +173,7 @@ Public Class frmyw_wjgrkd_find
     Private Sub DGV_KeyDown(sender As Object, e As KeyEventArgs) Handles DGV.KeyDown
         If e.KeyCode = Keys.Enter Then
             If BtnSelect_djbh.Visible Then
+                If Not Check_Btn_Allow() Then Exit Sub
                 If Ret_djbh() Then
 
                     Me.DialogResult = DialogResult.OK
@@ -804,7 +805,7 @@ Public Class frmyw_wjgrkd_find
         If Chg_Djbz_Window(Select_djbh, "外加工入库单") Then
             ' Reruns the query the same way the grid was last filled in voucher mode, with or
             ' without the outside SQL.
-            If _Outform_in_Sqlstr = "" Then
+            If _Outform_in_Sqlstr = "" OrElse Not Optdispmode_dj.Checked Then
                 Find_sp("sql")
             Else
                 Find_sp("outform_in_sqlstr", _Outform_in_Sqlstr)
@@ -820,7 +821,7 @@ Public Class frmyw_wjgrkd_find
         Next
 
         If Chg_DjZT_Window(Select_djbh, "外加工入库单") Then
-            If _Outform_in_Sqlstr = "" Then
+            If _Outform_in_Sqlstr = "" OrElse Not Optdispmode_dj.Checked Then
                 Find_sp("sql")
             Else
                 Find_sp("outform_in_sqlstr", _Outform_in_Sqlstr)
