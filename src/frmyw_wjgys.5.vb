@@ -172,7 +172,7 @@ Partial Public Class frmyw_wjgys
             If (Sou_djbh <> "") Then
                 If TxtDjbh.Text = "" Then MessageBox.Show("请先录入单据编号！") : Return ""
                 ' A changed number must not belong to another slip.
-                If (Sou_djbh.ToUpper <> TxtDjbh.Text) Then ''如果保存前后单据不一致
+                If (Sou_djbh.ToUpper <> TxtDjbh.Text.ToUpper) Then ''如果保存前后单据不一致
                     If Check_Djbh_Exist_Flag("外加工验收单", TxtDjbh.Text, -1) = True Then MessageBox.Show("当前单据编号已经有被使用，不可以重复！") : Return "" ''单据编号被使用无效结束
                 End If
                 ' A pending slip that is being approved must not reuse a number that already has
@@ -181,9 +181,9 @@ Partial Public Class frmyw_wjgys
                     If Check_Djbh_Exist_Flag("外加工验收单", TxtDjbh.Text, 1) = True Then MessageBox.Show("当前单据编号已经被审核,请检查！" + vbCrLf + vbCrLf + "1.是否重复审核此单据" + vbCrLf + "2.可以修改单据编号,再保存审核") : Return ""
                 End If
                 If Sou_Dj_Sh_Flag = True Then If Dj_ZF(Sou_djbh) = False Then Return "" '' 如果是已经审核的单据，将其反审核
-                ' The old rows under this number are deleted and then re-added below. Both steps
+                ' The old rows under the source number are deleted and then re-added below. Both steps
                 ' share one transaction, so a later failure restores the original slip.
-                If Ywdj_Del(New String() {TxtDjbh.Text}, "外加工验收单", True, False, False) = False Then Return "" '' 如果单据已经存在，删除已有的单据
+                If Ywdj_Del(New String() {Sou_djbh}, "外加工验收单", True, False, False) = False Then Return "" '' 如果单据已经存在，删除已有的单据
             Else
                 ' For a new slip, a number that is already taken is silently replaced with a
                 ' freshly generated one. Otherwise the serial counter is advanced to match the
@@ -302,6 +302,7 @@ Partial Public Class frmyw_wjgys
         DGV.YwDjTable.Dgv_Del_ALL_Empty_Row(DGV, "产品编号", True) : Re_Cmp_HjVal()
     End Sub
     Private Sub 导入ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 导入ToolStripMenuItem.Click
+        If DGV.CurrentRow Is Nothing Then MsgBox("请先在表格中选中一行！", MsgBoxStyle.Information) : Exit Sub
         Dim In_Data As New Class_MyInData
         Dim FRM As New frmIn_Data("外加工验收单", In_Data)
         ''设置窗口位
@@ -311,6 +312,7 @@ Partial Public Class frmyw_wjgys
         导入增加行(DGV.CurrentRow.Index, In_Data, True)
     End Sub
     Public Function 导入增加行(Start_Row As Integer, ByRef MyInData As Class_MyInData, ByVal Prompt_Flag As Boolean) As Boolean
+        Dim Proc_Win As frmproc_in = Nothing
         Try
             ''检查
             If MyInData.IN_Rec_num = -1 Then Return Nothing
@@ -321,7 +323,7 @@ Partial Public Class frmyw_wjgys
             DGV.EndEdit()
 
             ' The progress window counts IN_Rec_num + 1 records.
-            Dim Proc_Win As New frmproc_in(1, MyInData.IN_Rec_num + 1) : Proc_Win.Show(Me)
+            Proc_Win = New frmproc_in(1, MyInData.IN_Rec_num + 1) : Proc_Win.Show(Me)
             MyInData.InData_Err_Init()
             ''设置信息
             If MyInData.IN_Ret_Dwlx = "供应商" And MyInData.IN_Ret_Dwbh <> "" Then Uc_Gys1.SetBh(MyInData.IN_Ret_Dwbh) ''供应商
@@ -359,12 +361,13 @@ Partial Public Class frmyw_wjgys
             ' It is clamped and the current cell moves there, keeping the same column.
             If Start_Dgv_Row > DGV.Rows.Count - 1 Then Start_Dgv_Row = DGV.Rows.Count - 1 : DGV.CurrentCell = DGV.Rows(Start_Dgv_Row).Cells(DGV.Columns(DGV.CurrentCell.ColumnIndex).Name) ''改变当前Cell位置
             ' When the loop runs to the end, i finishes one past IN_Rec_num. For example, with 3
-            ' records (IN_Rec_num = 2) i ends at 3 and is clamped to 2. After a cancel, i keeps
-            ' the index it stopped at.
-            If i > MyInData.IN_Rec_num Then i = MyInData.IN_Rec_num
+            ' records (IN_Rec_num = 2) i ends at 3 and is clamped to 2. After a stop, i is the
+            ' first record not read, so it steps back one.
+            If i > MyInData.IN_Rec_num Then i = MyInData.IN_Rec_num Else i = i - 1
             If Prompt_Flag Then MyInData.InData_Err_Disp_Report(i, "")
             Return True
         Catch ex As Exception
+            If Proc_Win IsNot Nothing AndAlso Proc_Win.Visible Then Proc_Win.Close()
             MessageBox.Show("导入记录数据失败!" + vbCrLf + ex.Message) : Return False
         Finally
             ' Totals are recomputed even when the import fails partway.
