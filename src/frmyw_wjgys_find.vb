@@ -191,6 +191,7 @@ Public Class frmyw_wjgys_find
     Private Sub DGV_KeyDown(sender As Object, e As KeyEventArgs) Handles DGV.KeyDown
         If e.KeyCode = Keys.Enter Then
             If Me.BtnSelect_djbh.Visible Then
+                If Not Check_Btn_Allow() Then Exit Sub
                 If Ret_djbh() Then
                     Me.DialogResult = Windows.Forms.DialogResult.OK
                 End If
@@ -899,7 +900,7 @@ Public Class frmyw_wjgys_find
         If Chg_Djbz_Window(Select_djbh, "外加工验收单") Then
             ' After the change, the list is refreshed the same way it was loaded, either from the
             ' form's criteria or from the outside filter.
-            If Me._Outform_in_Sqlstr = "" Then
+            If Me._Outform_in_Sqlstr = "" OrElse Not Optdispmode_dj.Checked Then
                 Call Find_sp("sql", "")
             Else
                 Call Find_sp("outform_in_sqlstr", _Outform_in_Sqlstr)
@@ -917,7 +918,7 @@ Public Class frmyw_wjgys_find
         Next n
 
         If Chg_DjZT_Window(Select_djbh, "外加工验收单") Then
-            If Me._Outform_in_Sqlstr = "" Then
+            If Me._Outform_in_Sqlstr = "" OrElse Not Optdispmode_dj.Checked Then
                 Call Find_sp("sql", "")
             Else
                 Call Find_sp("outform_in_sqlstr", _Outform_in_Sqlstr)
