@@ -160,7 +160,7 @@ Partial Public Class frmyw_wtwjgd
                 End If
                 ' Changing an existing order's number requires the new number to be unused; flag
                 ' -1 checks all orders.
-                If Sou_djbh.ToUpper <> TxtDjbh.Text Then
+                If Sou_djbh.ToUpper <> TxtDjbh.Text.ToUpper Then
                     If Check_Djbh_Exist_Flag("委托外加工单", TxtDjbh.Text, -1) Then
                         MessageBox.Show("当前单据编号已经有被使用，不可以重复！")
                         Return ""
@@ -174,14 +174,14 @@ Partial Public Class frmyw_wtwjgd
                         Return ""
                     End If
                 End If
-                ' An approved order being edited is voided first, then the rows under the current
+                ' An approved order being edited is voided first, then the rows under the source
                 ' number are deleted, so Ywdj_Add below writes the order fresh instead of
                 ' duplicating it.
                 If Sou_Dj_Sh_Flag Then
                     If Dj_ZF(Sou_djbh) = False Then Return ""
                 End If
                 ReDim Del_Djbh(0)
-                Del_Djbh(0) = TxtDjbh.Text
+                Del_Djbh(0) = Sou_djbh
                 If Ywdj_Del(Del_Djbh, "委托外加工单", True, False, False) = False Then Return ""
             Else
                 ' For a new order, a taken number is replaced with a freshly generated one;
@@ -340,6 +340,7 @@ Partial Public Class frmyw_wtwjgd
     '* 单据导入数据处理
     '******************************************************************************************
     Private Sub 导入ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 导入ToolStripMenuItem.Click
+        If DGV.CurrentRow Is Nothing Then MsgBox("请先在表格中选中一行！", MsgBoxStyle.Information) : Exit Sub
         Dim frm As frmIn_Data
         Dim In_Data As Class_MyInData = New Class_MyInData
         frm = New frmIn_Data("委托外加工单", In_Data)
@@ -422,13 +423,14 @@ Partial Public Class frmyw_wtwjgd
                     DGV.CurrentCell = DGV.Rows(Jump_Rows).Cells(DGV.Columns(DGV.CurrentCell.ColumnIndex).Name)
                 End If
                 ' A full loop leaves row_no at IN_Rec_num + 1, so it is clamped to the last index.
-                ' After Exit For it stays at the interrupted record.
-                If row_no > MyInData.IN_Rec_num Then row_no = MyInData.IN_Rec_num
+                ' After Exit For it is the first record not read, so it steps back one.
+                If row_no > MyInData.IN_Rec_num Then row_no = MyInData.IN_Rec_num Else row_no = row_no - 1
                 If Prompt_Flag = True Then
                     MyInData.InData_Err_Disp_Report(row_no, "")
                 End If
                 Return True
             Catch ex As Exception
+                If frm_in IsNot Nothing AndAlso frm_in.Visible Then frm_in.Close()
                 MessageBox.Show("导入记录数据失败!" & vbCrLf & ex.Message)
                 Return False
             End Try
