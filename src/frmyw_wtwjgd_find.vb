@@ -172,6 +172,7 @@ Public Class frmyw_wtwjgd_find
     Private Sub DGV_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DGV.KeyDown
         If e.KeyCode = Keys.Enter Then
             If BtnSelect_djbh.Visible Then
+                If Not Check_Btn_Allow() Then Exit Sub
                 If Ret_djbh() Then
                     Me.DialogResult = Windows.Forms.DialogResult.OK
                 End If
@@ -845,7 +846,7 @@ Public Class frmyw_wtwjgd_find
         If MyDJ.Mdl_金额_收款单_付款单.Chg_Djbz_Window(Select_djbh, "委托外加工单") = True Then
             ' The refresh repeats the last external query when one was used, so the same set of
             ' orders stays on screen.
-            If _Outform_in_Sqlstr = "" Then
+            If _Outform_in_Sqlstr = "" OrElse Not Optdispmode_dj.Checked Then
                 Find_sp("sql")
             Else
                 Find_sp("outform_in_sqlstr", _Outform_in_Sqlstr)
@@ -862,7 +863,7 @@ Public Class frmyw_wtwjgd_find
         Next
 
         If MyDJ.Mdl_金额_收款单_付款单.Chg_DjZT_Window(Select_djbh, "委托外加工单") = True Then
-            If _Outform_in_Sqlstr = "" Then
+            If _Outform_in_Sqlstr = "" OrElse Not Optdispmode_dj.Checked Then
                 Find_sp("sql")
             Else
                 Find_sp("outform_in_sqlstr", _Outform_in_Sqlstr)
