@@ -313,7 +313,7 @@ Partial Public Class frmyw_xsbj
                 End If
 
                 '---检测新单据编号是否被占用了---
-                If Sou_djbh.ToUpper <> TxtDjbh.Text Then
+                If Sou_djbh.ToUpper <> TxtDjbh.Text.ToUpper Then
                     If Check_Djbh_Exist_Flag("销售报价", TxtDjbh.Text, -1) Then
                         MessageBox.Show("当前单据编号已经有被使用，不可以重复！")
                         Return ""
@@ -338,9 +338,9 @@ Partial Public Class frmyw_xsbj
                     If Dj_ZF(Sou_djbh) = False Then Return ""
                 End If
 
-                ' Removes the stored rows under the current number so that Ywdj_Add below writes a
+                ' Removes the stored rows under the source number so that Ywdj_Add below writes a
                 ' fresh copy instead of a duplicate.
-                If Ywdj_Del({TxtDjbh.Text}, "销售报价", True, False, False) = False Then Return ""
+                If Ywdj_Del({Sou_djbh}, "销售报价", True, False, False) = False Then Return ""
 
             Else
 
