@@ -98,7 +98,7 @@ Partial Public Class frmyw_xsckd
                 If TxtDjbh.Text = "" Then
                     MessageBox.Show("请先录入单据编号！")
                     Return ""
-                ElseIf Sou_djbh.ToUpper <> TxtDjbh.Text Then
+                ElseIf Sou_djbh.ToUpper <> TxtDjbh.Text.ToUpper Then
                     If Check_Djbh_Exist_Flag("销售出库单", TxtDjbh.Text, -1) Then
                         MessageBox.Show("当前单据编号已经有被使用，不可以重复！")
                         Return ""
@@ -120,7 +120,7 @@ Partial Public Class frmyw_xsckd
                 End If
                 '========================================
                 '如果这里面的单号已经改变了 那么就需要更新序列号档案里面的 销售单据编号
-                If Sou_djbh.ToUpper <> TxtDjbh.Text Then
+                If Sou_djbh.ToUpper <> TxtDjbh.Text.ToUpper Then
                     Call Sp.Xlh_Chg_djbh(Sou_djbh, TxtDjbh.Text)
                 End If
                 '========================================
@@ -344,6 +344,7 @@ Partial Public Class frmyw_xsckd
     End Sub
 
     Private Sub 导入ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 导入ToolStripMenuItem.Click
+        If DGV.CurrentRow Is Nothing Then MsgBox("请先在表格中选中一行！", MsgBoxStyle.Information) : Exit Sub
         Dim My_Data_In As New Class_MyInData
         Dim Frm As New frmIn_Data("销售出库单", My_Data_In)
         Frm.Left = MousePosition.X
