@@ -220,6 +220,7 @@ Partial Public Class frmyw_xsckd_find
     Private Sub DGV_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles DGV.KeyDown
         If e.KeyCode = 13 Then
             If Me.BtnSelect_djbh.Visible Then '当设置了 选择单据窗体功能时  要接受选择单据编号
+                If Not Check_Btn_Allow() Then Exit Sub
                 If Ret_djbh() Then
                     Me.DialogResult = Windows.Forms.DialogResult.OK
                 End If
@@ -1198,7 +1199,7 @@ Partial Public Class frmyw_xsckd_find
         If Chg_Djbz_Window(Me.Select_djbh, "销售出库单") Then
 
             '更改成功 再次 查询
-            If Me._Outform_in_Sqlstr = "" Then
+            If Me._Outform_in_Sqlstr = "" OrElse Not Optdispmode_dj.Checked Then
                 Call Find_sp("sql")
             Else
                 Call Find_sp("outform_in_sqlstr", _Outform_in_Sqlstr)
@@ -1224,7 +1225,7 @@ Partial Public Class frmyw_xsckd_find
 
         If Chg_DjZT_Window(Me.Select_djbh, "销售出库单") Then
             '更改成功 再次 查询
-            If Me._Outform_in_Sqlstr = "" Then
+            If Me._Outform_in_Sqlstr = "" OrElse Not Optdispmode_dj.Checked Then
                 Call Find_sp("sql")
             Else
                 Call Find_sp("outform_in_sqlstr", _Outform_in_Sqlstr)
@@ -1283,7 +1284,7 @@ Partial Public Class frmyw_xsckd_find
 
     Private Sub Chg_After(ByVal ok As Boolean)
         If Not ok Then Exit Sub
-        If _Outform_in_Sqlstr = "" Then
+        If _Outform_in_Sqlstr = "" OrElse Not Optdispmode_dj.Checked Then
             Find_sp("sql")
         Else
             Find_sp("outform_in_sqlstr", _Outform_in_Sqlstr)
