@@ -60,7 +60,7 @@ Partial Public Class frmyw_xsdd
                         MessageBox.Show("请先录入单据编号！")
                         Return ""
                     End If
-                    If Sou_djbh.ToUpper <> TxtDjbh.Text Then
+                    If Sou_djbh.ToUpper <> TxtDjbh.Text.ToUpper Then
                         If Check_Djbh_Exist_Flag("销售订单", TxtDjbh.Text) = True Then
                             MessageBox.Show("当前单据编号已经有被使用，不可以重复！")
                             Return ""
@@ -78,9 +78,9 @@ Partial Public Class frmyw_xsdd
                     If Sou_Dj_Sh_Flag = True Then '表示原单据是已审核的要红冲
                         If Dj_ZF(Sou_djbh) = False Then Return ""
                     End If
-                    ' Changing a document means deleting and re-adding it under the current
-                    ' number, all inside the same transaction.
-                    If Ywdj_Del(New String() {TxtDjbh.Text}, "销售订单", True, False, False) = False Then Return ""  '先删除该单据
+                    ' Changing a document means deleting it under the source number and re-adding
+                    ' it, all inside the same transaction.
+                    If Ywdj_Del(New String() {Sou_djbh}, "销售订单", True, False, False) = False Then Return ""  '先删除该单据
                 Else
                     ' For a new document a taken number is silently replaced by a freshly
                     ' generated one. Otherwise the typed number advances the serial counter.
@@ -260,6 +260,7 @@ Partial Public Class frmyw_xsdd
     End Sub
 
     Private Sub 导入ToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles 导入ToolStripMenuItem.Click
+        If DGV.CurrentRow Is Nothing Then MsgBox("请先在表格中选中一行！", MsgBoxStyle.Information) : Exit Sub
         Dim MyIn_DATA As Class_MyInData = New Class_MyInData     '读入数据的类
         Dim f2 As frmIn_Data = New frmIn_Data("销售订单", MyIn_DATA)
         f2.Left = MousePosition.X
@@ -271,6 +272,7 @@ Partial Public Class frmyw_xsdd
     End Sub
 
     Function 导入增加行(ByVal Start_Row As Integer, ByRef MyInData As Class_MyInData, ByVal Prompt_Flag As Boolean) As Boolean
+        Dim Frm_wait As frmproc_in = Nothing
         Try
             ' IN_Rec_num is the last index, so -1 means nothing was read and there are IN_Rec_num
             ' + 1 records to show in the progress bar.
@@ -279,7 +281,7 @@ Partial Public Class frmyw_xsdd
             ' are inserted or filled.
             DGV.CurrentCell = DGV.Rows(DGV.CurrentRow.Index).Cells("规格型号")
             DGV.EndEdit()     '将编辑模式强制关闭
-            Dim Frm_wait As frmproc_in = New frmproc_in(1, MyInData.IN_Rec_num + 1) '显示进度条
+            Frm_wait = New frmproc_in(1, MyInData.IN_Rec_num + 1) '显示进度条
             Frm_wait.Show(Me)
             MyInData.InData_Err_Init()      '信息初始化
             If MyInData.IN_Ret_Dwlx = "客户" And MyInData.IN_Ret_Dwbh <> "" Then
@@ -325,11 +327,12 @@ Partial Public Class frmyw_xsdd
                 DGV.CurrentCell = DGV.Rows(Row_Idx).Cells(DGV.Columns(DGV.CurrentCell.ColumnIndex).Name)
             End If
             ' After a full loop M equals IN_Rec_num + 1. Clamping keeps it a valid index for the
-            ' report.
-            If M > MyInData.IN_Rec_num Then M = MyInData.IN_Rec_num
+            ' report. After a stop, M is the first record not read, so it steps back one.
+            If M > MyInData.IN_Rec_num Then M = MyInData.IN_Rec_num Else M = M - 1
             If Prompt_Flag = True Then MyInData.InData_Err_Disp_Report(M) '显示窗体
             Return True
         Catch ex As Exception
+            If Frm_wait IsNot Nothing AndAlso Frm_wait.Visible Then Frm_wait.Close()
             MessageBox.Show("导入记录数据失败!" & vbCrLf & ex.Message)
             Return False
         Finally
