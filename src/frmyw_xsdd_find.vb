@@ -200,6 +200,7 @@ Public Class frmyw_xsdd_find
         If e.KeyCode = Keys.Enter Then   ''这相当于双击事件。以便用户直接回车
             ' Enter returns a selection only in pick mode; otherwise it does nothing here.
             If Me.BtnSelect_djbh.Visible Then
+                If Not Check_Btn_Allow() Then Exit Sub
                 If Ret_djbh() Then Me.DialogResult = DialogResult.OK
             End If
         End If
@@ -1258,7 +1259,7 @@ Public Class frmyw_xsdd_find
 
         If MyDJ.Mdl_金额_收款单_付款单.Chg_Djbz_Window(Me.Select_djbh, "销售订单") Then
             ' Reruns the last search the same way, with the outside text if one was used.
-            If _Outform_in_Sqlstr = "" Then
+            If _Outform_in_Sqlstr = "" OrElse Not Optdispmode_dj.Checked Then
                 Me.Find_sp("sql")
 
             Else
@@ -1287,7 +1288,7 @@ Public Class frmyw_xsdd_find
         Next
 
         If MyDJ.Mdl_金额_收款单_付款单.Chg_DjZT_Window(Me.Select_djbh, "销售订单") Then
-            If _Outform_in_Sqlstr = "" Then
+            If _Outform_in_Sqlstr = "" OrElse Not Optdispmode_dj.Checked Then
                 Me.Find_sp("sql")
 
             Else
@@ -1397,7 +1398,7 @@ Public Class frmyw_xsdd_find
 
 
         If MyDJ.Mdl_金额_收款单_付款单.Chg_Dj_DK_and_FP_Window(Me.Select_djbh, "销售订单") Then
-            If _Outform_in_Sqlstr = "" Then
+            If _Outform_in_Sqlstr = "" OrElse Not Optdispmode_dj.Checked Then
                 Me.Find_sp("sql")
 
             Else
