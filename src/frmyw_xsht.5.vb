@@ -217,7 +217,7 @@ Partial Public Class frmyw_xsht
             If Sou_djbh <> "" Then
                 If TxtDjbh.Text = "" Then MessageBox.Show("请先录入单据编号！") : Return ""
                 '如果更改了单据编号，检查是否已经有被用掉过
-                If Sou_djbh.ToUpper <> TxtDjbh.Text Then
+                If Sou_djbh.ToUpper <> TxtDjbh.Text.ToUpper Then
                     If Check_Djbh_Exist_Flag("销售合同", TxtDjbh.Text, -1) Then MessageBox.Show("当前单据编号已经有被使用，不可以重复！") : Return ""
                 End If
                 '检查是否重复审核单据
@@ -227,9 +227,9 @@ Partial Public Class frmyw_xsht
                 ' An approved source contract is voided through Dj_ZF before its rows are removed.
                 ' If either step fails, the save stops.
                 If Sou_Dj_Sh_Flag Then If Dj_ZF(Sou_djbh) = False Then Return ""
-                ' Rows stored under the current number are deleted so that Ywdj_Add below writes
+                ' Rows stored under the source number are deleted so that Ywdj_Add below writes
                 ' the contract afresh.
-                If Ywdj_Del({TxtDjbh.Text}, "销售合同", True, False, False) = False Then Return ""
+                If Ywdj_Del({Sou_djbh}, "销售合同", True, False, False) = False Then Return ""
             Else
                 '检查单据编号是否已存在，存在则重新生成一个
                 If Check_Djbh_Exist_Flag("销售合同", TxtDjbh.Text, -1) Then
