@@ -179,6 +179,7 @@ Public Class frmyw_xsht_find
     Private Sub DGV_KeyDown(sender As Object, e As KeyEventArgs) Handles DGV.KeyDown
         If e.KeyCode = Keys.Enter Then
             If Me.BtnSelect_djbh.Visible = True Then
+                If Not Check_Btn_Allow() Then Exit Sub
                 If Ret_djbh() = True Then
                     Me.DialogResult = Windows.Forms.DialogResult.OK
                 End If
@@ -811,7 +812,7 @@ Public Class frmyw_xsht_find
         If MyDJ.Mdl_金额_收款单_付款单.Chg_Djbz_Window(Select_djbh, "销售合同") = True Then
             ' Refreshes from the same source as the last document-view search, either the controls
             ' or the caller's fragment.
-            If _Outform_in_Sqlstr = "" Then
+            If _Outform_in_Sqlstr = "" OrElse Not Optdispmode_dj.Checked Then
                 Call Find_sp("sql")
             Else
                 Call Find_sp("outform_in_sqlstr", _Outform_in_Sqlstr)
@@ -826,7 +827,7 @@ Public Class frmyw_xsht_find
             If MyProg.Mdl_公共子程序.Check_JZ_Date(Select_rq(i)) = False Then Exit Sub '检查是否已结帐
         Next
         If MyDJ.Mdl_金额_收款单_付款单.Chg_DjZT_Window(Select_djbh, "销售合同") = True Then
-            If _Outform_in_Sqlstr = "" Then
+            If _Outform_in_Sqlstr = "" OrElse Not Optdispmode_dj.Checked Then
                 Call Find_sp("sql")
             Else
                 Call Find_sp("outform_in_sqlstr", _Outform_in_Sqlstr)
