@@ -271,7 +271,7 @@ Partial Public Class frmyw_xtzhd
             InSaveTran = True
 
             If Sou_djbh <> "" Then
-                If Sou_djbh.ToUpper <> TxtDjbh.Text Then
+                If Sou_djbh.ToUpper <> TxtDjbh.Text.ToUpper Then
                     If Check_Djbh_Exist_Flag("形态转换单", TxtDjbh.Text, -1) Then
                         MessageBox.Show("当前单据编号已经有被使用，不可以重复！")
                         Return ""
@@ -286,7 +286,7 @@ Partial Public Class frmyw_xtzhd
                 If Sou_Dj_Sh_Flag = True Then
                     If Not Dj_ZF(Sou_djbh) Then Return ""
                 End If
-                If Not Ywdj_Del(New String() {TxtDjbh.Text}, "形态转换单", True, False, False) Then Return ""
+                If Not Ywdj_Del(New String() {Sou_djbh}, "形态转换单", True, False, False) Then Return ""
             Else
                 If Check_Djbh_Exist_Flag("形态转换单", TxtDjbh.Text, -1) Then
                     TxtDjbh.Text = GetORSet_New_Djbh("形态转换单", True, True)
@@ -602,7 +602,7 @@ Partial Public Class frmyw_xtzhd
             If rds <> "" Then Clear_val()
 
         Catch ex As Exception
-
+            MessageBox.Show("保存单据失败！" & vbCrLf & ex.Message)
         Finally
             BtnSave.Enabled = True
         End Try
