@@ -151,6 +151,7 @@ Public Class frmyw_xtzhd_find
     Private Sub DGV_KeyDown(sender As Object, e As KeyEventArgs) Handles DGV.KeyDown
         If e.KeyCode = Keys.Enter Then
             If Me.BtnSelect_djbh.Visible = True Then
+                If Not Check_Btn_Allow() Then Exit Sub
                 If Ret_djbh() = True Then Me.DialogResult = DialogResult.OK
             End If
         End If
@@ -763,7 +764,7 @@ Public Class frmyw_xtzhd_find
             If Check_JZ_Date(Select_rq(i)) = False Then Exit Sub
         Next
         ' Repeats whichever query produced the document view, including an outside condition.
-        If Chg_Djbz_Window(Me.Select_djbh, "形态转换单") = True Then If Me._Outform_in_Sqlstr = "" Then Call Find_sp("sql") Else Call Find_sp("outform_in_sqlstr", Me._Outform_in_Sqlstr)
+        If Chg_Djbz_Window(Me.Select_djbh, "形态转换单") = True Then If Me._Outform_in_Sqlstr = "" OrElse Not Optdispmode_dj.Checked Then Call Find_sp("sql") Else Call Find_sp("outform_in_sqlstr", Me._Outform_in_Sqlstr)
     End Sub
     Private Sub 更改单据状态ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 更改单据状态ToolStripMenuItem.Click
         Dim i As Integer
@@ -772,7 +773,7 @@ Public Class frmyw_xtzhd_find
         For i = 0 To Me.Select_rq.GetUpperBound(0)
             If Check_JZ_Date(Select_rq(i)) = False Then Exit Sub
         Next
-        If Chg_DjZT_Window(Me.Select_djbh, "形态转换单") = True Then If Me._Outform_in_Sqlstr = "" Then Call Find_sp("sql") Else Call Find_sp("outform_in_sqlstr", Me._Outform_in_Sqlstr)
+        If Chg_DjZT_Window(Me.Select_djbh, "形态转换单") = True Then If Me._Outform_in_Sqlstr = "" OrElse Not Optdispmode_dj.Checked Then Call Find_sp("sql") Else Call Find_sp("outform_in_sqlstr", Me._Outform_in_Sqlstr)
     End Sub
 
     Private Sub BtnSelect_yggh_Click(sender As Object, e As EventArgs) Handles BtnSelect_yggh.Click
