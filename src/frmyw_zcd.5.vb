@@ -355,7 +355,7 @@ Partial Public Class frmyw_zcd
                 End If
 
                 ' A number that has been changed must not already be in use.
-                If Sou_djbh.ToUpper <> TxtDjbh.Text Then
+                If Sou_djbh.ToUpper <> TxtDjbh.Text.ToUpper Then
                     If Check_Djbh_Exist_Flag("转仓单", TxtDjbh.Text, -1) Then
                         MessageBox.Show("当前单据编号已经有被使用，不可以重复！")
                         Return ""
@@ -383,9 +383,9 @@ Partial Public Class frmyw_zcd
                     If Not Dj_ZF(Sou_djbh) Then Return ""
                 End If
 
-                ' The rows stored under the current number are deleted so Ywdj_Add can write them
+                ' The rows stored under the source number are deleted so Ywdj_Add can write them
                 ' again.
-                If Not Ywdj_Del(New String() {TxtDjbh.Text}, "转仓单", True, False, False) Then Return ""
+                If Not Ywdj_Del(New String() {Sou_djbh}, "转仓单", True, False, False) Then Return ""
             Else
 
                 ' For a new voucher, a number already taken is replaced by a freshly issued one.
@@ -631,6 +631,7 @@ Partial Public Class frmyw_zcd
     End Sub
 
     Private Sub 导入ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 导入ToolStripMenuItem.Click
+        If DGV.CurrentRow Is Nothing Then MsgBox("请先在表格中选中一行！", MsgBoxStyle.Information) : Exit Sub
 
 
         Dim MyIndata As New Class_MyInData
@@ -660,6 +661,7 @@ Partial Public Class frmyw_zcd
     ''' records and 4 means five.
     ''' </summary>
     Public Function 导入增加行(ByVal Start_Row As Integer, ByRef MyInData As Class_MyInData, ByVal Prompt_Flag As Boolean) As Boolean
+        Dim frm As frmproc_in = Nothing
         Try
             If MyInData.IN_Rec_num = -1 Then Return False
             ' Moving the current cell and calling EndEdit commits any open edit before rows are
@@ -668,7 +670,7 @@ Partial Public Class frmyw_zcd
             DGV.EndEdit()
             ' The progress window is sized for IN_Rec_num + 1 records because the loop bound is
             ' inclusive.
-            Dim frm As New frmproc_in(1, MyInData.IN_Rec_num + 1)
+            frm = New frmproc_in(1, MyInData.IN_Rec_num + 1)
             frm.Show(Me)
             MyInData.InData_Err_Init()
             Dim I As Integer = Start_Row
@@ -704,11 +706,12 @@ Next_Loop:
                 DGV.CurrentCell = DGV.Rows(I).Cells(DGV.Columns(DGV.CurrentCell.ColumnIndex).Name)
             End If
             ' After a complete loop J is IN_Rec_num + 1. It is clamped back to the last index for
-            ' the report. After a cancel, J is the record where the loop stopped.
-            If J > MyInData.IN_Rec_num Then J = MyInData.IN_Rec_num
+            ' the report. After a stop, J is the first record not read, so it steps back one.
+            If J > MyInData.IN_Rec_num Then J = MyInData.IN_Rec_num Else J = J - 1
             If Prompt_Flag = True Then MyInData.InData_Err_Disp_Report(J, "")
             Return True
         Catch ex As Exception
+            If frm IsNot Nothing AndAlso frm.Visible Then frm.Close()
             MessageBox.Show("导入记录数据失败!" & vbCrLf & ex.Message)
             Return False
         Finally
