@@ -192,6 +192,7 @@ Public Class frmyw_zcd_find
     Private Sub DGV_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DGV.KeyDown
         If e.KeyCode = Keys.Enter Then
             If BtnSelect_djbh.Visible Then
+                If Not Check_Btn_Allow() Then Exit Sub
                 If Ret_djbh() Then Me.DialogResult = DialogResult.OK
             End If
         End If
@@ -1016,7 +1017,7 @@ Public Class frmyw_zcd_find
 
         If MyDJ.Mdl_金额_收款单_付款单.Chg_Djbz_Window(Select_djbh, "转仓单") Then
             ' When the list came from an outside condition, the refresh reuses that condition.
-            If _Outform_in_Sqlstr = "" Then
+            If _Outform_in_Sqlstr = "" OrElse Not Optdispmode_dj.Checked Then
                 Find_sp("sql")
             Else
 
@@ -1037,7 +1038,7 @@ Public Class frmyw_zcd_find
         Next
 
         If MyDJ.Mdl_金额_收款单_付款单.Chg_DjZT_Window(Select_djbh, "转仓单") Then
-            If _Outform_in_Sqlstr = "" Then
+            If _Outform_in_Sqlstr = "" OrElse Not Optdispmode_dj.Checked Then
                 Find_sp("sql")
             Else
 
