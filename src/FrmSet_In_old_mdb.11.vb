@@ -104,6 +104,9 @@ Partial Public Class FrmSet_In_old_mdb
                     DjMx(MxIndex).cbje = DjMx(MxIndex).je
                     DjMx(MxIndex).Dpzl = 0
                     DjMx(MxIndex).Zlxj = 0
+                End While
+                Ywdj_Add(DjZb, DjMx, Nothing)
+                For MxIndex = 0 To UBound(DjMx)
                     '-----------------
                     SP.Kcdtb.Ywlx = DjZb.Ywlx
                     SP.Kcdtb.Djbh = DjZb.Djbh
@@ -123,11 +126,10 @@ Partial Public Class FrmSet_In_old_mdb
                     SP.Kcdtb.Gh = DjZb.Zdr
                     SP.Kcdtb.Jqbh = DjZb.Jqbh
                     SP.Kcdtb.PC = DjMx(MxIndex).Pc
-                    ' Stock is posted line by line before the header is saved. If Ywdj_Add or
-                    ' JEB_Add throws, these movements are already posted.
+                    ' Stock is posted line by line once the header is saved. If JEB_Add throws,
+                    ' these movements are already posted.
                     SP.kcdtb_add_And_AddKcSL(SP.Kcdtb)
-                End While
-                Ywdj_Add(DjZb, DjMx, Nothing)
+                Next
                 ' The payment entry uses the header total, not the sum of the lines, and is
                 ' negated for returns.
                 JEB_Add(New MyDJ.Mdl_金额_收款单_付款单._DJStruct_Jeb() With {.Djbh = DjZb.Djbh,
@@ -226,6 +228,10 @@ lp0:        End While
                     DjMx(MxIndex).cbje = DjMx(MxIndex).je
                     DjMx(MxIndex).Dpzl = 0
                     DjMx(MxIndex).Zlxj = 0
+                End While
+                ' Lending slips get no payment entry.
+                Ywdj_Add(DjZb, DjMx, Nothing)
+                For MxIndex = 0 To UBound(DjMx)
                     '-----------------
 
                     SP.Kcdtb.Ywlx = DjZb.Ywlx
@@ -249,9 +255,7 @@ lp0:        End While
                     SP.Kcdtb.Jqbh = DjZb.Jqbh
                     SP.Kcdtb.PC = DjMx(MxIndex).Pc
                     SP.kcdtb_add_And_AddKcSL(SP.Kcdtb)
-                End While
-                ' Lending slips get no payment entry.
-                Ywdj_Add(DjZb, DjMx, Nothing)
+                Next
 lp0:        End While
             Return True
         Catch ex As Exception
