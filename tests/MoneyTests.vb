@@ -402,6 +402,21 @@ Namespace lanrinia.Tests
         End Sub
 
         <Fact>
+        Public Sub Closing_Carries_The_Outsourced_Count_Of_Each_Month_End()
+            End_Opening()
+            ' 10 of P1 are out for processing (外加工数 -10); 4 of them were sent next month.
+            CNmain.RunSql("update 产品信息 set 外加工数=-10 where 产品编号='P1'")
+            CNmain.RunSql("insert into 库存动态表 (业务类型,产品编号,仓库,日期,数量) values ('外加工出库单','P1','主仓库','" & Today.AddMonths(1).ToString(OC_format_DateTime) & "',-4)")
+            For Each Expected As Decimal In New Decimal() {-6D, -10D}
+                Using F As New frmjz(True)
+                    F.Show()
+                    F.BtnJz.PerformClick()
+                End Using
+                Assert.Equal(Expected, CDec(Val("select 数量 from 结帐表_外加工数 where 产品编号='P1' and 结帐日期=(select max(结帐日期) from 结帐表_日期)")))
+            Next
+        End Sub
+
+        <Fact>
         Public Sub Settlement_Methods_And_Invoice_Kinds_Are_Kept_In_Their_Lists()
             Using F As New frmjsfs
                 F.Show()
@@ -415,6 +430,18 @@ Namespace lanrinia.Tests
                 F.BtnSave.PerformClick()
             End Using
             Assert.Equal(1, CInt(Val("select count(*) from 发票类型 where 名称='电子普票'")))
+        End Sub
+
+        <Fact>
+        Public Sub A_Method_Renamed_To_The_Name_Of_One_Cleared_Stays()
+            Using F As New frmjsfs
+                F.Show()
+                Dim Rows = F.DGV.Rows.Cast(Of DataGridViewRow)
+                Rows.First(Function(r) r.Cells("原名称").Value.ToString = "银行转账").Cells("名称").Value = "微信"
+                Rows.First(Function(r) r.Cells("原名称").Value.ToString = "微信").Cells("名称").Value = ""
+                F.BtnSave.PerformClick()
+            End Using
+            Assert.Equal(1, CInt(Val("select count(*) from 结算方式 where 名称='微信'")))
         End Sub
         <Fact>
         Public Sub Piece_Rates_Pay_Sheet_And_Wage_Statistics()
