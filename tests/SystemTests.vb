@@ -258,8 +258,8 @@ Namespace lanrinia.Tests
         Private Const Old_Tables As String = "产品信息,产品工序单价,产品批次表,产品文档路径表,产品替用关系表,仓库,仓库信息,付款单,供应商信息,入库单,入库单明细,其它收入,出库单,出库单明细,存货调价单,存货调价单明细,客户信息,工序信息,库存动态表,报废单,报废单明细,报损单,报损单明细,收款单,生产任务单,生产任务单明细,盘点单,盘点单明细,类别,组装信息表,费用支出,转仓单,转仓单明细,进货单价,采购合同,采购合同明细,采购订单,采购订单明细,销售单价,销售合同,销售合同明细,销售订单,销售订单明细"
         Private Const Old_Cols As String = "业务,交货日期,产品名称,产品品牌,产品材质,产品状态,产品简介,产品类别,产品编号,付款期限,付款金额,供应商,供应商email,供应商http,供应商传真,供应商地址,供应商帐号1,供应商帐号2,供应商帐号3,供应商帐号4,供应商开户行1,供应商开户行2,供应商开户行3,供应商开户行4,供应商手机,供应商电话,供应商税号,供应商类别,供应商编号,供应商联系人,供应商邮编,停用,其它约定事项,出库数量,出货仓库,出货日期,到货日期,制单人,加权平均价,单价,单位,单位2,单位2_换算,单位名称,单位类型,单位编号,单品重量,单据号,单据类别,单据编号,原加权价,发货仓库,可领量,合计数量,合计金额,名称,图片路径,在线状态,备注,存放仓库,实际到货日期,客户,客户email,客户http,客户传真,客户地址,客户帐号1,客户帐号2,客户帐号3,客户帐号4,客户开户行1,客户开户行2,客户开户行3,客户开户行4,客户手机,客户电话,客户税号,客户类别,客户编号,客户联系人,客户邮编,工序名称,工序编号,已入库数量,已出库数量,序号,库存上限,库存下限,库存量,总付款,总收款,总金额,成品编号,批次,折扣率,报废仓库,报损仓库,报损量,摘要,收入类别,收款金额,收货仓库,数量,新加权价,日期,明细订单单据编号,最后进货价,欠款上限,欠款期限,欠缺量,状态,状态2,生产任务单据编号,盘点仓库,盘点前数量,盘点前金额,盘点盈亏,盘点盈亏金额,签订地点,类别,类别层次,类别编号,系统单据号,组装,组装产品编号,组装数量,经办人,经手人,结算方式,编号,要求到货日期,规格型号,调价金额,货架号,费用类别,路径,车间名称,进货价,退货,金额,销售价,需方,需求量,项目,仓库"
 
-        <Fact>
-        Public Sub The_Data_Of_The_Older_Version_Is_Imported()
+        ''' <summary>Imports an older version's data file: a product P1 with 5 in 主仓库, a customer C1, and the rows Sql adds.</summary>
+        Private Sub Import_Old(ByVal ParamArray Sql As String())
             Dim Old As String = IO.Path.Combine(Dir, "kcgldb.mdb")
             IO.File.WriteAllBytes(Old, New Byte() {})
             Dim Db As New MyDB
@@ -272,6 +272,9 @@ Namespace lanrinia.Tests
             Db.RunSql("insert into 产品信息 (产品编号,产品名称,类别,单位) values ('P1','产品一','01','个')")
             Db.RunSql("insert into 仓库 (产品编号,仓库,数量) values ('P1','主仓库',5)")
             Db.RunSql("insert into 客户信息 (客户编号,客户,类别) values ('C1','客户一','01')")
+            For Each S As String In Sql
+                Db.RunSql(S)
+            Next
             Db.Close()
             Using F As New FrmSet_In_old_mdb
                 F.Show()
@@ -279,9 +282,30 @@ Namespace lanrinia.Tests
                 F.TxtDbPath.Text = Old
                 F.btnStartIn.PerformClick()
             End Using
+        End Sub
+
+        <Fact>
+        Public Sub The_Data_Of_The_Older_Version_Is_Imported()
+            Import_Old()
             Assert.Equal(1, Count("select count(*) from 产品信息 where 产品编号='P1' and 类别='配件'"))
             Assert.Equal(1, Count("select count(*) from 仓库 where 产品编号='P1' and 仓库='主仓库' and 数量=5"))
             Assert.Equal(1, Count("select count(*) from 客户信息 where 客户编号='C1' and 类别='批发'"))
+        End Sub
+
+        <Fact>
+        Public Sub A_Borrow_In_Receipt_Of_The_Older_Version_Is_Imported_With_Its_Lines()
+            Import_Old("insert into 入库单 (单据编号,单据类别,状态,供应商编号,退货,日期,存放仓库,合计数量,合计金额) values ('1','借入单','','S1','','2024-03-05','主仓库',2,20)",
+                       "insert into 入库单明细 (单据编号,产品编号,数量,单价,金额) values ('1','P1',2,10,20)")
+            Assert.Equal(1, Count("select count(*) from 业务单据 where 业务类型='借入' and 单据编号='JR1'"))
+            Assert.Equal(1, Count("select count(*) from 业务单据明细 where 业务类型='借入' and 单据编号='JR1' and 产品编号='P1' and 数量=2"))
+        End Sub
+
+        <Fact>
+        Public Sub Payments_Of_The_Older_Version_Without_A_Note_Are_Imported()
+            Import_Old("insert into 收款单 (单据编号,客户编号,收款金额,结算方式,日期) values ('1','C1',30,'现金','2024-03-05')",
+                       "insert into 付款单 (单据编号,供应商编号,付款金额,结算方式,日期) values ('1','S1',50,'现金','2024-03-05')")
+            Assert.Equal(1, Count("select count(*) from 收付款单 where 单据编号='SK1'"))
+            Assert.Equal(1, Count("select count(*) from 收付款单 where 单据编号='FK1'"))
         End Sub
 
         <Fact>
