@@ -276,6 +276,7 @@ Partial Public Class frmyw_cgdd
             If Check_Save() = False Then Exit Sub
             If Save_dj() <> "" Then Clear_val()
         Catch ex As Exception
+            MessageBox.Show("保存单据失败！" & vbCrLf & ex.Message)
         Finally
             BtnSave.Enabled = True
         End Try
@@ -682,6 +683,7 @@ Partial Public Class frmyw_cgdd
     End Sub
 
     Private Sub 导入ToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles 导入ToolStripMenuItem.Click
+        If DGV.CurrentRow Is Nothing Then MsgBox("请先在表格中选中一行！", MsgBoxStyle.Information) : Exit Sub
         Dim MyIn_DATA As Class_MyInData = New Class_MyInData
         Dim f2 As frmIn_Data = New frmIn_Data("采购订单", MyIn_DATA)
         f2.Left = MousePosition.X
@@ -692,11 +694,12 @@ Partial Public Class frmyw_cgdd
     End Sub
 
     Public Function 导入增加行(ByVal Start_Row As Integer, ByRef MyInData As Class_MyInData, ByVal Prompt_Flag As Boolean) As Boolean
+        Dim Frm_wait As frmproc_in = Nothing
         Try
             If MyInData.IN_Rec_num = -1 Then Return False
             DGV.CurrentCell = DGV.Rows(DGV.CurrentRow.Index).Cells("规格型号")
             DGV.EndEdit()
-            Dim Frm_wait As frmproc_in = New frmproc_in(1, MyInData.IN_Rec_num + 1)
+            Frm_wait = New frmproc_in(1, MyInData.IN_Rec_num + 1)
             Frm_wait.Show(Me)
             MyInData.InData_Err_Init()
             If MyInData.IN_Ret_Dwlx = "供应商" And MyInData.IN_Ret_Dwbh <> "" Then Uc_Gys1.SetBh(MyInData.IN_Ret_Dwbh)
@@ -736,10 +739,11 @@ Partial Public Class frmyw_cgdd
                 Row_Idx = DGV.Rows.Count - 1
                 DGV.CurrentCell = DGV.Rows(Row_Idx).Cells(DGV.Columns(DGV.CurrentCell.ColumnIndex).Name)
             End If
-            If M > MyInData.IN_Rec_num Then M = MyInData.IN_Rec_num
+            If M > MyInData.IN_Rec_num Then M = MyInData.IN_Rec_num Else M = M - 1
             If Prompt_Flag = True Then MyInData.InData_Err_Disp_Report(M, "")
             Return True
         Catch ex As Exception
+            If Frm_wait IsNot Nothing AndAlso Frm_wait.Visible Then Frm_wait.Close()
             MessageBox.Show("导入记录数据失败!" & vbCrLf & ex.Message)
             Return False
         Finally
@@ -903,6 +907,7 @@ Partial Public Class frmyw_cgdd
     End Sub
 
     Private Sub 从采购合同导入ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 从采购合同导入ToolStripMenuItem.Click
+        If DGV.CurrentRow Is Nothing Then MsgBox("请先在表格中选中一行！", MsgBoxStyle.Information) : Exit Sub
         Dim in_tmp_class As New Class_MyInData
         If in_tmp_class.InData_From_Djbh("采购订单", "采购合同", "") = False Then Exit Sub
         导入增加行(DGV.CurrentRow.Index, in_tmp_class, True)
