@@ -266,11 +266,12 @@ Partial Public Class frmyw_cgrkd
     Public Function 导入增加行(ByVal Start_Row As Integer, ByRef MyInData As Class_MyInData, ByVal Prompt_Flag As Boolean) As Boolean
         Dim I_Start As Integer
         Dim I_Out As Integer
+        Dim Frm_proc As frmproc_in = Nothing
         Try
             If MyInData.IN_Rec_num = -1 Then Return False
             DGV.CurrentCell = DGV.Rows(DGV.CurrentRow.Index).Cells("规格型号")
             DGV.EndEdit()
-            Dim Frm_proc As New frmproc_in(1, MyInData.IN_Rec_num + 1)
+            Frm_proc = New frmproc_in(1, MyInData.IN_Rec_num + 1)
             Frm_proc.Show(Me)
             MyInData.InData_Err_Init()
             If MyInData.IN_Ret_Dwlx = "供应商" And MyInData.IN_Ret_Dwbh <> "" Then Uc_Gys1.SetBh(MyInData.IN_Ret_Dwbh)
@@ -320,10 +321,11 @@ Partial Public Class frmyw_cgrkd
                 I_Start = DGV.Rows.Count - 1
                 DGV.CurrentCell = DGV.Rows(I_Start).Cells(DGV.Columns(DGV.CurrentCell.ColumnIndex).Name)
             End If
-            If I_Out > MyInData.IN_Rec_num Then I_Out = MyInData.IN_Rec_num
+            If I_Out > MyInData.IN_Rec_num Then I_Out = MyInData.IN_Rec_num Else I_Out = I_Out - 1
             If Prompt_Flag = True Then MyInData.InData_Err_Disp_Report(I_Out, "")
             Return True
         Catch ex As Exception
+            If Frm_proc IsNot Nothing AndAlso Frm_proc.Visible Then Frm_proc.Close()
             MessageBox.Show("导入记录数据失败!" & vbCrLf & ex.Message)
             Return False
         Finally
@@ -402,6 +404,7 @@ Partial Public Class frmyw_cgrkd
     End Sub
 
     Private Sub Import_From(ByVal Sou_Ywlx As String)
+        If DGV.CurrentRow Is Nothing Then MsgBox("请先在表格中选中一行！", MsgBoxStyle.Information) : Exit Sub
         Dim MyInData As New Class_MyInData
         If MyInData.InData_From_Djbh("采购入库单", Sou_Ywlx, "") = False Then Exit Sub
         导入增加行(DGV.CurrentRow.Index, MyInData, True)
