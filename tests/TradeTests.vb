@@ -249,6 +249,40 @@ Namespace lanrinia.Tests
         End Sub
 
         <Fact>
+        Public Sub Purchase_Arrival_Whose_Approval_Fails_Stays_Pending_And_Leaves_The_Order_Untouched()
+            Dim Dd As String = Save_New(New frmyw_cgdd(True), "S1", Line1("P1", 4, 5))
+            ' The second line names a product the order lacks, so approving the arrival fails there.
+            Dim D As Class_MyInData = Lines(4, 5, 6, 7)
+            D.IN_Read_ywlx = "采购订单" : D.IN_Ret_Djbh = Dd : D.IN_Pd_Qsl = New Decimal() {0, 0}
+            Dim Old As Integer = Mdl_全局变量.LOA_Int_ywdj_SH_Check_DD_State
+            Mdl_全局变量.LOA_Int_ywdj_SH_Check_DD_State = 0
+            Try
+                Dim Djbh As String = Save_New(New frmyw_cgdhd(True), "S1", D)
+                Assert.True(Ywdj_Check_Djbh_Exist(Djbh, "采购到货单"))
+                Assert.False(Ywdj_Read_State(Djbh, "采购到货单", "已审核"))
+                Assert.Equal(0D, Get_Dj_cpsl("采购订单", Dd, "P1", "盘点前数量"))
+            Finally
+                Mdl_全局变量.LOA_Int_ywdj_SH_Check_DD_State = Old
+            End Try
+        End Sub
+
+        <Fact>
+        Public Sub Pending_Purchase_Arrival_Saved_Under_A_New_Number_Leaves_No_Copy_Under_The_Old_One()
+            Pending = True
+            Dim Djbh As String = Save_New(New frmyw_cgdhd(True), "S1", Lines(4, 5, 6, 7))
+            Dim G As New frmyw_cgdhd(True)
+            Assert.True(G.Set_Window_Work_State("更改待审核单"))
+            G.Show()
+            Assert.True(G.Load_Dj(Djbh, False))
+            G.TxtDjbh.Text = Djbh & "B"
+            G.BtnSave.PerformClick()
+            G.Close()
+            Pending = False
+            Assert.True(Ywdj_Check_Djbh_Exist(Djbh & "B", "采购到货单"))
+            Assert.False(Ywdj_Check_Djbh_Exist(Djbh, "采购到货单"))
+        End Sub
+
+        <Fact>
         Public Sub Purchase_Inspection_Imported_From_An_Arrival_Is_Saved_Found_And_Voided()
             Dim D As New Class_MyInData
             Assert.True(D.InData_From_Djbh("采购验收", "采购到货单", Save_New(New frmyw_cgdhd(True), "S1", Lines(4, 5, 6, 7))))
