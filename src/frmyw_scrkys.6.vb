@@ -175,6 +175,7 @@ Partial Public Class frmyw_scrkys
     End Sub
 
     Private Sub 导入生产到货单的产品清单ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 导入生产到货单的产品清单ToolStripMenuItem.Click
+        If DGV.CurrentRow Is Nothing Then MsgBox("请先在表格中选中一行！", MsgBoxStyle.Information) : Exit Sub
         Dim CollsInData1 As Class_MyInData
         CollsInData1 = New Class_MyInData()
         ' Nothing is added when the import from the arrival voucher returns False.
