@@ -173,6 +173,7 @@ Partial Public Class frmyw_wjgys
     End Sub
 
     Private Sub 导入外加工到货单的产品清单ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 导入外加工到货单的产品清单ToolStripMenuItem.Click
+        If DGV.CurrentRow Is Nothing Then MsgBox("请先在表格中选中一行！", MsgBoxStyle.Information) : Exit Sub
         Dim Add_inf As New Class_MyInData
         ' Nothing is imported if the selection from an arrival note returns False. Lines are
         ' inserted at the current grid row.
