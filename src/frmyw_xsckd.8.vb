@@ -66,6 +66,7 @@ Partial Public Class frmyw_xsckd
 
     '---只能按销售订单导入,不能按生产订单导入
     Private Sub 按销售订单出库导入订单ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 按销售订单出库导入订单ToolStripMenuItem.Click
+        If DGV.CurrentRow Is Nothing Then MsgBox("请先在表格中选中一行！", MsgBoxStyle.Information) : Exit Sub
         Dim MyInData As Class_MyInData = New Class_MyInData
         ' On False the form is left unchanged.
         If MyInData.InData_From_Djbh("销售出库单", "销售订单", "") = False Then
