@@ -322,6 +322,7 @@ Partial Public Class frmyw_xsdd
     End Sub
 
     Private Sub 从销售合同导入ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 从销售合同导入ToolStripMenuItem.Click
+        If DGV.CurrentRow Is Nothing Then MsgBox("请先在表格中选中一行！", MsgBoxStyle.Information) : Exit Sub
         Dim in_tmp_class As New Class_MyInData
         If in_tmp_class.InData_From_Djbh("销售订单", "销售合同", "") = False Then
             Exit Sub
