@@ -203,6 +203,7 @@ Partial Public Class frmyw_scrkd
     End Sub
 
     Private Sub btnscrwd_in_Click(sender As Object, e As EventArgs) Handles btnscrwd_in.Click
+        If DGV.CurrentRow Is Nothing Then MsgBox("请先在表格中选中一行！", MsgBoxStyle.Information) : Exit Sub
         Dim InClass As Class_MyInData
         InClass = New Class_MyInData
         If InClass.InData_From_Djbh("生产入库单", "生产任务单", txtscrwdh.Text) = False Then Exit Sub
@@ -237,6 +238,7 @@ Partial Public Class frmyw_scrkd
     End Sub
 
     Private Sub 导入生产验收单的产品清单ToolStripMenuItem_Click1(sender As Object, e As EventArgs) Handles 导入生产验收单的产品清单ToolStripMenuItem.Click
+        If DGV.CurrentRow Is Nothing Then MsgBox("请先在表格中选中一行！", MsgBoxStyle.Information) : Exit Sub
         Dim InClass As Class_MyInData
         InClass = New Class_MyInData
         If InClass.InData_From_Djbh("生产入库单", "生产验收单", "") = False Then Exit Sub
@@ -244,6 +246,7 @@ Partial Public Class frmyw_scrkd
     End Sub
 
     Private Sub btnscrwd_bcpin_Click(sender As Object, e As EventArgs) Handles btnscrwd_bcpin.Click
+        If DGV.CurrentRow Is Nothing Then MsgBox("请先在表格中选中一行！", MsgBoxStyle.Information) : Exit Sub
         Dim Ary_bcp() As String
         Dim Ary_SL() As Decimal
         Dim i As Integer, Cur_row_cnt As Integer
