@@ -20,6 +20,7 @@ Partial Public Class frmyw_xsht
 #Region "导入导出"
 
     Private Sub 导入ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 导入ToolStripMenuItem.Click
+        If DGV.CurrentRow Is Nothing Then MsgBox("请先在表格中选中一行！", MsgBoxStyle.Information) : Exit Sub
         Dim My_TmpIn_Data As New Class_MyInData
         Dim fin As frmIn_Data = New frmIn_Data("销售合同", My_TmpIn_Data)
         fin.Left = MousePosition.X
@@ -36,6 +37,7 @@ Partial Public Class frmyw_xsht
 
     End Sub
     Function 导入增加行(ByVal Start_Row As Integer, ByRef MyInData As Class_MyInData, ByVal Prompt_Flag As Boolean) As Boolean
+        Dim Prog_IO As frmproc_in = Nothing
         Try
             ' IN_Rec_num is the last record index, so -1 means there is nothing to import. The
             ' loop below is inclusive, which is why the progress count is IN_Rec_num + 1.
@@ -45,7 +47,7 @@ Partial Public Class frmyw_xsht
             ' inserted around it.
             DGV.CurrentCell = DGV.Rows(DGV.CurrentRow.Index).Cells("规格型号")
             DGV.EndEdit()
-            Dim Prog_IO As frmproc_in = New frmproc_in(1, MyInData.IN_Rec_num + 1)
+            Prog_IO = New frmproc_in(1, MyInData.IN_Rec_num + 1)
             Prog_IO.Show(Me)
 
             MyInData.InData_Err_Init()
@@ -109,11 +111,13 @@ Partial Public Class frmyw_xsht
                 DGV.CurrentCell = DGV.Rows(j).Cells(DGV.Columns(DGV.CurrentCell.ColumnIndex).Name)
             End If
             ' A For loop that runs to the end leaves i one past IN_Rec_num. Clamping keeps the
-            ' index passed to the report within the records.
-            If i > MyInData.IN_Rec_num Then i = MyInData.IN_Rec_num
+            ' index passed to the report within the records. After a stop, i is the first record not
+            ' read, so it steps back one.
+            If i > MyInData.IN_Rec_num Then i = MyInData.IN_Rec_num Else i = i - 1
             If Prompt_Flag = True Then MyInData.InData_Err_Disp_Report(i, "")
             Return True
         Catch ex As Exception
+            If Prog_IO IsNot Nothing AndAlso Prog_IO.Visible Then Prog_IO.Close()
             MessageBox.Show("导入记录数据失败!" & vbCrLf & ex.Message)
             Return False
         Finally
@@ -430,6 +434,7 @@ Partial Public Class frmyw_xsht
     End Sub
 
     Private Sub 从销售报价导入ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 从销售报价导入ToolStripMenuItem.Click
+        If DGV.CurrentRow Is Nothing Then MsgBox("请先在表格中选中一行！", MsgBoxStyle.Information) : Exit Sub
         Dim My_TmpIn_Data As New Class_MyInData
         ' If no quotation is chosen or read, nothing is imported.
         If My_TmpIn_Data.InData_From_Djbh("销售合同", "销售报价", "") = False Then Exit Sub
