@@ -9,6 +9,7 @@ Partial Public Class frmyw_bfd
     ''' records and 4 means five.
     ''' </summary>
     Public Function 导入增加行(ByVal Start_Row As Integer, ByRef MyInData As Class_MyInData, ByVal Prompt_Flag As Boolean) As Boolean
+        Dim frm As frmproc_in = Nothing
         Try
             If MyInData.IN_Rec_num = -1 Then Return False
             ' Moving the current cell and calling EndEdit commits any open edit before rows are
@@ -17,7 +18,7 @@ Partial Public Class frmyw_bfd
             DGV.EndEdit()
             ' The progress window is sized for IN_Rec_num + 1 records because the loop bound is
             ' inclusive.
-            Dim frm As New frmproc_in(1, MyInData.IN_Rec_num + 1)
+            frm = New frmproc_in(1, MyInData.IN_Rec_num + 1)
             frm.Show(Me)
             MyInData.InData_Err_Init()
             Dim I As Integer = Start_Row
@@ -53,11 +54,12 @@ Next_Loop:
                 DGV.CurrentCell = DGV.Rows(I).Cells(DGV.Columns(DGV.CurrentCell.ColumnIndex).Name)
             End If
             ' After a complete loop J is IN_Rec_num + 1. It is clamped back to the last index for
-            ' the report. After a cancel, J is the record where the loop stopped.
-            If J > MyInData.IN_Rec_num Then J = MyInData.IN_Rec_num
+            ' the report. After a stop, J is the first record not read, so it steps back one.
+            If J > MyInData.IN_Rec_num Then J = MyInData.IN_Rec_num Else J = J - 1
             If Prompt_Flag = True Then MyInData.InData_Err_Disp_Report(J, "")
             Return True
         Catch ex As Exception
+            If frm IsNot Nothing AndAlso frm.Visible Then frm.Close()
             MessageBox.Show("导入记录数据失败!" & vbCrLf & ex.Message)
             Return False
         Finally
