@@ -308,6 +308,7 @@ Partial Public Class frmyw_scrwd
     ''' Adds the records of MyInData from grid row Start_Row on; an occupied row is pushed down.
     ''' </summary>
     Public Function 导入增加行(ByVal Start_Row As Integer, ByRef MyInData As Class_MyInData, ByVal Prompt_Flag As Boolean) As Boolean
+        Dim frm As frmproc_in = Nothing
         Try
             If MyInData.IN_Rec_num = -1 Then Return False
             If DGV.DataSource Is Nothing Then Dgv_init()
@@ -315,7 +316,7 @@ Partial Public Class frmyw_scrwd
                 DGV.CurrentCell = DGV.Rows(DGV.CurrentRow.Index).Cells("规格型号")
                 DGV.EndEdit()
             End If
-            Dim frm As New frmproc_in(1, MyInData.IN_Rec_num + 1)
+            frm = New frmproc_in(1, MyInData.IN_Rec_num + 1)
             frm.Show(Me)
             MyInData.InData_Err_Init()
             Dim I As Integer = Start_Row
@@ -335,10 +336,11 @@ Partial Public Class frmyw_scrwd
                 I += 1
             Next
             If frm.Visible Then frm.Close()
-            If J > MyInData.IN_Rec_num Then J = MyInData.IN_Rec_num
+            If J > MyInData.IN_Rec_num Then J = MyInData.IN_Rec_num Else J = J - 1
             If Prompt_Flag Then MyInData.InData_Err_Disp_Report(J, "")
             Return True
         Catch ex As Exception
+            If frm IsNot Nothing AndAlso frm.Visible Then frm.Close()
             MessageBox.Show("导入记录数据失败!" & vbCrLf & ex.Message)
             Return False
         Finally
