@@ -357,14 +357,15 @@ Partial Public Class frmyw_xsckd
                 DGV.CurrentCell = DGV.Rows(I_Start).Cells(DGV.Columns(DGV.CurrentCell.ColumnIndex).Name)
             End If
             ' After a complete For loop, I_Out is IN_Rec_num + 1, so it is clamped to the last
-            ' index before the error report. After a cancel, it is the index where the import
-            ' stopped.
-            If I_Out > MyInData.IN_Rec_num Then I_Out = MyInData.IN_Rec_num
+            ' index before the error report. After a stop, it is the first record not read, so it
+            ' steps back one.
+            If I_Out > MyInData.IN_Rec_num Then I_Out = MyInData.IN_Rec_num Else I_Out = I_Out - 1
             If Prompt_Flag = True Then
                 MyInData.InData_Err_Disp_Report(I_Out, "")
             End If
             导入增加行 = True
         Catch ex As Exception
+            If Frm_proc IsNot Nothing AndAlso Frm_proc.Visible Then Frm_proc.Close()
             MessageBox.Show("导入记录数据失败!" & vbCrLf & ex.Message)
             导入增加行 = False
             Exit Function
