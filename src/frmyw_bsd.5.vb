@@ -444,7 +444,7 @@ Partial Public Class frmyw_bsd
             If rds <> "" Then Clear_val()
 
         Catch ex As Exception
-
+            MessageBox.Show("保存单据失败！" & vbNewLine & ex.Message)
         Finally
             BtnSave.Enabled = True
         End Try
