@@ -371,7 +371,7 @@ Partial Public Class frmyw_cgys
 
 
         Catch ex As Exception
-
+            MessageBox.Show("保存单据失败！" & vbCrLf & ex.Message)
         Finally
             Me.BtnSave.Enabled = True
         End Try
