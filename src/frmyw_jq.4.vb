@@ -241,6 +241,7 @@ Partial Public Class frmyw_jq
             '清空单据
             Me.Clear_val()
         Catch ex As Exception
+            MessageBox.Show("保存单据失败！" & vbCrLf & ex.Message)
         Finally
             Me.BtnSave.Enabled = True
         End Try
