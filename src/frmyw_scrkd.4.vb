@@ -247,6 +247,7 @@ Partial Public Class frmyw_scrkd
             ' The fields are cleared only when saving returns a non-empty string.
             If Me.Save_dj("") <> "" Then Clear_val()
         Catch ex As Exception
+            MessageBox.Show("保存单据失败！" & vbCrLf & ex.Message)
         Finally
             Me.BtnSave.Enabled = True
         End Try
