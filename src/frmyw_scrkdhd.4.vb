@@ -120,6 +120,7 @@ Partial Public Class frmyw_scrkdhd
                 Clear_val()
             End If
         Catch ex As Exception
+            MessageBox.Show("保存单据失败！" & vbCrLf & ex.Message)
         Finally
             ' Re-enabled in every case, including a failed check or a caught exception.
             Me.BtnSave.Enabled = True
