@@ -246,7 +246,7 @@ Partial Public Class frmyw_scrkys
             If Not Save_dj() = "" Then Clear_val()
 
         Catch MyEx As Exception
-
+            MessageBox.Show("保存单据失败！" & vbNewLine & MyEx.Message)
         Finally
             BtnSave.Enabled = True
         End Try
