@@ -250,7 +250,7 @@ Partial Public Class frmyw_scrwd
                 End If
             End If
         Catch ex As Exception
-
+            MessageBox.Show("保存单据失败！" & vbCrLf & ex.Message)
         Finally
             BtnSave.Enabled = True
         End Try
