@@ -242,6 +242,7 @@ Partial Public Class frmyw_wjgdhd
                 Clear_val()   '清空
             End If
         Catch ex As Exception
+            MessageBox.Show("保存单据失败！" & vbCrLf & ex.Message)
         Finally
             BtnSave.Enabled = True
         End Try
