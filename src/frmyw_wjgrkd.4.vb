@@ -287,7 +287,7 @@ Partial Public Class frmyw_wjgrkd
                 Me.Clear_val()
             End If
         Catch ex As Exception
-
+            MessageBox.Show("保存单据失败！" & vbCrLf & ex.Message)
         Finally
             BtnSave.Enabled = True
         End Try
