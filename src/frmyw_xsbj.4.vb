@@ -338,7 +338,7 @@ Partial Public Class frmyw_xsbj
                 Call Clear_val()
             End If
         Catch ex As Exception
-
+            MessageBox.Show("保存单据失败！" & vbCrLf & ex.Message)
         Finally
             Me.BtnSave.Enabled = True
         End Try
