@@ -251,6 +251,7 @@ Partial Public Class frmyw_xsckd
             If Check_Save() = False Then Exit Try
             If Save_dj("") <> "" Then Clear_val()
         Catch ex As Exception
+            MessageBox.Show("保存单据失败！" & vbCrLf & ex.Message)
         Finally
             BtnSave.Enabled = True
         End Try
