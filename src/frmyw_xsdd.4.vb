@@ -127,6 +127,7 @@ Partial Public Class frmyw_xsdd
             ' cleared for the next order.
             If Save_dj() <> "" Then Clear_val()
         Catch ex As Exception
+            MessageBox.Show("保存单据失败！" & vbCrLf & ex.Message)
         Finally
             BtnSave.Enabled = True
         End Try
