@@ -385,7 +385,7 @@ Partial Public Class frmyw_xsht
                 End If
             End If
         Catch ex As Exception
-
+            MessageBox.Show("保存单据失败！" & vbCrLf & ex.Message)
         Finally
             BtnSave.Enabled = True
         End Try
