@@ -216,6 +216,7 @@ Public Class frmyw_yskd
                 Call Clear_Val()
             End If
         Catch ex As Exception
+            MessageBox.Show("保存单据失败！" & vbCrLf & ex.Message)
         Finally
             BtnSave.Enabled = True
         End Try
