@@ -264,7 +264,7 @@ Partial Public Class frmyw_zcd
                 End If
 
             Catch ex As Exception
-
+                MessageBox.Show("保存单据失败！" & vbCrLf & ex.Message)
             End Try
         Finally
             BtnSave.Enabled = True
