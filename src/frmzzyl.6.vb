@@ -248,18 +248,20 @@ open_frm:
         FrmIn_dataset.Top = MousePosition.Y - 30
         If FrmIn_dataset.Top + FrmIn_dataset.Height > System.Windows.Forms.Screen.PrimaryScreen.Bounds.Height Then FrmIn_dataset.Top = System.Windows.Forms.Screen.PrimaryScreen.Bounds.Height - FrmIn_dataset.Height - 50
         If FrmIn_dataset.ShowDialog() <> DialogResult.OK Then Exit Sub
+        If DGVCP.CurrentRow Is Nothing Then MsgBox("请先在表格中选中一行！", MsgBoxStyle.Information) : Exit Sub
         ' Imported products are inserted from the current row of DGVCP.
         Call 导入增加行(DGVCP.CurrentRow.Index, In_Data, True)
     End Sub
 
     Function 导入增加行(ByVal Start_Row As Integer, ByRef MyInData As Class_MyInData, ByVal Prompt_Flag As Boolean) As Boolean
+        Dim frmjd As frmproc_in = Nothing
         Try
             If MyInData.IN_Rec_num = -1 Then Return False
             ' Moving the current cell and ending the edit commits any pending cell edit before
             ' rows are inserted.
             DGVCP.CurrentCell = DGVCP.Rows(DGVCP.CurrentRow.Index).Cells("规格型号")
             DGVCP.EndEdit()
-            Dim frmjd As New frmproc_in(1, MyInData.IN_Rec_num + 1)
+            frmjd = New frmproc_in(1, MyInData.IN_Rec_num + 1)
             frmjd.Show(Me)
             MyInData.InData_Err_Init()
             Dim CaiDan_row As Integer = Start_Row
@@ -295,13 +297,14 @@ open_frm:
                 DGVCP.CurrentCell = DGVCP.Rows(CaiDan_row).Cells(DGVCP.Columns(DGVCP.CurrentCell.ColumnIndex).Name)
             End If
             ' After a full loop Cnt is one past IN_Rec_num, so it is capped before being passed to
-            ' the report.
-            If Cnt > MyInData.IN_Rec_num Then Cnt = MyInData.IN_Rec_num
+            ' the report; a stop leaves it at the first record not read, so it steps back one.
+            If Cnt > MyInData.IN_Rec_num Then Cnt = MyInData.IN_Rec_num Else Cnt = Cnt - 1
             ' The error report appears only when asked for; the assembly-preview callers pass
             ' False.
             If Prompt_Flag Then MyInData.InData_Err_Disp_Report(Cnt, "")
             Return True
         Catch ex As Exception
+            If frmjd IsNot Nothing AndAlso frmjd.Visible Then frmjd.Close()
             MessageBox.Show("导入记录数据失败!" & vbCrLf & ex.Message)
             Return False
         End Try
