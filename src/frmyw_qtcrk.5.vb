@@ -310,7 +310,9 @@ Partial Public Class frmyw_qtcrk
             MyFrm.Top = Screen.PrimaryScreen.Bounds.Height - MyFrm.Height - 50
         End If
 
-        If MyFrm.ShowDialog <> Windows.Forms.DialogResult.OK Then Exit Sub
+        Dim Dlg_Result As Windows.Forms.DialogResult = MyFrm.ShowDialog
+        MyFrm.Dispose()
+        If Dlg_Result <> Windows.Forms.DialogResult.OK Then Exit Sub
 
         导入增加行(DGV.CurrentRow.Index, MyInData, True)
 
@@ -318,7 +320,7 @@ Partial Public Class frmyw_qtcrk
 
     Public Function 导入增加行(ByVal Start_Row As Integer, ByRef MyInData As Class_MyInData, _
                      ByVal Prompt_Flag As Boolean) As Boolean
-        Dim TmpFrm As frmproc_in
+        Dim TmpFrm As frmproc_in = Nothing
         Dim Rec_Row As Integer
         Dim MX_Rec As Integer
         Try
