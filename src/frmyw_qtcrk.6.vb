@@ -256,6 +256,7 @@ Partial Public Class frmyw_qtcrk
                             If LOA_Int_PC_Use_fill_sl = 1 And OC_DbFiledVal_Ret_StrVal(dr.Cells("批次").Value) <> "" Then
                                 dr.Cells("数量").Value = temp_sl16
                                 Me.Re_Cmp_RowVal(dr.Index, "数量")
+                                Me.Re_Cmp_HjVal()
                             End If
                     End Select
                 End If
