@@ -107,6 +107,8 @@ Public Class frmyw_qtcrk_find
                 btndj_cxzf.Visible = False
                 btndj_zf.Visible = False
                 BtnChg.Visible = False
+                BtnDjsh.Visible = False
+                BtnCxsh.Visible = False
             End If
 
         End Set
@@ -798,7 +800,7 @@ Public Class frmyw_qtcrk_find
 
                 ' The first document that fails to approve stops the loop, and later documents are
                 ' left untouched. The list is still refreshed below.
-                If Not Frm_DJ.DJ_SH(djbh(i), True, True, True) Then Exit For '是否弹出警告
+                If Not Frm_DJ.DJ_SH(djbh(i), True, True, True) Then Frm_DJ.Dispose() : Exit For '是否弹出警告
                 Frm_DJ.Dispose()
             Next
             Find_sp("Sql")
@@ -822,7 +824,7 @@ Public Class frmyw_qtcrk_find
                 Frm_DJ = New frmyw_qtcrk(DjYwlx, True)
                 ' The first document that fails stops the loop, and later documents keep their
                 ' approved state. The list is still refreshed below.
-                If Not Frm_DJ.DJ_CxSH(djbh(i), False) Then Exit For '是否弹出警告
+                If Not Frm_DJ.DJ_CxSH(djbh(i), False) Then Frm_DJ.Dispose() : Exit For '是否弹出警告
                 Frm_DJ.Dispose()
             Next
             Find_sp("Sql")
