@@ -50,7 +50,7 @@ Partial Public Class frmyw_qtsr
             For Each DGVR As DataGridViewRow In DGV.Rows
                 ' Every preset row has an empty 收入类别, so a row counts as entered only once a
                 ' category is filled in. An amount without a category does not trigger the prompt.
-                If DGVR.Cells("收入类别").Value <> "" Then
+                If Convert.ToString(DGVR.Cells("收入类别").Value) <> "" Then
                     Rows_Flag = True
                     Exit For
                 End If
