@@ -251,10 +251,10 @@ Partial Public Class frmyw_sclcb
 
             ' After approval, the sheet's status is recomputed from the step quantities, and then
             ' the current step is set.
-            If MyDJ.Mdl_金额_收款单_付款单.scgxlc_From_CompleteSLAndLastscgxztAndRksl_Update_Djzt(TxtDjbh.Text) = False Then Return False
+            If MyDJ.Mdl_金额_收款单_付款单.scgxlc_From_CompleteSLAndLastscgxztAndRksl_Update_Djzt(TxtDjbh.Text) = False Then Return ""
 
 
-            If MyDJ.Mdl_金额_收款单_付款单.scgxlc_Set_CurGx(TxtDjbh.Text) = False Then Return False
+            If MyDJ.Mdl_金额_收款单_付款单.scgxlc_Set_CurGx(TxtDjbh.Text) = False Then Return ""
 
 
             MessageBox.Show("保存操作完成！")
@@ -281,9 +281,11 @@ Partial Public Class frmyw_sclcb
         End Try
     End Function
     Public Sub Prn_Dj(Optional ByVal _PrinterName As String = "", Optional ByVal _Edit_Flag As Boolean = False, Optional ByVal _FrxFilename As String = "")
+        Dim FrmPrndj As frmprndj = Nothing
+        Dim Frp As FastReport.Report = Nothing
         Try
             Dim ret_Picpath As String = ""
-            Dim FrmPrndj As New frmprndj(DGV, LOC_Str_PrnFile_Sclcb, "生产流程表")
+            FrmPrndj = New frmprndj(DGV, LOC_Str_PrnFile_Sclcb, "生产流程表")
             ' The options dialog is shown only when printing interactively. Otherwise FrmPrndj is
             ' set to Nothing, and it is read later only on the path where it was shown.
             If _Edit_Flag = False And _PrinterName = "" Then
@@ -293,6 +295,7 @@ Partial Public Class frmyw_sclcb
                     ret_Picpath = MyProg.Mdl_公共子程序.cpbh_set_picpath_to_cpxx(txtcpbh.Text)
                 End If
             Else
+                FrmPrndj.Dispose()
                 FrmPrndj = Nothing
             End If
 
@@ -376,7 +379,7 @@ Partial Public Class frmyw_sclcb
 
             Fastreport_Prn.Mdl_prn.Prn_Fill_Dgv_To_DataTable(Dt_DjMx, DGV, False, "生产工序")
 
-            Dim Frp As New FastReport.Report
+            Frp = New FastReport.Report
             Frp.RegisterData(DS)
             Frp.PrintSettings.ShowDialog = False
 
@@ -408,6 +411,9 @@ Partial Public Class frmyw_sclcb
             End If
         Catch ex As Exception
             MessageBox.Show("打印失败！" & vbCrLf & ex.Message)
+        Finally
+            If Not IsNothing(Frp) Then Frp.Dispose()
+            If Not IsNothing(FrmPrndj) Then FrmPrndj.Dispose()
         End Try
     End Sub
 
