@@ -336,7 +336,7 @@ Partial Public Class frmyw_sclcb
             Me.DTPJhrq.Value = my_From.Ret_Jhrq
             Me.txtscsl.Text = my_From.SL(0).ToString(OC_format_Num)
             Me.txtcpbh.Text = my_From.Spbh(0)
-            Disp_cpxx(Me.txtcpbh.Text)
+            lbdisp_spxx.Text = Disp_cpxx(Me.txtcpbh.Text)
             Read_Cp_Scgxlc(Me.txtcpbh.Text)
         Else
             Dim dialog As New frmselect_cmb
@@ -355,7 +355,7 @@ Partial Public Class frmyw_sclcb
                         Me.DTPJhrq.Value = my_From.Ret_Jhrq
                         Me.txtscsl.Text = my_From.SL(k).ToString(OC_format_Num)
                         Me.txtcpbh.Text = my_From.Spbh(k)
-                        Disp_cpxx(Me.txtcpbh.Text)
+                        lbdisp_spxx.Text = Disp_cpxx(Me.txtcpbh.Text)
                         Read_Cp_Scgxlc(Me.txtcpbh.Text)
                         Return
                     End If
@@ -429,7 +429,7 @@ Partial Public Class frmyw_sclcb
             Me.DTPJhrq.Value = my_From.Ret_Jhrq
             Me.txtscsl.Text = my_From.SL(0).ToString(OC_format_Num)
             Me.txtcpbh.Text = my_From.Spbh(0)
-            Disp_cpxx(Me.txtcpbh.Text)
+            lbdisp_spxx.Text = Disp_cpxx(Me.txtcpbh.Text)
             Read_Cp_Scgxlc(Me.txtcpbh.Text)
         Else
             Dim dialog As New frmselect_cmb
@@ -450,7 +450,7 @@ Partial Public Class frmyw_sclcb
                         Me.DTPJhrq.Value = my_From.Ret_Jhrq
                         Me.txtscsl.Text = my_From.SL(k).ToString(OC_format_Num)
                         Me.txtcpbh.Text = my_From.Spbh(k)
-                        Disp_cpxx(Me.txtcpbh.Text)
+                        lbdisp_spxx.Text = Disp_cpxx(Me.txtcpbh.Text)
                         Read_Cp_Scgxlc(Me.txtcpbh.Text)
                         Return
                     End If
