@@ -146,7 +146,8 @@ Partial Public Class frmyw_scrkd
     Public Sub Prn_Dj(Optional ByVal _PrinterName As String = "", _
             Optional ByVal _Edit_Flag As Boolean = False, _
             Optional ByVal _FrxFilename As String = "")
-        Dim frm As frmprndj
+        Dim frm As frmprndj = Nothing
+        Dim Fr_Rep As FastReport.Report = Nothing
         Try
             frm = New frmprndj(DGV, LOC_Str_PrnFile_Scrkd, "生产入库单")
             If _Edit_Flag = False And _PrinterName = "" Then
@@ -156,9 +157,9 @@ Partial Public Class frmyw_scrkd
             Else
                 ' The dialog is skipped in this case. Later code reads frm only when no printer
                 ' name was given and the edit flag is off, which is the path that showed it.
+                frm.Dispose()
                 frm = Nothing
             End If
-            Dim Fr_Rep As FastReport.Report
             Dim Fr_Ds As DataSet
             Dim Dt_Base As DataTable            '主表
             Dim Dt_Detail As DataTable          '明细表
@@ -230,6 +231,9 @@ Partial Public Class frmyw_scrkd
             End If
         Catch ex As Exception
             MessageBox.Show("打印失败！" & vbCrLf & ex.Message)
+        Finally
+            If Fr_Rep IsNot Nothing Then Fr_Rep.Dispose()
+            If frm IsNot Nothing Then frm.Dispose()
         End Try
     End Sub
 
