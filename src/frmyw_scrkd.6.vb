@@ -305,5 +305,6 @@ Partial Public Class frmyw_scrkd
             Re_Cmp_RowVal(k, "数量")
             k = k + 1
         Next
+        Re_Cmp_HjVal()
     End Sub
 End Class
