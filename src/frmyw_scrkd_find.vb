@@ -101,6 +101,8 @@ Public Class frmyw_scrkd_find
                 btndj_cxzf.Visible = False
                 btndj_zf.Visible = False
                 BtnChg.Visible = False
+                BtnDjsh.Visible = False
+                BtnCxsh.Visible = False
             End If
         End Set
     End Property
@@ -846,6 +848,7 @@ Public Class frmyw_scrkd_find
     Private Sub btnprn_mult_Click(sender As Object, e As EventArgs) Handles btnprn_mult.Click
         Dim Menufrm As New Frmprndj_mult("生产入库单")
         Menufrm.ShowDialog()
+        Menufrm.Dispose()
 
     End Sub
 
@@ -865,6 +868,7 @@ Public Class frmyw_scrkd_find
                 Dj_form = New frmyw_scrkd(True)
 
                 If Dj_form.DJ_SH(SelectedDjbhs(i), True, True, True) = False Then
+                    Dj_form.Dispose()
                     Exit For
                 End If
                 Dj_form.Dispose()
@@ -891,6 +895,7 @@ Public Class frmyw_scrkd_find
                 Dj_form = New frmyw_scrkd(True)
 
                 If Dj_form.DJ_CxSH(SelectedDjbhs(i), False) = False Then
+                    Dj_form.Dispose()
                     Exit For
                 End If
                 Dj_form.Dispose()
