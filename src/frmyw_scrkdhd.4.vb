@@ -26,8 +26,10 @@ Partial Public Class frmyw_scrkdhd
                           Optional _Edit_Flag As Boolean = False,
                           Optional _FrxFilename As String = ""
                          )
+        Dim frm As frmprndj = Nothing
+        Dim rep As FastReport.Report = Nothing
         Try
-            Dim frm As New frmprndj(DGV, LOC_Str_PrnFile_scrkdhd, "生产到货单")
+            frm = New frmprndj(DGV, LOC_Str_PrnFile_scrkdhd, "生产到货单")
             If _Edit_Flag = False And _PrinterName = "" Then
                 If frm.ShowDialog() <> Windows.Forms.DialogResult.OK Then
                     Exit Sub
@@ -38,6 +40,7 @@ Partial Public Class frmyw_scrkdhd
             Else
                 ' With a printer name or in edit mode no dialog is shown, so frm is not used
                 ' further on those paths.
+                frm.Dispose()
                 frm = Nothing
             End If
             Dim dst_prn As New DataSet
@@ -69,7 +72,7 @@ Partial Public Class frmyw_scrkdhd
             Dt_Add_ColAndVal_Str(dt_Dj_hz, "数量合计", LBhjsl.Text)
             ' The flag is True whenever LOC_Int_Prn_Emp_Row is non-zero.
             Prn_Fill_Dgv_To_DataTable(dt_mx, DGV, LOC_Int_Prn_Emp_Row <> 0, "产品编号")
-            Dim rep As New FastReport.Report
+            rep = New FastReport.Report
             rep.RegisterData(dst_prn)
             rep.PrintSettings.ShowDialog = False
             ' Edit mode opens the given layout in the designer and prints nothing.
@@ -99,6 +102,9 @@ Partial Public Class frmyw_scrkdhd
 
         Catch ex As Exception
             MessageBox.Show("打印失败！" & vbCrLf & ex.Message)
+        Finally
+            If rep IsNot Nothing Then rep.Dispose()
+            If frm IsNot Nothing Then frm.Dispose()
         End Try
 
     End Sub
