@@ -265,6 +265,9 @@ Partial Public Class frmyw_scrkdhd
             ' Finally block leaves the commit alone.
             CNmain.Commit()
             Flag = False
+            ' Later saves from this form take the edit path (delete and re-add) instead of
+            ' creating another note, even when the approval below fails.
+            Sou_djbh = Me.TxtDjbh.Text
 
             '是否要审核
             If Mzb.Already_SH_Flag = True Then
@@ -279,10 +282,6 @@ Partial Public Class frmyw_scrkdhd
 
 
             Me.Cursor = Cursors.Default
-
-            ' Later saves from this form take the edit path (delete and re-add) instead of
-            ' creating another note.
-            Sou_djbh = Me.TxtDjbh.Text
 
             MsgBox("保存操作完成！" & vbCrLf & vbCrLf & "单据编号:" & Me.TxtDjbh.Text)
             If MsgBox("您现在要打印当前单据吗？", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
@@ -398,7 +397,9 @@ Partial Public Class frmyw_scrkdhd
         End If     'If (F.Top + F.Height) > System.Windows.Forms.Screen.PrimaryScreen.Bounds.Height Then
 
 
-        If F.ShowDialog <> DialogResult.OK Then
+        Dim Dlg_Result As DialogResult = F.ShowDialog
+        F.Dispose()
+        If Dlg_Result <> DialogResult.OK Then
             Exit Sub
         End If
         ' Imported records are placed starting at the current grid row.
