@@ -107,6 +107,8 @@ Public Class frmyw_scrkdhd_find
                 btndj_cxzf.Visible = False
                 btndj_zf.Visible = False
                 BtnChg.Visible = False
+                BtnDjsh.Visible = False
+                BtnCxsh.Visible = False
             End If
         End Set
     End Property
@@ -834,6 +836,7 @@ Public Class frmyw_scrkdhd_find
     Private Sub btnprn_mult_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnprn_mult.Click
         Dim frm As New Frmprndj_mult("生产到货单")
         frm.ShowDialog()
+        frm.Dispose()
 
     End Sub
 
@@ -848,7 +851,7 @@ Public Class frmyw_scrkdhd_find
                 fr = New frmyw_scrkdhd(True)
                 ' Stops at the first document that fails. Documents approved before it stay
                 ' approved, and the grid is refreshed either way.
-                If fr.DJ_SH(tmp_id(i), True, True, True) = False Then Exit For
+                If fr.DJ_SH(tmp_id(i), True, True, True) = False Then fr.Dispose() : Exit For
                 fr.Dispose()
             Next
             Find_sp("sql")
@@ -867,7 +870,7 @@ Public Class frmyw_scrkdhd_find
                 Dim fr As frmyw_scrkdhd
                 fr = New frmyw_scrkdhd(True)
                 ' Stops at the first failure. Earlier reversals are kept.
-                If fr.DJ_CxSH(tmp_id(i), False) = False Then Exit For
+                If fr.DJ_CxSH(tmp_id(i), False) = False Then fr.Dispose() : Exit For
                 fr.Dispose()
             Next
             Find_sp("sql")
