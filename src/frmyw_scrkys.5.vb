@@ -327,15 +327,15 @@ Partial Public Class frmyw_scrkys
             ' Approval runs through DJ_SH only after Commit, outside this transaction. If it
             ' fails, the slip stays stored as saved and the function still returns "".
             Tr_Flag = False
+            ' After a save, this form treats the slip as existing, so the next save takes the edit
+            ' branch, even when the approval below fails.
+            Sou_djbh = TxtDjbh.Text
 
             '如果单据已经审核，则需要进行DO操作
             If MyZB_Struct_S.Already_SH_Flag = True Then
                 If DJ_SH(MyZB_Struct_S.Djbh, False, False, False) = False Then Save_dj = "" : Exit Function
             End If
             Me.Cursor = Cursors.Default
-            ' After a save, this form treats the slip as existing, so the next save takes the edit
-            ' branch.
-            Sou_djbh = TxtDjbh.Text
             MsgBox("保存操作完成！" & vbCrLf & vbCrLf & "单据编号:" & TxtDjbh.Text, MsgBoxStyle.OkOnly)
 
             If MsgBox("您现在要打印当前单据吗？", MsgBoxStyle.YesNo, Nothing) = MsgBoxResult.Yes Then
@@ -422,7 +422,9 @@ Partial Public Class frmyw_scrkys
         If Frm_In.Top + Frm_In.Height > Screen.PrimaryScreen.Bounds.Height Then
             Frm_In.Top = Screen.PrimaryScreen.Bounds.Height - Frm_In.Height - 50
         End If
-        If Frm_In.ShowDialog() <> Windows.Forms.DialogResult.OK Then
+        Dim Dlg_Result As Windows.Forms.DialogResult = Frm_In.ShowDialog()
+        Frm_In.Dispose()
+        If Dlg_Result <> Windows.Forms.DialogResult.OK Then
             Exit Sub
         End If
         '数据表格中增加行
