@@ -96,6 +96,8 @@ Public Class frmyw_scrkys_find
                 btndj_cxzf.Visible = False
                 btndj_zf.Visible = False
                 BtnChg.Visible = False
+                BtnDjsh.Visible = False
+                BtnCxsh.Visible = False
             End If
 
         End Set
@@ -775,6 +777,7 @@ Public Class frmyw_scrkys_find
     Private Sub btnprn_mult_Click(sender As Object, e As EventArgs) Handles btnprn_mult.Click
         Dim FPrn_Mult_dj As New Frmprndj_mult("生产验收单")
         FPrn_Mult_dj.ShowDialog()
+        FPrn_Mult_dj.Dispose()
     End Sub
 
     Private Sub BtnDjsh_Click(sender As Object, e As EventArgs) Handles BtnDjsh.Click
@@ -789,6 +792,7 @@ Public Class frmyw_scrkys_find
                 ' Stops at the first document that fails, leaving later documents unchanged. The
                 ' grid is refreshed in either case.
                 If FBillwindow.DJ_SH(DJBH(i), True, True, True) = False Then
+                    FBillwindow.Dispose()
                     Exit For
                 End If
                 FBillwindow.Dispose()
@@ -810,6 +814,7 @@ Public Class frmyw_scrkys_find
                 ' As with approval, the first failure stops the rest, and then the grid is
                 ' refreshed.
                 If FBillwindow.DJ_CxSH(DJBH(i), False) = False Then
+                    FBillwindow.Dispose()
                     Exit For
                 End If
                 FBillwindow.Dispose()
@@ -839,7 +844,7 @@ Public Class frmyw_scrkys_find
             End If
         Next
         If Chg_Djbz_Window(Select_djbh, "生产验收单") = True Then
-            ' The refresh repeats the last document-mode search, including any filter passed in
+            ' In document mode the refresh repeats the last search, including any filter passed in
             ' from outside.
             If _Outform_in_Sqlstr = "" OrElse Not Optdispmode_dj.Checked Then
                 Find_sp("sql")
