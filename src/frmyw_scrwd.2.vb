@@ -149,7 +149,8 @@ Partial Public Class frmyw_scrwd
 
 #Region "单据打印"
     Public Sub Prn_Dj(Optional ByVal _PrinterName As String = "", Optional ByVal _Edit_Flag As Boolean = False, Optional ByVal _FrxFilename As String = "")
-        Dim frm As frmprndj
+        Dim frm As frmprndj = Nothing
+        Dim rpt As FastReport.Report = Nothing
         Try
             frm = New frmprndj(DGV, LOC_Str_PrnFile_Scrwd, "生产任务单") '传入打印文件名
             ' The dialog appears only for a plain print. Design mode or a given printer name skips
@@ -158,6 +159,7 @@ Partial Public Class frmyw_scrwd
                 If frm.ShowDialog <> Windows.Forms.DialogResult.OK Then Exit Sub
                 If frm.chkpic.Checked = True Then cpbh_set_picpath_to_DGV(DGV, True)
             Else
+                frm.Dispose()
                 frm = Nothing
             End If
             Dim ds As New DataSet
@@ -192,7 +194,7 @@ Partial Public Class frmyw_scrwd
             Dt_Add_ColAndVal_Str(dtdjhz, "数量合计", LBhjsl.Text)                                            '合计数量
             Dt_Add_ColAndVal_Str(dtdjhz, "数量合计2", DGV_SL2_hj(DGV).ToString(OC_format_Num))
             Prn_Fill_Dgv_To_DataTable(dtdjmx, DGV, LOC_Int_Prn_Emp_Row <> 0, "产品编号") '明细记录
-            Dim rpt As FastReport.Report = New FastReport.Report()
+            rpt = New FastReport.Report()
             rpt.RegisterData(ds)
             ' FastReport's own print dialog is turned off because printer and copies come from frm
             ' or _PrinterName.
@@ -221,6 +223,9 @@ Partial Public Class frmyw_scrwd
             End If
         Catch ex As Exception
             MessageBox.Show("打印失败！" & vbCrLf & ex.Message)
+        Finally
+            If Not IsNothing(rpt) Then rpt.Dispose()
+            If Not IsNothing(frm) Then frm.Dispose()
         End Try
     End Sub
 #End Region
