@@ -347,6 +347,9 @@ Partial Public Class frmyw_scrwd
 
             CNmain.Commit()
             Trans = False
+            ' From here on, a second save of this form is treated as a change to this order, not a
+            ' new one, even when the approval below fails.
+            Sou_djbh = TxtDjbh.Text
 
             ' Approval runs only after the save has committed, in its own transaction. If it
             ' fails, the order stays saved but unapproved, and the method still returns "".
@@ -363,9 +366,6 @@ Partial Public Class frmyw_scrwd
             End If
             Cursor = Cursors.Default
 
-            ' From here on, a second save of this form is treated as a change to this order, not a
-            ' new one.
-            Sou_djbh = TxtDjbh.Text
             MsgBox("保存操作完成！" & vbCrLf & vbCrLf & "单据编号:" & TxtDjbh.Text)
 
             If MsgBox("您现在要打印当前单据吗？", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
@@ -452,7 +452,9 @@ Partial Public Class frmyw_scrwd
             frmDaoru.Top = Screen.PrimaryScreen.Bounds.Height - frmDaoru.Height - 50
         End If
 
-        If Not frmDaoru.ShowDialog() = Windows.Forms.DialogResult.OK Then Exit Sub
+        Dim Dlg_Result As Windows.Forms.DialogResult = frmDaoru.ShowDialog()
+        frmDaoru.Dispose()
+        If Not Dlg_Result = Windows.Forms.DialogResult.OK Then Exit Sub
         导入增加行(If(DGV.CurrentRow Is Nothing, 0, DGV.CurrentRow.Index), Mydata, True)
 
     End Sub
