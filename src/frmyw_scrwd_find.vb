@@ -37,8 +37,8 @@ Public Class frmyw_scrwd_find
         End Set
     End Property
     Private Sub UC_find_windows_sp1_Resize(sender As Object, e As EventArgs) Handles UC_find_windows_sp1.Resize
-        ' Keeps the search panel tall enough to show the whole product filter after it resizes.
-        Pan_find.Height = UC_find_windows_sp1.Height + UC_find_windows_sp1.Top
+        ' Keeps the search panel tall enough to show the whole product filter after it resizes, while it is shown.
+        If UC_find_windows_sp1.Visible Then Pan_find.Height = UC_find_windows_sp1.Height + UC_find_windows_sp1.Top
     End Sub
     ''' <summary>
     ''' The search panel's height follows the product filter control only while that control is
@@ -106,6 +106,8 @@ Public Class frmyw_scrwd_find
                 btndj_cxzf.Visible = False
                 btndj_zf.Visible = False
                 BtnChg.Visible = False
+                BtnDjsh.Visible = False
+                BtnCxsh.Visible = False
             End If
         End Set
     End Property
@@ -870,6 +872,7 @@ Public Class frmyw_scrwd_find
     Private Sub btnprn_mult_Click(sender As Object, e As EventArgs) Handles btnprn_mult.Click
         Dim frm As New Frmprndj_mult("生产任务单")
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub BtnDjsh_Click(sender As Object, e As EventArgs) Handles BtnDjsh.Click
@@ -882,6 +885,7 @@ Public Class frmyw_scrwd_find
                 ' The loop stops at the first order that fails to audit. The orders before it stay
                 ' audited, and the list is refreshed either way.
                 If Not mydj.DJ_SH(djbhArr(i), True, True) Then
+                    mydj.Dispose()
                     Exit For
                 End If
                 mydj.Dispose()
@@ -903,6 +907,7 @@ Public Class frmyw_scrwd_find
                 ' The loop stops at the first order whose audit cannot be undone. The list is
                 ' refreshed either way.
                 If Not mydj.DJ_CxSH(djbhArr(i), False) Then
+                    mydj.Dispose()
                     Exit For
                 End If
                 mydj.Dispose()
@@ -930,8 +935,12 @@ Public Class frmyw_scrwd_find
         End If
         myfm.BtnLb_GEt.Visible = False
 
-        If myfm.ShowDialog = System.Windows.Forms.DialogResult.Cancel Then Exit Sub
+        If myfm.ShowDialog = System.Windows.Forms.DialogResult.Cancel Then
+            myfm.Dispose()
+            Exit Sub
+        End If
         Dim gxmc As String = myfm.cmblb.Text
+        myfm.Dispose()
         Dim hasval As Boolean = False
         ' Walks from the last row up, so RemoveAt never shifts a row not yet visited.
         For i As Integer = DGV.Rows.Count - 1 To 0 Step -1
@@ -981,7 +990,9 @@ Public Class frmyw_scrwd_find
         If Not Check_Btn_Allow() Then Exit Sub
         If Not Ret_djbh() Then Exit Sub
         '检查有没有结账
-        If Not Mdl_公共子程序.Check_JZ_Date(Select_rq(0)) Then Exit Sub
+        For i As Integer = 0 To Select_rq.GetUpperBound(0)
+            If Not Mdl_公共子程序.Check_JZ_Date(Select_rq(i)) Then Exit Sub
+        Next
         If Chg_DjZT_Window(Select_djbh, "生产任务单") Then
 
             If _Outform_in_Sqlstr = "" OrElse Not Optdispmode_dj.Checked Then
