@@ -167,8 +167,10 @@ Partial Public Class frmyw_wjgckd
     End Sub
 
     Public Sub Prn_Dj(Optional ByVal _PrinterName As String = "", Optional ByVal _Edit_Flag As Boolean = False, Optional ByVal _FrxFilename As String = "")
+        Dim frmprndj As frmprndj = Nothing
+        Dim FRP As Report = Nothing
         Try
-            Dim frmprndj As New frmprndj(DGV, Mdl_全局变量.LOC_Str_PrnFile_Wjgckd, "外加工出库单")
+            frmprndj = New frmprndj(DGV, Mdl_全局变量.LOC_Str_PrnFile_Wjgckd, "外加工出库单")
 
             ' The print dialog appears only for a normal print with no printer given; in edit mode
             ' or with a printer name, frmprndj is Nothing and is not used further.
@@ -181,6 +183,7 @@ Partial Public Class frmyw_wjgckd
                     End If
                 End If
             Else
+                frmprndj.Dispose()
                 frmprndj = Nothing
             End If
 
@@ -236,7 +239,7 @@ Partial Public Class frmyw_wjgckd
             '单据明细
             Prn_Fill_Dgv_To_DataTable(dt, DGV, LOC_Int_Prn_Emp_Row <> 0, "产品编号")
 
-            Dim FRP As New Report
+            FRP = New Report
 
             FRP.RegisterData(DS)
 
@@ -267,6 +270,9 @@ Partial Public Class frmyw_wjgckd
 
         Catch ex As Exception
             MessageBox.Show("打印失败！" & vbCrLf & ex.Message)
+        Finally
+            If Not IsNothing(FRP) Then FRP.Dispose()
+            If Not IsNothing(frmprndj) Then frmprndj.Dispose()
         End Try
 
     End Sub
