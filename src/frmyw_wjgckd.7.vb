@@ -247,6 +247,7 @@ Partial Public Class frmyw_wjgckd
                 End If
             End If
         Next
+        Call Re_Cmp_HjVal()
     End Sub
 
     Private Sub 以对话框方式录入便于条形码扫描操作ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 以对话框方式录入便于条形码扫描操作ToolStripMenuItem.Click
