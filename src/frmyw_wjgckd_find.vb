@@ -115,6 +115,8 @@ Public Class frmyw_wjgckd_find
                 btndj_cxzf.Visible = False
                 btndj_zf.Visible = False
                 BtnChg.Visible = False
+                BtnDjsh.Visible = False
+                BtnCxsh.Visible = False
             End If
 
         End Set
@@ -863,6 +865,7 @@ Public Class frmyw_wjgckd_find
     Private Sub btnprn_mult_Click(sender As Object, e As EventArgs) Handles btnprn_mult.Click
         Dim ff As New Frmprndj_mult("外加工出库单")
         ff.ShowDialog()
+        ff.Dispose()
     End Sub
 
     Private Sub BtnDjsh_Click(sender As Object, e As EventArgs) Handles BtnDjsh.Click
@@ -877,6 +880,7 @@ Public Class frmyw_wjgckd_find
                 Dim ff As New frmyw_wjgckd(True)
 
                 If ff.DJ_SH(djbh(i), True, True, True) = False Then
+                    ff.Dispose()
                     Exit For
                 End If
 
@@ -903,6 +907,7 @@ Public Class frmyw_wjgckd_find
             For i As Integer = 0 To djbh.GetUpperBound(0)
                 Dim ff As New frmyw_wjgckd(True)
                 If ff.DJ_CxSH(djbh(i), False) = False Then
+                    ff.Dispose()
                     Exit For
                 End If
 
