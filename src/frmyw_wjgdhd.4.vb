@@ -55,9 +55,11 @@ Partial Public Class frmyw_wjgdhd
             LBhjsl.Text = OC_DbFiledVal_Ret_DecimalVal(Dr("合计数量")).ToString(OC_format_Num)
             lbhjzl.Text = OC_DbFiledVal_Ret_DecimalVal(Dr("合计重量")).ToString(OC_format_Num)
 
-            ' Sou_Dj_Sh_Flag and Sou_Dj_ZF_Flag are not reset here, so they keep the values from
-            ' the previous load.
+            ' In copy mode Sou_Dj_Sh_Flag and Sou_Dj_ZF_Flag are reset, since the copy is a new
+            ' unapproved draft.
             If Copy_Flag Then
+                Sou_Dj_Sh_Flag = False
+                Sou_Dj_ZF_Flag = False
                 Me.Dj_Sh_Flag = False
                 Me.Dj_ZF_Flag = False
             Else
@@ -126,11 +128,8 @@ Partial Public Class frmyw_wjgdhd
             ' Runs on every exit, including failed loads, so the totals always follow the grid.
             Re_Cmp_HjVal()
 
-            ' The button is shown only for an approved, non-voided source; this code never hides
-            ' it.
-            If Me.Sou_Dj_Sh_Flag And Not Me.Sou_Dj_ZF_Flag Then
-                btncreat_wjgysd.Visible = True
-            End If
+            ' The button is shown only for an approved, non-voided source and hidden otherwise.
+            btncreat_wjgysd.Visible = Me.Sou_Dj_Sh_Flag And Not Me.Sou_Dj_ZF_Flag
         End Try
     End Function
 
@@ -148,7 +147,8 @@ Partial Public Class frmyw_wjgdhd
     ''' opens the given template in the designer.
     ''' </summary>
     Public Sub Prn_Dj(Optional ByVal _PrinterName As String = "", Optional _Edit_Flag As Boolean = False, Optional _FrxFilename As String = "")
-        Dim Frm_prnset As frmprndj
+        Dim Frm_prnset As frmprndj = Nothing
+        Dim Report As FastReport.Report = Nothing
         Try
             Frm_prnset = New frmprndj(Me.DGV, LOC_Str_PrnFile_wjgdhd, "外加工到货单")
             If _Edit_Flag = False And _PrinterName = "" Then
@@ -158,6 +158,7 @@ Partial Public Class frmyw_wjgdhd
                     cpbh_set_picpath_to_DGV(Me.DGV, True)   '设置产品编号为答单据明细中
                 End If
             Else
+                Frm_prnset.Dispose()
                 Frm_prnset = Nothing
             End If
 
@@ -196,7 +197,7 @@ Partial Public Class frmyw_wjgdhd
             Dt_Add_ColAndVal_Str(Dt_Dj, "数量合计", LBhjsl.Text)
 
             Prn_Fill_Dgv_To_DataTable(Dt_Dj_Mx, Me.DGV, (LOC_Int_Prn_Emp_Row <> 0), "产品编号")
-            Dim Report As New FastReport.Report
+            Report = New FastReport.Report
             Report.RegisterData(Dst)
             Report.PrintSettings.ShowDialog = False
             If _Edit_Flag = True Then
@@ -223,6 +224,9 @@ Partial Public Class frmyw_wjgdhd
             End If
         Catch ex As Exception
             MessageBox.Show("打印失败！" & vbCrLf & ex.Message)
+        Finally
+            If Report IsNot Nothing Then Report.Dispose()
+            If Frm_prnset IsNot Nothing Then Frm_prnset.Dispose()
         End Try
     End Sub
 
@@ -419,10 +423,9 @@ Partial Public Class frmyw_wjgdhd
                 End If
             End If
 
-            If Dj_Do(Djbh, Check_FKC_Flag) = False Then Return False
-
             CNmain.BeginTransaction()
             Trans_Flag = True
+            If Dj_Do(Djbh, Check_FKC_Flag) = False Then Return False
             If Ywdj_Set_State(Djbh, "外加工到货单", "已审核", True) = False Then Return False
             If Dj_Operation_History_Add("外加工到货单", Djbh, "审核单据", "") = False Then Return False
 
