@@ -111,6 +111,8 @@ Public Class frmyw_wjgdhd_find
                 btndj_cxzf.Visible = False
                 btndj_zf.Visible = False
                 BtnChg.Visible = False
+                BtnDjsh.Visible = False
+                BtnCxsh.Visible = False
             End If
         End Set
     End Property
@@ -803,6 +805,7 @@ Public Class frmyw_wjgdhd_find
     Private Sub btnprn_mult_Click(sender As Object, e As EventArgs) Handles btnprn_mult.Click
         Dim frm_prn As New Frmprndj_mult("外加工到货单")
         frm_prn.ShowDialog()
+        frm_prn.Dispose()
     End Sub
 
     Private Sub BtnDjsh_Click(sender As Object, e As EventArgs) Handles BtnDjsh.Click
@@ -816,7 +819,7 @@ Public Class frmyw_wjgdhd_find
             ' but the grid is refreshed either way.
             For i = 0 To r.GetUpperBound(0)
                 Dim Frm_cgdh As New frmyw_wjgdhd(True)
-                If Frm_cgdh.DJ_SH(r(i), True, True, True) = False Then Exit For
+                If Frm_cgdh.DJ_SH(r(i), True, True, True) = False Then Frm_cgdh.Dispose() : Exit For
                 Frm_cgdh.Dispose()
             Next
             Find_sp("sql")
@@ -834,7 +837,7 @@ Public Class frmyw_wjgdhd_find
                 Dim Frm_pfsh As New frmyw_wjgdhd(True)
                 ' Stops at the first slip whose approval cannot be undone. Slips after it are left
                 ' unprocessed.
-                If Frm_pfsh.DJ_CxSH(r(i), False) = False Then Exit For
+                If Frm_pfsh.DJ_CxSH(r(i), False) = False Then Frm_pfsh.Dispose() : Exit For
                 Frm_pfsh.Dispose()
             Next
             Find_sp("sql")
