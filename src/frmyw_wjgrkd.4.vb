@@ -159,8 +159,8 @@ Partial Public Class frmyw_wjgrkd
     Sub Prn_Dj(Optional _PrinterName As String = "",
                Optional _Edit_Flag As Boolean = False,
                Optional ByVal _FrxFilename As String = "")
-        Dim prndlg As frmprndj
-        Dim report1 As FastReport.Report
+        Dim prndlg As frmprndj = Nothing
+        Dim report1 As FastReport.Report = Nothing
         Dim Dst As DataSet
         Dim Dt_DjHz As DataTable
         Dim Dt_Gsxx As DataTable
@@ -181,6 +181,7 @@ Partial Public Class frmyw_wjgrkd
                     cpbh_set_picpath_to_DGV(DGV, True)
                 End If
             Else
+                prndlg.Dispose()
                 prndlg = Nothing
             End If
 
@@ -264,6 +265,9 @@ Partial Public Class frmyw_wjgrkd
 
         Catch ex As Exception
             MessageBox.Show("打印失败！" & vbCrLf & ex.Message)
+        Finally
+            If prndlg IsNot Nothing Then prndlg.Dispose()
+            If report1 IsNot Nothing Then report1.Dispose()
         End Try
     End Sub
 
@@ -328,7 +332,7 @@ Partial Public Class frmyw_wjgrkd
 
             Dim DGV_ValidFlag As Boolean = False
             For Each ROW As DataGridViewRow In DGV.Rows
-                Dim Djbh As String = ROW.Cells("产品编号").Value.ToString
+                Dim Djbh As String = Convert.ToString(ROW.Cells("产品编号").Value)
                 Dim NumVal As Decimal = 0
                 ' A row with a blank product, such as the grid's trailing new row, is skipped and
                 ' not validated.
