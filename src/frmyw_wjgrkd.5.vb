@@ -59,7 +59,7 @@ Partial Public Class frmyw_wjgrkd
                 Else
                     Sp.Kcdtb_Arr(I).Cbdj = frm.Dj(I) + frm.CbDj(I)
                 End If
-                Sp.Kcdtb_Arr(I).Cbje = Sp.Kcdtb_Arr(I).Cbdj * frm.SL(I)
+                Sp.Kcdtb_Arr(I).Cbje = Sp.Kcdtb_Arr(I).Cbdj * Lngsl
                 Sp.Kcdtb_Arr(I).Gh = frm.Ret_ZDR
                 Sp.Kcdtb_Arr(I).Jqbh = frm.Ret_Jqbh
                 Sp.Kcdtb_Arr(I).PC = frm.PC(I)
