@@ -107,6 +107,8 @@ Public Class frmyw_wjgrkd_find
                 btndj_cxzf.Visible = False
                 btndj_zf.Visible = False
                 BtnChg.Visible = False
+                BtnDjsh.Visible = False
+                BtnCxsh.Visible = False
             End If
 
         End Set
@@ -745,6 +747,7 @@ Public Class frmyw_wjgrkd_find
     Private Sub btnprn_mult_Click(sender As Object, e As EventArgs) Handles btnprn_mult.Click
         Dim FRM As New Frmprndj_mult("外加工入库单")
         FRM.ShowDialog()
+        FRM.Dispose()
     End Sub
 
     Private Sub BtnDjsh_Click(sender As Object, e As EventArgs) Handles BtnDjsh.Click
@@ -757,6 +760,7 @@ Public Class frmyw_wjgrkd_find
                 ' The loop stops at the first voucher that fails approval. The vouchers after it
                 ' are left untouched, but the list is refreshed either way.
                 If Not frm.DJ_SH(select_billnos(i), True, True, True) Then
+                    frm.Dispose()
                     Exit For
                 End If
                 frm.Dispose()
@@ -779,6 +783,7 @@ Public Class frmyw_wjgrkd_find
                 ' The loop stops at the first voucher whose approval cannot be undone. The rest
                 ' are left as they were.
                 If Not frm.DJ_CxSH(select_billnos(i), False) Then
+                    frm.Dispose()
                     Exit For
                 End If
                 frm.Dispose()
