@@ -197,8 +197,10 @@ Partial Public Class frmyw_wjgys
     Public Sub Prn_Dj(Optional ByVal _PrinterName As String = "", Optional ByVal _Edit_Flag As Boolean = False, Optional ByVal _FrxFilename As String = "")
         '打印单据
 
+        Dim FDJ As frmprndj = Nothing
+        Dim rp As FastReport.Report = Nothing
         Try
-            Dim FDJ As New frmprndj(Me.DGV, LOC_Str_PrnFile_wjgys, "外加工验收单")
+            FDJ = New frmprndj(Me.DGV, LOC_Str_PrnFile_wjgys, "外加工验收单")
             ' The print dialog appears only for a normal print. Design mode and printing to a
             ' named printer skip it.
             If Not _Edit_Flag And _PrinterName = "" Then
@@ -209,6 +211,7 @@ Partial Public Class frmyw_wjgys
             Else
                 ' FDJ is used later only when no printer name is given outside design mode, which
                 ' is the case where the dialog ran.
+                FDJ.Dispose()
                 FDJ = Nothing
             End If
 
@@ -263,7 +266,7 @@ Partial Public Class frmyw_wjgys
             '===========
             '填充单据明细信息 
             Call Prn_Fill_Dgv_To_DataTable(DT_MX, Me.DGV, LOC_Int_Prn_Emp_Row <> 0, "产品编号")
-            Dim rp = New FastReport.Report()
+            rp = New FastReport.Report()
             rp.RegisterData(DS)
             ' FastReport's own printer dialog is suppressed because the printer comes from this
             ' form's dialog or from the argument.
@@ -296,6 +299,9 @@ Partial Public Class frmyw_wjgys
 
         Catch ex As Exception
             MessageBox.Show("打印失败！" & vbCrLf & ex.Message)
+        Finally
+            If FDJ IsNot Nothing Then FDJ.Dispose()
+            If rp IsNot Nothing Then rp.Dispose()
         End Try
     End Sub
 
