@@ -118,6 +118,8 @@ Public Class frmyw_wjgys_find
                 btndj_cxzf.Visible = False
                 btndj_zf.Visible = False
                 BtnChg.Visible = False
+                BtnDjsh.Visible = False
+                BtnCxsh.Visible = False
             End If
         End Set
     End Property
@@ -833,6 +835,7 @@ Public Class frmyw_wjgys_find
 
         Dim frmD As New Frmprndj_mult("外加工验收单")
         frmD.ShowDialog()
+        frmD.Dispose()
 
     End Sub
 
@@ -846,7 +849,7 @@ Public Class frmyw_wjgys_find
                 Dim frmDJ As New frmyw_wjgys(True)
                 ' Stops at the first receipt that fails to approve. Receipts already approved stay
                 ' approved, and the list is still refreshed.
-                If Not frmDJ.DJ_SH(Djbhs(n), True, True, True) Then Exit For
+                If Not frmDJ.DJ_SH(Djbhs(n), True, True, True) Then frmDJ.Dispose() : Exit For
                 frmDJ.Dispose()
             Next
             Call Find_sp("sql")
@@ -869,7 +872,7 @@ Public Class frmyw_wjgys_find
                 Dim frmDJ As New frmyw_wjgys(True)
                 ' Stops at the first receipt whose approval cannot be revoked. Earlier ones stay
                 ' revoked, and the list is still refreshed.
-                If Not frmDJ.DJ_CxSH(Djbhs(n), False) Then Exit For
+                If Not frmDJ.DJ_CxSH(Djbhs(n), False) Then frmDJ.Dispose() : Exit For
                 frmDJ.Dispose()
 
             Next
