@@ -36,6 +36,8 @@ Partial Public Class frmyw_wtwjgd
                     Return False
                 End If
             End If
+            CNmain.BeginTransaction()
+            LOC_Trans_STATUS = True
             If Ywdj_Set_State(Djbh, "委托外加工单", "已审核", True) = False Then Return False
             If Dj_Operation_History_Add("委托外加工单", Djbh, "审核单据", "") = False Then Return False
             CNmain.Commit()
@@ -80,6 +82,8 @@ Partial Public Class frmyw_wtwjgd
                     Return False
                 End If
             End If
+            CNmain.BeginTransaction()
+            LOC_Trans_STATUS = True
             If Ywdj_Set_State(Djbh, "委托外加工单", "已审核", False) = False Then Return False
             If Dj_Operation_History_Add("委托外加工单", Djbh, "撤消审核", "") = False Then Return False
 
@@ -351,7 +355,9 @@ Partial Public Class frmyw_wtwjgd
         If frm.Top + frm.Height > Screen.PrimaryScreen.Bounds.Height Then
             frm.Top = Screen.PrimaryScreen.Bounds.Height - frm.Height - 50
         End If
-        If frm.ShowDialog <> Windows.Forms.DialogResult.OK Then
+        Dim Dlg_Result As Windows.Forms.DialogResult = frm.ShowDialog
+        frm.Dispose()
+        If Dlg_Result <> Windows.Forms.DialogResult.OK Then
             Exit Sub
         End If
         ' Import starts at the current row.
