@@ -114,6 +114,8 @@ Public Class frmyw_wtwjgd_find
                 btndj_cxzf.Visible = False
                 btndj_zf.Visible = False
                 BtnChg.Visible = False
+                BtnDjsh.Visible = False
+                BtnCxsh.Visible = False
             End If
         End Set
     End Property
@@ -783,6 +785,7 @@ Public Class frmyw_wtwjgd_find
     Private Sub btnprn_mult_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnprn_mult.Click
         Dim Fom_prn_mult As New Frmprndj_mult("委托外加工单")
         Fom_prn_mult.ShowDialog()
+        Fom_prn_mult.Dispose()
     End Sub
 
     Private Sub BtnDjsh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDjsh.Click
@@ -798,6 +801,7 @@ Public Class frmyw_wtwjgd_find
                 Dim D_G_Fom As New frmyw_wtwjgd(True)
 
                 If D_G_Fom.DJ_SH(djbh_arr(i), True, True) = False Then
+                    D_G_Fom.Dispose()
                     Exit For
                 End If
                 D_G_Fom.Dispose()
@@ -820,6 +824,7 @@ Public Class frmyw_wtwjgd_find
                 Dim D_G_Fom As New frmyw_wtwjgd(True)
 
                 If D_G_Fom.DJ_CxSH(djbh_arr(i), False) = False Then
+                    D_G_Fom.Dispose()
                     Exit For
                 End If
                 D_G_Fom.Dispose()
