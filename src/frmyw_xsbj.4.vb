@@ -216,7 +216,7 @@ Partial Public Class frmyw_xsbj
     ''' </summary>
     Public Sub Prn_Dj(Optional _PrinterName As String = "", Optional _Edit_Flag As Boolean = False, Optional _FrxFilename As String = "")
         Dim mydjds As Data.DataSet, DtDjsj As Data.DataTable, DtKhxx As Data.DataTable, DtGsxx As Data.DataTable
-        Dim DtMxjl As Data.DataTable, Frm_prndj As frmprndj
+        Dim DtMxjl As Data.DataTable, Frm_prndj As frmprndj = Nothing, FReport1 As Report = Nothing
 
         Try
             Frm_prndj = New frmprndj(Me.DGV, LOC_Str_PrnFile_Xsbj, "销售报价")
@@ -231,6 +231,7 @@ Partial Public Class frmyw_xsbj
             Else
                 ' Outside dialog mode the dialog object is dropped. Later code reads it only when
                 ' _PrinterName is empty and not editing.
+                Frm_prndj.Dispose()
                 Frm_prndj = Nothing
             End If
 
@@ -290,7 +291,7 @@ Partial Public Class frmyw_xsbj
 
             Call Prn_Fill_Dgv_To_DataTable(DtMxjl, Me.DGV, LOC_Int_Prn_Emp_Row <> 0, "产品编号")
 
-            Dim FReport1 As New Report
+            FReport1 = New Report
 
             FReport1.RegisterData(mydjds)
             FReport1.PrintSettings.ShowDialog = False
@@ -319,6 +320,9 @@ Partial Public Class frmyw_xsbj
             End If
         Catch ex As Exception
             MessageBox.Show("打印失败！" & vbCrLf & ex.Message)
+        Finally
+            If Not IsNothing(FReport1) Then FReport1.Dispose()
+            If Not IsNothing(Frm_prndj) Then Frm_prndj.Dispose()
         End Try
     End Sub
     Private Sub Btnclose_Click(sender As Object, e As EventArgs) Handles Btnclose.Click
