@@ -40,7 +40,7 @@ Partial Public Class frmyw_xsckd
                 Dim Chk_Sl() As Decimal = ckd.SL
                 Dim UpLimit As Integer = ckd.DDbh.GetUpperBound(0)
                 ' The order quantity check runs only when stock checking is requested.
-                If Ywdj_SH_Check_DD(Dj_TH_Flag, "销售出库单", "销售订单", DDbh, Chk_Spbh, Chk_Sl) = False Then
+                If Ywdj_SH_Check_DD(ckd.Ret_TH_Flag, "销售出库单", "销售订单", DDbh, Chk_Spbh, Chk_Sl) = False Then
                     Return False
                 End If
             End If
@@ -203,10 +203,10 @@ Partial Public Class frmyw_xsckd
             CNmain.BeginTransaction()
             Dj_CXZF = True '标志事务开始
             If Yshflag Then
-                If Dj_Do(Djbh, "撤消作废", True) = False Then Return False
+                If Dj_Do(Djbh, "撤消作废", True) = False Then CNmain.Rollback() : Return False
             End If
-            If Ywdj_Set_State(Djbh, "销售出库单", "作废", False) = False Then Return False
-            If Dj_Operation_History_Add("销售出库单", Djbh, "撤消作废", "") = False Then Return False
+            If Ywdj_Set_State(Djbh, "销售出库单", "作废", False) = False Then CNmain.Rollback() : Return False
+            If Dj_Operation_History_Add("销售出库单", Djbh, "撤消作废", "") = False Then CNmain.Rollback() : Return False
             If Dj_CXZF Then CNmain.Commit()
             Dj_CXZF = False '标志事务完成或未使用
             Return True
@@ -227,7 +227,7 @@ Partial Public Class frmyw_xsckd
         Dim dr As OleDb.OleDbDataReader = Nothing
         ' The function's own name serves as the flag for a started transaction. It is set only
         ' after BeginTransaction and cleared only after Commit, so a rollback runs only between
-        ' those two points.
+        ' those two points. Return False clears it too, so those returns roll back first.
         DJ_SH = False '数据库事务使用标志
         Try
             If OC_Check_Ygqx("销售出库单_存为正式单", True, "") = False Then Return False
@@ -243,11 +243,11 @@ Partial Public Class frmyw_xsckd
             End If
             CNmain.BeginTransaction()
             DJ_SH = True '标志事务开始
-            If Dj_Do(Djbh, "单据审核", Check_FKC_Flag) = False Then Return False
+            If Dj_Do(Djbh, "单据审核", Check_FKC_Flag) = False Then CNmain.Rollback() : Return False
 
 
-            If Ywdj_Set_State(Djbh, "销售出库单", "已审核", True) = False Then Return False
-            If Dj_Operation_History_Add("销售出库单", Djbh, "审核单据", "") = False Then Return False
+            If Ywdj_Set_State(Djbh, "销售出库单", "已审核", True) = False Then CNmain.Rollback() : Return False
+            If Dj_Operation_History_Add("销售出库单", Djbh, "审核单据", "") = False Then CNmain.Rollback() : Return False
             CNmain.Commit() '提交事务
             DJ_SH = False '标志事务完成
             Return True
@@ -284,9 +284,9 @@ Partial Public Class frmyw_xsckd
             End If
             CNmain.BeginTransaction()
             DJ_CxSH = True '标志事务开始
-            If Dj_UnDo(Djbh, "撤消审核") = False Then Return False
-            If Ywdj_Set_State(Djbh, "销售出库单", "已审核", False) = False Then Return False
-            If Dj_Operation_History_Add("销售出库单", Djbh, "撤消审核", "") = False Then Return False
+            If Dj_UnDo(Djbh, "撤消审核") = False Then CNmain.Rollback() : Return False
+            If Ywdj_Set_State(Djbh, "销售出库单", "已审核", False) = False Then CNmain.Rollback() : Return False
+            If Dj_Operation_History_Add("销售出库单", Djbh, "撤消审核", "") = False Then CNmain.Rollback() : Return False
             CNmain.Commit() '提交事务
             DJ_CxSH = False '标志事务完成
             Return True
