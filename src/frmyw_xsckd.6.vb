@@ -124,7 +124,7 @@ Partial Public Class frmyw_xsckd
                     Call Sp.Xlh_Chg_djbh(Sou_djbh, TxtDjbh.Text)
                 End If
                 '========================================
-                If Not Ywdj_Del(New String() {TxtDjbh.Text}, "销售出库单", True, False, False) Then Return ""
+                If Not Ywdj_Del(New String() {Sou_djbh}, "销售出库单", True, False, False) Then Return ""
             Else
                 '=======================================================================================
                 '增加
@@ -355,7 +355,9 @@ Partial Public Class frmyw_xsckd
             Frm.Top = Screen.PrimaryScreen.Bounds.Height - Frm.Height - 50
         End If
         ' Any result other than OK leaves the grid unchanged.
-        If Frm.ShowDialog <> Windows.Forms.DialogResult.OK Then
+        Dim res As Windows.Forms.DialogResult = Frm.ShowDialog
+        Frm.Dispose()
+        If res <> Windows.Forms.DialogResult.OK Then
             Exit Sub
         End If
         导入增加行(DGV.CurrentRow.Index, My_Data_In, True)
