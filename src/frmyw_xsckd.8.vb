@@ -38,6 +38,7 @@ Partial Public Class frmyw_xsckd
                 End If
             End If
         Next
+        Re_Cmp_HjVal()
     End Sub
 
     Private Sub 以对话框方式录入便于条形码扫描操作ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 以对话框方式录入便于条形码扫描操作ToolStripMenuItem.Click
@@ -207,7 +208,7 @@ Partial Public Class frmyw_xsckd
     Private Sub 发票管理ToolStripMenuItem_Click(sender As Object, e As EventArgs)
         Dim idarr() As Int64 = Nothing
         Dim iint As Int64 = -1
-        If Me.DGV.SelectedRows Is Nothing Then
+        If Me.DGV.SelectedRows.Count = 0 Then
             '---写入id为空---
             If Me.DGV.CurrentRow Is Nothing Then
                 Exit Sub
@@ -395,11 +396,12 @@ Partial Public Class frmyw_xsckd
         Dim ii As Integer
         ii = 0
         For Each cdr As DataGridViewRow In Me.DGV.Rows
-            ' Every row gets the same quantity and is recomputed; totals are not recomputed here.
+            ' Every row gets the same quantity and is recomputed; the totals follow after the loop.
             cdr.Cells.Item("数量").Value = Tmp_数量
             Re_Cmp_RowVal(ii, "数量")
             ii += 1
         Next
+        Re_Cmp_HjVal()
     End Sub
 
 
