@@ -80,8 +80,8 @@ Partial Public Class frmyw_xsdd
                     Dim Val As String = ""
                     Dim OutputTime As Date
                     If Not IsDBNull(DGV.Rows(e.RowIndex).Cells(e.ColumnIndex).Value) Then Val = OC_DbFiledVal_Ret_StrVal(DGV.Rows(e.RowIndex).Cells(e.ColumnIndex).Value)
-                    ' All spaces are removed before parsing. Empty text stays empty.
-                    Val = Replace(Val, " ", "")
+                    ' Leading and trailing spaces are removed before parsing. Empty text stays empty.
+                    Val = Trim(Val)
                     If Val <> "" Then
                         If IsDate(Val) = False Then
                             MsgBox("您录入的日期格式不对，请检查！" & vbCrLf & "格式范例:" & Now.ToString(OC_format_Date))
