@@ -17,14 +17,17 @@ Partial Public Class frmyw_xsdd
     ''' _FrxFilename opens in the designer. MyFrom is only read in the dialog mode.
     ''' </summary>
     Public Sub Prn_Dj(Optional ByVal _PrinterName As String = "", Optional ByVal _Edit_Flag As Boolean = False, Optional ByVal _FrxFilename As String = "")
+        Dim MyFrom As frmprndj = Nothing
+        Dim f As Report = Nothing
         Try
-            Dim MyFrom As frmprndj = New frmprndj(DGV, LOC_Str_PrnFile_Xsdd, "销售订单")
+            MyFrom = New frmprndj(DGV, LOC_Str_PrnFile_Xsdd, "销售订单")
             If _Edit_Flag = False And _PrinterName = "" Then
                 If MyFrom.ShowDialog() <> vbOK Then Exit Sub
                 ' The dialog can ask for product pictures. Their paths are written into the grid
                 ' so the detail table picks them up.
                 If MyFrom.chkpic.Checked = True Then Call cpbh_set_picpath_to_DGV(DGV, True)
             Else
+                MyFrom.Dispose()
                 MyFrom = Nothing
             End If
             Dim MyDataSet As DataSet
@@ -79,7 +82,6 @@ Partial Public Class frmyw_xsdd
             Dt_Add_ColAndVal_Str(dtdjhz, "发票类型", cmbfplx.Text)
             Call Prn_Fill_Dgv_To_DataTable(dtmx, DGV, LOC_Int_Prn_Emp_Row <> 0, "产品编号")
 
-            Dim f As Report
             f = New Report
             f.RegisterData(MyDataSet)
             f.PrintSettings.ShowDialog = False
@@ -108,6 +110,9 @@ Partial Public Class frmyw_xsdd
             End If
         Catch ex As Exception
             MessageBox.Show("打印失败！" & vbCrLf & ex.Message)
+        Finally
+            If Not IsNothing(f) Then f.Dispose()
+            If Not IsNothing(MyFrom) Then MyFrom.Dispose()
         End Try
     End Sub
 #End Region
