@@ -26,82 +26,86 @@ Partial Public Class frmyw_xsdd
         Dt1.Columns.Add("剩余数", GetType(System.Decimal))
         Dt1.Columns.Add("欠缺数", GetType(System.Decimal))
 
-        For Each Row As DataGridViewRow In DGV.Rows
-            Dim cpbh As String
-            Dim cpmc As String
-            Dim ggxh As String
-            Dim dw As String
-            Dim dqkcs As Decimal
-            Dim sl As Decimal
-            Dim qtdd_ych As Decimal
-            Dim sheng_yu_shu As Decimal
-            Dim qianque_shu As Decimal
-            Dim Get_rows As Boolean
-            Dim Dr As DataRow
+        Try
+            For Each Row As DataGridViewRow In DGV.Rows
+                Dim cpbh As String
+                Dim cpmc As String
+                Dim ggxh As String
+                Dim dw As String
+                Dim dqkcs As Decimal
+                Dim sl As Decimal
+                Dim qtdd_ych As Decimal
+                Dim sheng_yu_shu As Decimal
+                Dim qianque_shu As Decimal
+                Dim Get_rows As Boolean
+                Dim Dr As DataRow
 
-            Dim Sql_str() As String
+                Dim Sql_str() As String
 
-            cpbh = OC_DbFiledVal_Ret_StrVal(Row.Cells("产品编号").Value) '避免数据库中为空纪录，返回一个 空 字符串
-            ' Rows without a product code are skipped, including the empty entry row, so they
-            ' never reach the report.
-            Get_rows = (cpbh = "")
-            If Get_rows Then '过滤掉空行，即没有录入产品数据的空行。
-                Continue For
-            End If
-            cpmc = OC_DbFiledVal_Ret_StrVal(Row.Cells("产品名称").Value) '避免数据库中为空纪录，返回一个 空字符串
+                cpbh = OC_DbFiledVal_Ret_StrVal(Row.Cells("产品编号").Value) '避免数据库中为空纪录，返回一个 空 字符串
+                ' Rows without a product code are skipped, including the empty entry row, so they
+                ' never reach the report.
+                Get_rows = (cpbh = "")
+                If Get_rows Then '过滤掉空行，即没有录入产品数据的空行。
+                    Continue For
+                End If
+                cpmc = OC_DbFiledVal_Ret_StrVal(Row.Cells("产品名称").Value) '避免数据库中为空纪录，返回一个 空字符串
 
-            ggxh = OC_DbFiledVal_Ret_StrVal(Row.Cells("规格型号").Value) '避免数据库中为空纪录，返回一个 空字符串
-            dw = OC_DbFiledVal_Ret_StrVal(Row.Cells("单位").Value)
-            dqkcs = OC_DbFiledVal_Ret_DecimalVal(Row.Cells("总库存数").FormattedValue)  '避免数据库中为空纪录，返回一个 空 decimal为 0
-            qtdd_ych = 0
-            ' This is only the part of this order not yet shipped. Example: quantity 50 with 20
-            ' already shipped needs 30.
-            sl = OC_DbFiledVal_Ret_DecimalVal(Row.Cells("数量").FormattedValue) - OC_DbFiledVal_Ret_DecimalVal(Row.Cells("已销售出库数").FormattedValue)  '避免数据库中为空纪录，返回一个 空 decimal为 0
+                ggxh = OC_DbFiledVal_Ret_StrVal(Row.Cells("规格型号").Value) '避免数据库中为空纪录，返回一个 空字符串
+                dw = OC_DbFiledVal_Ret_StrVal(Row.Cells("单位").Value)
+                dqkcs = OC_DbFiledVal_Ret_DecimalVal(Row.Cells("总库存数").FormattedValue)  '避免数据库中为空纪录，返回一个 空 decimal为 0
+                qtdd_ych = 0
+                ' This is only the part of this order not yet shipped. Example: quantity 50 with 20
+                ' already shipped needs 30.
+                sl = OC_DbFiledVal_Ret_DecimalVal(Row.Cells("数量").FormattedValue) - OC_DbFiledVal_Ret_DecimalVal(Row.Cells("已销售出库数").FormattedValue)  '避免数据库中为空纪录，返回一个 空 decimal为 0
 
-            Sql = "select 单据编号 from 业务单据 where 业务类型='销售订单' and 已审核=true and 作废=false and 单据状态<> '已完成'"
-            ' Counts what other open sales orders still have to ship for this product: audited,
-            ' not voided and not completed. The current document number is excluded so this order
-            ' is not counted twice. Single quotes are doubled so they stay inside the SQL string
-            ' literals.
-            Sql_str = New String() {"select   sum(数量 - 已出库数量) as 待出库数 from 业务单据明细 where 单据编号 in (", Sql, ") and 单据编号 <> '", Replace(sou_djbh_str, "'", "''"), "' and 产品编号='", Replace(cpbh, "'", "''"), "'"}
-            Sql = String.Concat(Sql_str)
+                Sql = "select 单据编号 from 业务单据 where 业务类型='销售订单' and 已审核=true and 作废=false and 单据状态<> '已完成'"
+                ' Counts what other open sales orders still have to ship for this product: audited,
+                ' not voided and not completed. The current document number is excluded so this order
+                ' is not counted twice. Single quotes are doubled so they stay inside the SQL string
+                ' literals.
+                Sql_str = New String() {"select   sum(数量 - 已出库数量) as 待出库数 from 业务单据明细 where 单据编号 in (", Sql, ") and 单据编号 <> '", Replace(sou_djbh_str, "'", "''"), "' and 产品编号='", Replace(cpbh, "'", "''"), "'"}
+                Sql = String.Concat(Sql_str)
 
-            '查询其它销售订单单未出库或者没出库完的订单,还没出库的数量......
-            If Not IsNothing(Dr2) Then Dr2.Close()
-            ' Dr2 is reused for every product. The previous reader is closed first so only one
-            ' stays open.
-            CNmain.RunSql(Sql, Dr2)
-            ' With no matching detail rows, qtdd_ych stays 0. A NULL sum also becomes 0 through
-            ' the helper.
-            If Dr2.HasRows Then
-                Dr2.Read()
-                qtdd_ych = OC_DbFiledVal_Ret_DecimalVal(Dr2.Item("待出库数"))
-            End If
+                '查询其它销售订单单未出库或者没出库完的订单,还没出库的数量......
+                If Not IsNothing(Dr2) Then Dr2.Close()
+                ' Dr2 is reused for every product. The previous reader is closed first so only one
+                ' stays open.
+                CNmain.RunSql(Sql, Dr2)
+                ' With no matching detail rows, qtdd_ych stays 0. A NULL sum also becomes 0 through
+                ' the helper.
+                If Dr2.HasRows Then
+                    Dr2.Read()
+                    qtdd_ych = OC_DbFiledVal_Ret_DecimalVal(Dr2.Item("待出库数"))
+                End If
 
-            Dr = Nothing : Dr = Dt1.NewRow()
-            ' Numbering starts at 1 and counts only the rows that were added, so skipped blank
-            ' rows leave no gaps.
-            Dr.Item("序号") = Dt1.Rows.Count + 1
-            Dr.Item("产品编号") = cpbh
-            Dr.Item("产品名称") = cpmc
-            Dr.Item("规格型号") = ggxh
-            Dr.Item("单位") = dw
-            Dr.Item("当前库存数") = dqkcs
-            Dr.Item("其它订单需出库数") = qtdd_ych
-            Dr.Item("当前订单需出库数") = sl
-            ' Positive means stock is left over. Example: stock 100, other orders 30, this order
-            ' 80 gives -10, which is shown as a shortage of 10.
-            sheng_yu_shu = dqkcs - qtdd_ych - sl
-            Dr.Item("剩余数") = sheng_yu_shu
-            qianque_shu = 0
-            If sheng_yu_shu >= 0 Then
+                Dr = Nothing : Dr = Dt1.NewRow()
+                ' Numbering starts at 1 and counts only the rows that were added, so skipped blank
+                ' rows leave no gaps.
+                Dr.Item("序号") = Dt1.Rows.Count + 1
+                Dr.Item("产品编号") = cpbh
+                Dr.Item("产品名称") = cpmc
+                Dr.Item("规格型号") = ggxh
+                Dr.Item("单位") = dw
+                Dr.Item("当前库存数") = dqkcs
+                Dr.Item("其它订单需出库数") = qtdd_ych
+                Dr.Item("当前订单需出库数") = sl
+                ' Positive means stock is left over. Example: stock 100, other orders 30, this order
+                ' 80 gives -10, which is shown as a shortage of 10.
+                sheng_yu_shu = dqkcs - qtdd_ych - sl
+                Dr.Item("剩余数") = sheng_yu_shu
                 qianque_shu = 0
-            Else
-                qianque_shu = sheng_yu_shu * -1
-            End If
-            Dr.Item("欠缺数") = qianque_shu
-            Dt1.Rows.Add(Dr)
-        Next
+                If sheng_yu_shu >= 0 Then
+                    qianque_shu = 0
+                Else
+                    qianque_shu = sheng_yu_shu * -1
+                End If
+                Dr.Item("欠缺数") = qianque_shu
+                Dt1.Rows.Add(Dr)
+            Next
+        Finally
+            If Not IsNothing(Dr2) Then Dr2.Close()
+        End Try
 
         Yc_frm = New frmFrom_Report
         Yc_frm.Text = "检查:当前订单产品出库数、库存数"
@@ -242,6 +246,7 @@ Partial Public Class frmyw_xsdd
             Re_Cmp_RowVal(RowsIndex, "数量")
             RowsIndex += 1
         Next
+        Re_Cmp_HjVal()
     End Sub
 
 End Class
