@@ -108,6 +108,8 @@ Public Class frmyw_xsht_find
                 Me.btndj_cxzf.Visible = False
                 Me.btndj_zf.Visible = False
                 Me.BtnChg.Visible = False
+                Me.BtnDjsh.Visible = False
+                Me.BtnCxsh.Visible = False
             End If
 
         End Set
@@ -637,8 +639,8 @@ Public Class frmyw_xsht_find
             Exit Sub
         Else
             djbh = DGV.CurrentRow.Cells("单据编号").Value.ToString
-            ' Total rows carry "合计" in the 单据编号 cell and cannot be opened.
-            If djbh.IndexOf("合计") >= 0 Then
+            ' Total rows carry "合计" or nothing in the 单据编号 cell and cannot be opened.
+            If djbh = "" OrElse djbh.IndexOf("合计") >= 0 Then
                 MsgBox("请先在表格中选择一行！")
                 Exit Sub
             End If
@@ -763,6 +765,7 @@ Public Class frmyw_xsht_find
     Private Sub btnprn_mult_Click(sender As Object, e As EventArgs) Handles btnprn_mult.Click
         Dim Frmn As New Frmprndj_mult("销售合同")
         Call Frmn.ShowDialog()
+        Call Frmn.Dispose()
     End Sub
 
     Private Sub BtnDjsh_Click(sender As Object, e As EventArgs) Handles BtnDjsh.Click
@@ -773,8 +776,9 @@ Public Class frmyw_xsht_find
             ' before it stay approved. The list is requeried either way.
             For i = 0 To str_sqlstr.GetUpperBound(0)
                 Dim Frm As New frmyw_xsht(True)
-                If Frm.DJ_SH(str_sqlstr(i), True, True) = False Then Exit For
+                Dim Sh_Ok As Boolean = Frm.DJ_SH(str_sqlstr(i), True, True)
                 Frm.Dispose()
+                If Sh_Ok = False Then Exit For
             Next
             Call Find_sp("sql")
         Else
@@ -789,8 +793,9 @@ Public Class frmyw_xsht_find
         If MyProg.Mdl_公共子程序.Select_Dgv_Rows(DGV, "单据编号", str_sqlstr, False, False, True, False) = True Then
             For i = 0 To str_sqlstr.GetUpperBound(0)
                 Dim Frm As New frmyw_xsht(True)
-                If Frm.DJ_CxSH(str_sqlstr(i), False) = False Then Exit For
+                Dim Cxsh_Ok As Boolean = Frm.DJ_CxSH(str_sqlstr(i), False)
                 Frm.Dispose()
+                If Cxsh_Ok = False Then Exit For
             Next
             Call Find_sp("sql")
         Else
