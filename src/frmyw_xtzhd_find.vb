@@ -93,6 +93,8 @@ Public Class frmyw_xtzhd_find
                 Me.btndj_cxzf.Visible = False
                 Me.btndj_zf.Visible = False
                 Me.BtnChg.Visible = False
+                Me.BtnDjsh.Visible = False
+                Me.BtnCxsh.Visible = False
             End If
         End Set
     End Property
@@ -710,6 +712,7 @@ Public Class frmyw_xtzhd_find
     Private Sub btnprn_mult_Click(sender As Object, e As EventArgs) Handles btnprn_mult.Click
         Dim frm As New Frmprndj_mult("形态转换单")
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
     Private Sub BtnDjsh_Click(sender As Object, e As EventArgs) Handles BtnDjsh.Click
         Dim djbh() As String
@@ -722,7 +725,7 @@ Public Class frmyw_xtzhd_find
                 frm = New frmyw_xtzhd(True)
                 ' Documents are approved in selection order. The first failure stops the rest, and
                 ' the list is refreshed either way.
-                If frm.DJ_SH(djbh(i), True, True, True) = False Then Exit For
+                If frm.DJ_SH(djbh(i), True, True, True) = False Then frm.Dispose() : Exit For
                 frm.Dispose()
             Next
             Call Find_sp("sql")
@@ -741,7 +744,7 @@ Public Class frmyw_xtzhd_find
             For i = 0 To djbh.GetUpperBound(0)
                 frm = New frmyw_xtzhd(True)
                 ' Same order and stop-on-first-failure rule for undoing approval.
-                If frm.DJ_CxSH(djbh(i), False) = False Then Exit For
+                If frm.DJ_CxSH(djbh(i), False) = False Then frm.Dispose() : Exit For
                 frm.Dispose()
             Next
             Call Find_sp("sql")
