@@ -738,6 +738,7 @@ Find_Row:
         End If
 
         Dlg.ShowDialog()
+        Dlg.Dispose()
 
       
         ' The grid is refreshed after the entry dialog closes, whatever the dialog's result.
