@@ -116,6 +116,8 @@ Public Class frmyw_zcd_find
                 btndj_zf.Visible = False
 
                 BtnChg.Visible = False
+                BtnDjsh.Visible = False
+                BtnCxsh.Visible = False
             End If
         End Set
     End Property
@@ -935,6 +937,7 @@ Public Class frmyw_zcd_find
     Private Sub btnprn_mult_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnprn_mult.Click
         Dim Frm As Frmprndj_mult = New Frmprndj_mult("转仓单")
         Frm.ShowDialog()
+        Frm.Dispose()
     End Sub
 
     Private Sub BtnDjsh_Click(ByVal sender As Object, ByVal e As EventArgs) Handles BtnDjsh.Click
@@ -949,7 +952,7 @@ Public Class frmyw_zcd_find
 
                 ' Approval stops at the first document that fails, and later documents are not
                 ' tried. The list is searched again either way.
-                If Not Frm.DJ_SH(dj_bh(i), True, True) Then Exit For
+                If Not Frm.DJ_SH(dj_bh(i), True, True) Then Frm.Dispose() : Exit For
 
                 Frm.Dispose()
 
@@ -980,7 +983,7 @@ Public Class frmyw_zcd_find
 
                 ' Un-approval also stops at the first failure, and the list is still refreshed
                 ' afterwards.
-                If Not Frm.DJ_CxSH(dj_bh(i), False) Then Exit For
+                If Not Frm.DJ_CxSH(dj_bh(i), False) Then Frm.Dispose() : Exit For
                 Frm.Dispose()
 
             Next
