@@ -193,7 +193,8 @@ Partial Public Class frmzzyl
             Cmp_ZZYL(cpbhs, xqls)
             Me.Cursor = Cursors.Default
         Catch ex As Exception
-
+            Me.Cursor = Cursors.Default
+            MessageBox.Show("核算失败!" & vbCrLf & ex.Message)
         Finally
             Btnyl.Enabled = True
         End Try
