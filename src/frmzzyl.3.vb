@@ -12,7 +12,7 @@ Partial Public Class frmzzyl
             ' An empty first code counts as no request, and Nothing is returned without building a
             ' tree.
             If cpbh(0) = "" Then Return Nothing
-            Call ZZYL(cpbh, SL)
+            If Not ZZYL(cpbh, SL) Then Return Nothing
             Call Disp_DGVkcyl()
 
             Dim zzsp As New DataTable
@@ -202,6 +202,7 @@ Partial Public Class frmzzyl
             End With
             Return True
         Catch ex As Exception
+            MessageBox.Show("组装核算失败！" & vbCrLf & ex.Message)
             Return False
         Finally
             ' The node text is rewritten only after every level is built. ZZ_add_zzylsp_qd reads
