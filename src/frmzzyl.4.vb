@@ -101,6 +101,7 @@ Partial Public Class frmzzyl
             drow("进出仓库名称") = ""
             Dt.Rows.Add(drow)
         Next
+        If Not IsNothing(rd) Then rd.Close()
         Dim cpbh As String
         Dim zzzl_flag As Boolean
         Dim sqxq As Decimal
