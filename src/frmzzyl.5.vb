@@ -97,6 +97,10 @@ Partial Public Class frmzzyl
             cb1(lngn1) = DGVR.Cells("产品编号").Value
             cb2(lngn1) = CDec(DGVR.Cells("数量").Value)
         Next
+        If IsNothing(cb1) Then
+            MessageBox.Show("没有产品可以生成单据【数量为零或是没有选取产品】!")
+            Exit Sub
+        End If
 
 
         Dim CF_ToolMod_Frm As New Class_MyInData
@@ -206,12 +210,17 @@ Partial Public Class frmzzyl
         End If
 
         Close_Window_Prompt_Flag = False
+        Dim SS_Rk As String = ""
         If frm.optsave_dsh.Checked = True Then
-            MS = MS & chInfo_Frm.Save_dj("待审核")
+            SS_Rk = chInfo_Frm.Save_dj("待审核")
+            If SS_Rk = "" Then Close_Window_Prompt_Flag = True : Exit Sub
+            MS = MS & SS_Rk
             chInfo_Frm.Close()
         End If
         If frm.optsave_sh.Checked = True Then
-            MS = MS & chInfo_Frm.Save_dj("审核")
+            SS_Rk = chInfo_Frm.Save_dj("审核")
+            If SS_Rk = "" Then Close_Window_Prompt_Flag = True : Exit Sub
+            MS = MS & SS_Rk
             chInfo_Frm.Close()
         End If
         Close_Window_Prompt_Flag = True
@@ -250,11 +259,15 @@ Partial Public Class frmzzyl
             MS = MS & vbCrLf & Space(6)
             Close_Window_Prompt_Flag = False
             If frm.optsave_dsh.Checked = True Then
-                MS = MS & chInfo_Frm1.Save_dj("待审核")
+                SS_Rk = chInfo_Frm1.Save_dj("待审核")
+                If SS_Rk = "" Then Close_Window_Prompt_Flag = True : Exit Sub
+                MS = MS & SS_Rk
                 chInfo_Frm1.Close()
             End If
             If frm.optsave_sh.Checked = True Then
-                MS = MS & chInfo_Frm1.Save_dj("审核")
+                SS_Rk = chInfo_Frm1.Save_dj("审核")
+                If SS_Rk = "" Then Close_Window_Prompt_Flag = True : Exit Sub
+                MS = MS & SS_Rk
                 chInfo_Frm1.Close()
             End If
             Close_Window_Prompt_Flag = True
