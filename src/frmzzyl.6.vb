@@ -46,7 +46,7 @@ Partial Public Class frmzzyl
         Next
         '上面获取欠缺产品清单的所有仓库名称
         '下面获取待生产的所有产品清单
-        Dim sourcecpbh() As String = Nothing, sourcsl() As Decimal = Nothing
+        Dim sourcecpbh() As String = New String() {}, sourcsl() As Decimal = New Decimal() {}
         Dim DGVR_cp As DataGridViewRow
         Dim r = -1
         For Each DGVR_cp In Me.DGVCP.Rows
@@ -247,7 +247,9 @@ open_frm:
         If FrmIn_dataset.Left + FrmIn_dataset.Width > My.Computer.Screen.Bounds.Width - 60 Then FrmIn_dataset.Left = My.Computer.Screen.Bounds.Width - 60 - FrmIn_dataset.Width
         FrmIn_dataset.Top = MousePosition.Y - 30
         If FrmIn_dataset.Top + FrmIn_dataset.Height > System.Windows.Forms.Screen.PrimaryScreen.Bounds.Height Then FrmIn_dataset.Top = System.Windows.Forms.Screen.PrimaryScreen.Bounds.Height - FrmIn_dataset.Height - 50
-        If FrmIn_dataset.ShowDialog() <> DialogResult.OK Then Exit Sub
+        Dim Dlg_Result As DialogResult = FrmIn_dataset.ShowDialog()
+        FrmIn_dataset.Dispose()
+        If Dlg_Result <> DialogResult.OK Then Exit Sub
         If DGVCP.CurrentRow Is Nothing Then MsgBox("请先在表格中选中一行！", MsgBoxStyle.Information) : Exit Sub
         ' Imported products are inserted from the current row of DGVCP.
         Call 导入增加行(DGVCP.CurrentRow.Index, In_Data, True)
