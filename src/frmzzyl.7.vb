@@ -192,7 +192,7 @@ Partial Public Class frmzzyl
         Next
 
         Dim ZZCP_Count As Integer = -1
-        Dim ZZCP_id() As String
+        Dim ZZCP_id() As String = New String() {}
         Dim ZZCP_SL() As Decimal
         ' Only products with a numeric, nonzero 数量 count as being assembled.
         For Each Dr In Me.DGVCP.Rows
@@ -248,6 +248,7 @@ Partial Public Class frmzzyl
 Next_Row:
                 End If
             Next
+            If ckp_count = -1 Then Continue For
             tmp_DB = New Class_MyInData
             tmp_DB.IN_spbh = ckp_cpbh
             tmp_DB.IN_SL = ckp_sl
