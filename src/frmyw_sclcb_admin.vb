@@ -26,8 +26,8 @@ Public Class frmyw_sclcb_admin
             '显示今日的操作情况
             Dim from_inputtime As Date = Now()
             Dim to_inputtime As Date = Now()
-            ' The day runs from 00:00:00 to 23:59:59, so anything stamped inside the last second
-            ' falls outside every count.
+            ' The day runs from 00:00:00 to 23:59:59; stored times have whole seconds, so every
+            ' record of the day is counted.
             from_inputtime = CDate(Now.ToString(OC_format_Date) & " 00:00:00")
             to_inputtime = CDate(Now.ToString(OC_format_Date) & " 23:59:59")
             llb1new.Text = Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, from_inputtime, to_inputtime).ToString

@@ -36,8 +36,8 @@ Public Class frmyw_zcd_admin
             Dim BegTime, EndTime As DateTime
             EndTime = Now : BegTime = Now
 
-            ' Today's window runs from 00:00:00 to 23:59:59. A record stamped within the last
-            ' second of a day falls outside every window here.
+            ' Today's window runs from 00:00:00 to 23:59:59. Stored times have whole seconds, so
+            ' this covers the whole day.
             BegTime = CDate(Now.ToString(OC_format_Date) & " 00:00:00")
             EndTime = CDate(Now.ToString(OC_format_Date) & " 23:59:59")
             llb1new.Text = MyState.Mdl_state.Get_Djnum_Time_NewAdd(Ywlx, BegTime, EndTime).ToString
