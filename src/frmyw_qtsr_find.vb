@@ -48,6 +48,8 @@ Public Class frmyw_qtsr_find
         btndj_cxzf.Visible = False
         btndj_zf.Visible = False
         BtnChg.Visible = False
+        BtnDjsh.Visible = False
+        BtnCxsh.Visible = False
       End If
     End Set
   End Property
@@ -691,6 +693,7 @@ end_sub:
       For ii As Integer = 0 To rowsSelected.GetUpperBound(0)
         Dim Frm As frmyw_qtsr = New frmyw_qtsr(True)
         If Not Frm.DJ_SH(rowsSelected(ii), True, True) Then
+          Frm.Dispose()
           Exit For
         End If
         Frm.Dispose()
@@ -711,6 +714,7 @@ end_sub:
       For ii As Integer = 0 To rowsSelected.GetUpperBound(0)
         Dim Frm As frmyw_qtsr = New frmyw_qtsr(True)
         If Not Frm.DJ_CxSH(rowsSelected(ii), False) Then
+          Frm.Dispose()
           Exit For
         End If
         Frm.Dispose()
