@@ -138,8 +138,8 @@ Partial Public Class frmyw_scrkys
         End If
     End Sub
     Public Sub Prn_Dj(Optional ByVal _PrinterName As String = "", Optional ByVal _Edit_Flag As Boolean = False, Optional ByVal _FrxFilename As String = "")
-        Dim MyFrmPrn As frmprndj
-        Dim MyRpt As FastReport.Report
+        Dim MyFrmPrn As frmprndj = Nothing
+        Dim MyRpt As FastReport.Report = Nothing
         Dim myds As DataSet
         Dim GsDt As DataTable, DjDt As DataTable, DjMxDt As DataTable
 
@@ -156,6 +156,7 @@ Partial Public Class frmyw_scrkys
                     CPBH_SET_PICPATH_TO_DGV(DGV, True)
                 End If
             Else
+                MyFrmPrn.Dispose()
                 MyFrmPrn = Nothing
 
             End If
@@ -222,7 +223,9 @@ Partial Public Class frmyw_scrkys
 
         Catch MyEx As Exception
             MessageBox.Show("打印失败！" & vbNewLine & MyEx.Message)
-
+        Finally
+            If Not IsNothing(MyRpt) Then MyRpt.Dispose()
+            If Not IsNothing(MyFrmPrn) Then MyFrmPrn.Dispose()
         End Try
 
     End Sub
