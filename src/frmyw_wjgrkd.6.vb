@@ -275,7 +275,9 @@ Partial Public Class frmyw_wjgrkd
             in201.Top = Screen.PrimaryScreen.Bounds.Height - in201.Height - 50
         End If
 
-        If in201.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
+        Dim Dlg_Result As Windows.Forms.DialogResult = in201.ShowDialog()
+        in201.Dispose()
+        If Dlg_Result <> Windows.Forms.DialogResult.OK Then Exit Sub
 
         导入增加行(Me.DGV.CurrentRow.Index, MyInData, True)
 
@@ -632,6 +634,7 @@ Partial Public Class frmyw_wjgrkd
                 End If
             End If
         Next
+        Call Re_Cmp_HjVal()
     End Sub
 
     Private Sub 以对话框方式录入便于条形码扫描操作ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 以对话框方式录入便于条形码扫描操作ToolStripMenuItem.Click
