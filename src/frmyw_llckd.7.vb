@@ -81,6 +81,7 @@ Partial Public Class frmyw_llckd
                 End If
             End If
         Next
+        Re_Cmp_HjVal()
     End Sub
     Private Sub 以对话框方式录入便于条形码扫描操作ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 以对话框方式录入便于条形码扫描操作ToolStripMenuItem.Click
         Dim Frm_Input_txm As New frmInput_txm("领料出库单", "", DGV, "数量", "")
