@@ -59,7 +59,7 @@ Partial Public Class frmyw_cgdd
                 Case "要求到货日期", "实际到货日期"
                     Dim Val As String = ""
                     If Not IsDBNull(DGV.Rows(e.RowIndex).Cells(e.ColumnIndex).Value) Then Val = OC_DbFiledVal_Ret_StrVal(DGV.Rows(e.RowIndex).Cells(e.ColumnIndex).Value)
-                    Val = Replace(Val, " ", "")
+                    Val = Trim(Val)
                     If Val <> "" Then
                         If IsDate(Val) = False Then
                             MsgBox("您录入的日期格式不对，请检查！" & vbCrLf & "格式范例:" & Now.ToString(OC_format_Date))
@@ -202,13 +202,16 @@ Partial Public Class frmyw_cgdd
     End Sub
 
     Public Sub Prn_Dj(Optional ByVal _PrinterName As String = "", Optional ByVal _Edit_Flag As Boolean = False, Optional ByVal _FrxFilename As String = "")
+        Dim prnform As frmprndj = Nothing
+        Dim Rpt As FastReport.Report = Nothing
         Try
-            Dim prnform As New frmprndj(DGV, LOC_Str_PrnFile_Cgdd, "采购订单")
+            prnform = New frmprndj(DGV, LOC_Str_PrnFile_Cgdd, "采购订单")
             Dim ds As New DataSet, dt_dj As New DataTable, dt_group As New DataTable, dt_cpmx As New DataTable, dt_gys As New DataTable
             If _Edit_Flag = False And _PrinterName = "" Then
                 If prnform.ShowDialog <> Windows.Forms.DialogResult.OK Then Exit Sub
                 If prnform.chkpic.Checked = True Then cpbh_set_picpath_to_DGV(DGV, True)
             Else
+                prnform.Dispose()
                 prnform = Nothing
             End If
             dt_group.TableName = "公司信息" : ds.Tables.Add(dt_group)
@@ -239,7 +242,7 @@ Partial Public Class frmyw_cgdd
             Dt_Add_ColAndVal_Str(dt_dj, "重量合计", lbhjzl.Text)
             Prn_Fill_Dgv_To_DataTable(dt_cpmx, DGV, LOC_Int_Prn_Emp_Row <> 0, "产品编号")
 
-            Dim Rpt As New FastReport.Report
+            Rpt = New FastReport.Report
             Rpt.RegisterData(ds)
             Rpt.PrintSettings.ShowDialog = False
             If _Edit_Flag = True Then
@@ -262,6 +265,9 @@ Partial Public Class frmyw_cgdd
             End If
         Catch ex As Exception
             MessageBox.Show("打印失败！" + vbCrLf + ex.Message)
+        Finally
+            If Not IsNothing(Rpt) Then Rpt.Dispose()
+            If Not IsNothing(prnform) Then prnform.Dispose()
         End Try
     End Sub
 
@@ -689,7 +695,9 @@ Partial Public Class frmyw_cgdd
         f2.Left = MousePosition.X
         f2.Top = MousePosition.Y - 30
         If f2.Top + f2.Height > Screen.PrimaryScreen.Bounds.Height Then f2.Top = Screen.PrimaryScreen.Bounds.Height - f2.Height - 50
-        If f2.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub
+        Dim Dlg_Result As System.Windows.Forms.DialogResult = f2.ShowDialog()
+        f2.Dispose()
+        If Dlg_Result <> System.Windows.Forms.DialogResult.OK Then Exit Sub
         导入增加行(DGV.CurrentRow.Index, MyIn_DATA, True)
     End Sub
 
