@@ -97,6 +97,7 @@ Public Class frmyw_yfkd
             lbLjqk.Text = qmk.ToString(LOA_Str_dj_xsd)
             Call Re_Cmp_Je()
         Catch ex As Exception
+            MessageBox.Show("读取供应商欠款出错！" & vbCrLf & ex.Message)
 
         Finally
             If IsNothing(Rs) = False Then Rs.Close()
@@ -153,7 +154,7 @@ Public Class frmyw_yfkd
 
             Call Mdl_prn.Dt_Add_ColAndVal_Str(dtdjhz, "付款金额", OC_DbFiledVal_Ret_DecimalVal(txtje.Text).ToString(LOC_Str_Prn_JE_Xsd))
 
-            Dim report As New FastReport.Report
+            Using report As New FastReport.Report
 
             report.RegisterData(ds)
 
@@ -172,7 +173,7 @@ Public Class frmyw_yfkd
             ' With no printer name, the user picks the template, printer and copies in a dialog.
             ' Preview shows the report instead of printing it.
             If _PrinterName = "" Then
-                Dim frm As New frmprndj(Nothing, LOC_Str_PrnFile_Fkd, "付款单")
+                Using frm As New frmprndj(Nothing, LOC_Str_PrnFile_Fkd, "付款单")
                 frm.chkpic.Visible = False
                 If frm.ShowDialog <> vbOK Then Exit Sub
                 ' The template chosen in the dialog replaces the default loaded above.
@@ -183,11 +184,13 @@ Public Class frmyw_yfkd
                     report.Show(True)
                     Exit Sub
                 End If
+                End Using
             Else
                 report.PrintSettings.Printer = _PrinterName
             End If
 
             report.Print()
+            End Using
         Catch ex As Exception
             MessageBox.Show("打印失败！" & vbCrLf & ex.Message)
         End Try
