@@ -108,6 +108,8 @@ Public Class frmyw_xsbj_find
                 Me.btndj_cxzf.Visible = False
                 Me.btndj_zf.Visible = False
                 Me.BtnChg.Visible = False
+                Me.BtnDjsh.Visible = False
+                Me.BtnCxsh.Visible = False
             End If
 
         End Set
@@ -763,6 +765,7 @@ Public Class frmyw_xsbj_find
     Private Sub btnprn_mult_Click(sender As Object, e As EventArgs) Handles btnprn_mult.Click
         Dim Frmn As New Frmprndj_mult("销售报价")
         Call Frmn.ShowDialog()
+        Frmn.Dispose()
     End Sub
 
     Private Sub BtnDjsh_Click(sender As Object, e As EventArgs) Handles BtnDjsh.Click
@@ -773,7 +776,7 @@ Public Class frmyw_xsbj_find
             ' before it stay approved. The list is requeried either way.
             For i = 0 To str_sqlstr.GetUpperBound(0)
                 Dim Frm As New frmyw_xsbj(True)
-                If Frm.DJ_SH(str_sqlstr(i), True, True) = False Then Exit For
+                If Frm.DJ_SH(str_sqlstr(i), True, True) = False Then Frm.Dispose() : Exit For
                 Frm.Dispose()
             Next
             Call Find_sp("sql")
@@ -789,7 +792,7 @@ Public Class frmyw_xsbj_find
         If MyProg.Mdl_公共子程序.Select_Dgv_Rows(DGV, "单据编号", str_sqlstr, False, False, True, False) = True Then
             For i = 0 To str_sqlstr.GetUpperBound(0)
                 Dim Frm As New frmyw_xsbj(True)
-                If Frm.DJ_CxSH(str_sqlstr(i), False) = False Then Exit For
+                If Frm.DJ_CxSH(str_sqlstr(i), False) = False Then Frm.Dispose() : Exit For
                 Frm.Dispose()
             Next
             Call Find_sp("sql")
