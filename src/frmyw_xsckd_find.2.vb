@@ -115,6 +115,8 @@ Partial Public Class frmyw_xsckd_find
                 Me.btndj_cxzf.Visible = False
                 Me.btndj_zf.Visible = False
                 Me.BtnChg.Visible = False
+                Me.BtnDjsh.Visible = False
+                Me.BtnCxsh.Visible = False
             End If
         End Set
 
@@ -1110,6 +1112,7 @@ Partial Public Class frmyw_xsckd_find
         Dim Frm_prn As New Frmprndj_mult("销售出库单")
 
         Frm_prn.ShowDialog()
+        Frm_prn.Dispose()
 
     End Sub
 #End Region
