@@ -112,6 +112,8 @@ Public Class frmyw_xsdd_find
                 btndj_zf.Visible = False
                 BtnChg.Visible = False
 
+                BtnDjsh.Visible = False
+                BtnCxsh.Visible = False
             End If
         End Set
     End Property
@@ -1172,6 +1174,7 @@ Public Class frmyw_xsdd_find
 
         Dim ff As New Frmprndj_mult("销售订单")
         ff.ShowDialog()
+        ff.Dispose()
 
 
     End Sub
@@ -1189,6 +1192,7 @@ Public Class frmyw_xsdd_find
                 ' Approval stops at the first order that fails, and later orders are not tried.
                 ' The grid is reloaded either way.
                 If Not ff.DJ_SH(Sel_djbhs(i), True, True) Then
+                    ff.Dispose()
                     Exit For
                 End If
                 ff.Dispose()
@@ -1216,6 +1220,7 @@ Public Class frmyw_xsdd_find
                 ' Same as approval: the first failure stops the loop, and the grid is still
                 ' reloaded.
                 If Not ff.DJ_CxSH(Sel_djbhs(i), False) Then
+                    ff.Dispose()
                     Exit For
 
 
