@@ -314,6 +314,16 @@ Namespace lanrinia.Tests
         End Function
 
         <Fact>
+        Public Sub Income_Window_Closes_After_A_Category_Is_Typed_And_Cleared()
+            Dim F As New frmyw_qtsr(True)
+            F.Show()
+            F.DGV.Rows(0).Cells("收入类别").Value = "其它收入"
+            F.DGV.Rows(0).Cells("收入类别").Value = DBNull.Value
+            F.Close()
+            Assert.True(F.IsDisposed)
+        End Sub
+
+        <Fact>
         Public Sub Company_Expense_And_Income_Move_The_Cash_And_Show_In_The_Company_Reports()
             End_Opening()
             Dim Zc As String = Fee_Or_Income(New frmyw_fyzc(True), "费用类别", {"办公费", "运输费"}, {30D, 20D})

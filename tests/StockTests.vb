@@ -18,6 +18,10 @@ Namespace lanrinia.Tests
         Private ReadOnly Old_Kcbz As Integer = LOA_Int_xskcbztx
         ''' <summary>True: the save-type dialog is answered 待审核 instead of 正式单.</summary>
         Private Pending As Boolean
+        ''' <summary>What the 统一数量 input box is answered; it is closed unanswered while empty.</summary>
+        Private Uniform As String = ""
+        ''' <summary>The type names of the modal windows the closer has closed.</summary>
+        Private ReadOnly Closed_Dialogs As New List(Of String)
 
         Public Sub New()
 
@@ -38,7 +42,11 @@ Namespace lanrinia.Tests
                                                 Dim S As frmzzyl_select_kh_ck = f
                                                 S.cmbck.Text = "主仓库" : S.optsave_sh.Checked = True : S.BtnSave.PerformClick() : Exit For
                                             End If
-                                            If f.Modal Then f.Close() : Exit For
+                                            If f.Modal AndAlso f.Text = "统一数量" AndAlso Uniform <> "" Then
+                                                f.Controls.OfType(Of TextBox).First.Text = Uniform
+                                                CType(f.AcceptButton, Button).PerformClick() : Exit For
+                                            End If
+                                            If f.Modal Then Closed_Dialogs.Add(f.GetType.Name) : f.Close() : Exit For
                                         Next
                                     End Sub
             Closer.Start()
@@ -375,6 +383,30 @@ Namespace lanrinia.Tests
         End Sub
 
         <Fact>
+        Public Sub Assembling_After_The_Quantity_Is_Cleared_Saves_Nothing()
+            Dim SP As New Class_SP
+            SP.SP_Init(SP.Spxx)
+            SP.Spxx.Cpbh = "K1" : SP.Spxx.Cpmc = "套件" : SP.Spxx.Dw = "套" : SP.Spxx.Lb = "成品"
+            Assert.True(SP.SP_Add("新增"))
+            Using Z As New frmDOC_Zzsq("", "K1")
+                Z.Add_Parts(New String() {"P2"})
+                Assert.True(Z.Save())
+            End Using
+            Dim F As New frmzzyl
+            F.Show()
+            F.导入增加行(0, Line("K1", 3), False)
+            F.Btnyl.PerformClick()
+            For Each R As DataGridViewRow In F.DGVkcyl.Rows
+                R.Cells("进出仓库名称").Value = "主仓库"
+            Next
+            F.DGVCP.Rows(0).Cells("数量").Value = 0D
+            F.Btnzzcp.PerformClick()
+            F.Close()
+            Assert.Equal(0D, Kcsl("K1"))
+            Assert.Equal(10D, Kcsl("P2"))
+        End Sub
+
+        <Fact>
         Public Sub Other_Receipt_Of_Its_Kind_Raises_Stock_And_Is_Found()
             Dim F As New frmyw_qtcrk("其它入库", True)
             Dim Djbh As String = Save(F, Two(3, 2), Sub()
@@ -461,6 +493,39 @@ Namespace lanrinia.Tests
         End Sub
 
         <Fact>
+        Public Sub Uniform_Quantity_Updates_The_Production_Receipt_Totals()
+            Dim F As New frmyw_scrkd(True)
+            Assert.True(F.Set_Window_Work_State("新增"))
+            F.Show()
+            F.导入增加行(0, Two(2, 3), False)
+            Uniform = "5"
+            F.统一数量ToolStripMenuItem6.PerformClick()
+            Assert.Equal(10D, CDec(F.LBhjsl.Text))
+        End Sub
+
+        <Fact>
+        Public Sub Task_State_Is_Not_Changed_When_A_Selected_Task_Lies_In_A_Closed_Period()
+            Dim Old As New frmyw_scrwd(True)
+            Save(Old, Line("P1", 5), Sub()
+                                         Old.Uc_kh1.SetBh("C1")
+                                         Old.DTPrq.Value = Today.AddDays(-2)
+                                     End Sub)
+            Dim W As New frmyw_scrwd(True)
+            Save(W, Line("P1", 5), Sub() W.Uc_kh1.SetBh("C1"))
+            CNmain.RunSql("insert into 结帐表_日期(结帐日期,发生时间,工号) values ('" & Today.AddSeconds(-1).ToString(OC_format_DateTime) & "','" & Now.ToString(OC_format_DateTime) & "','T01')")
+            Dim Q As New frmyw_scrwd_find
+            Q.Show()
+            Q.DTPrq1.Value = Today.AddDays(-10)
+            Q.BtnFind.PerformClick()
+            For Each R As DataGridViewRow In Q.DGV.Rows
+                R.Selected = True
+            Next
+            Q.更改生产状态ToolStripMenuItem.PerformClick()
+            Q.Close()
+            Assert.DoesNotContain("frminput_chg_DjState", Closed_Dialogs)
+        End Sub
+
+        <Fact>
         Public Sub Production_Arrival_And_Inspection_Are_Saved_And_Found()
             Dim Dh As String = Save(New frmyw_scrkdhd(True), Two(2, 3))
             Assert.True(Ywdj_Read_State(Dh, "生产到货单", "已审核"))
@@ -501,6 +566,39 @@ Namespace lanrinia.Tests
             Mx.Show() : Mx.Find_sp()
             Assert.Equal(4, Mx.DGV.Rows.Cast(Of DataGridViewRow).Count(Function(r) "" & r.Cells("单据编号").Value.ToString <> ""))
             Mx.Close()
+        End Sub
+
+        <Fact>
+        Public Sub Outsourced_Issue_Totals_Follow_Batch_Quantities_When_The_Warehouse_Changes()
+            Dim Old_Fill As Integer = LOA_Int_PC_Use_fill_sl
+            LOA_Int_PC_Use_fill_sl = 1
+            Try
+                Dim F As New frmyw_wjgckd(True)
+                Assert.True(F.Set_Window_Work_State("新增"))
+                F.Show()
+                F.cmbck.Text = "主仓库"
+                F.导入增加行(0, Line("P2", 4), False)
+                F.DGV.Rows(0).Cells("批次").Value = "B1"
+                ' Batch B1 has no stock in 分仓库, so the line takes 0 and the total must follow.
+                F.cmbck.Text = "分仓库"
+                Assert.Equal(0D, CDec(F.DGV.Rows(0).Cells("数量").Value))
+                Assert.Equal(0D.ToString(OC_format_Num), F.LBhjsl.Text)
+                F.Close()
+            Finally
+                LOA_Int_PC_Use_fill_sl = Old_Fill
+            End Try
+        End Sub
+
+        <Fact>
+        Public Sub Outsourced_Receipt_Return_Books_A_Negative_Cost()
+            Dim F As New frmyw_wjgrkd(True)
+            Dim Djbh As String = Save(F, Line("P2", 3, 2), Sub() F.Dj_TH_Flag = True)
+            Assert.True(Ywdj_Read_State(Djbh, "外加工入库单", "已审核"))
+            Assert.Equal(7D, Kcsl("P2"))
+            Dim Ds As DataSet = Nothing
+            CNmain.RunSql("select 数量,成本金额 from 库存动态表 where 单据编号='" & Djbh & "'", Ds)
+            Assert.Equal(-3D, CDec(Ds.Tables(0).Rows(0)("数量")))
+            Assert.Equal(-6D, CDec(Ds.Tables(0).Rows(0)("成本金额")))
         End Sub
 
         <Fact>

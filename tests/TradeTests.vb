@@ -326,6 +326,18 @@ Namespace lanrinia.Tests
         End Sub
 
         <Fact>
+        Public Sub Sales_Order_Delivery_Date_Typed_With_A_Time_Keeps_Its_Day()
+            Dim F As New frmyw_xsdd(True)
+            Open_New(F, "C1", Lines(1, 5, 3, 7))
+            F.DGV.CurrentCell = F.DGV.Rows(0).Cells("要求到货日期")
+            F.DGV.BeginEdit(True)
+            F.DGV.EditingControl.Text = "2024-05-01 10:00"
+            F.DGV.EndEdit()
+            Assert.Equal("2024-05-01", F.DGV.Rows(0).Cells("要求到货日期").Value)
+            F.Close()
+        End Sub
+
+        <Fact>
         Public Sub Purchase_Order_Line_Moves_Up_Without_An_Error_Box()
             Dim F As New frmyw_cgdd(True)
             Open_New(F, "S1", Lines(4, 5, 6, 7))
@@ -369,6 +381,26 @@ Namespace lanrinia.Tests
             Finally
                 Mdl_全局变量.LOA_Int_xskcbztx = Old
             End Try
+        End Sub
+
+        <Fact>
+        Public Sub Sales_Delivery_Whose_Approval_Is_Refused_Leaves_Later_Entries_Kept()
+            Pending = True
+            Dim Djbh As String = Save_Xsckd(False, "C1", Line1("P2", 11, 25))
+            Pending = False
+            Dim Old As Integer = Mdl_全局变量.LOA_Int_xskcbztx
+            Mdl_全局变量.LOA_Int_xskcbztx = 3
+            Try
+                Assert.False(New frmyw_xsckd(True).DJ_SH(Djbh, False, True, True))
+            Finally
+                Mdl_全局变量.LOA_Int_xskcbztx = Old
+            End Try
+            ' A customer added next must survive the following save, which opens its own transaction.
+            Dim Kh As New Class_Kh
+            Kh.Khxx.Khbh = "C2" : Kh.Khxx.Khmc = "客户二"
+            Assert.True(Kh.KH_Add("新增"))
+            Save_Xsckd(False, "C1", Line1("P2", 1, 25))
+            Assert.Equal("客户二", Kh.Get_kh_Mc("C2"))
         End Sub
 
         <Fact>
