@@ -107,6 +107,8 @@ Public Class frmyw_bsd_find
                 Me.btndj_cxzf.Visible = False
                 Me.btndj_zf.Visible = False
                 Me.BtnChg.Visible = False
+                Me.BtnDjsh.Visible = False
+                Me.BtnCxsh.Visible = False
             End If
 
         End Set
