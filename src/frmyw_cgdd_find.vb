@@ -99,6 +99,8 @@ Public Class frmyw_cgdd_find
                 btndj_cxzf.Visible = False
                 btndj_zf.Visible = False
                 BtnChg.Visible = False
+                BtnDjsh.Visible = False
+                BtnCxsh.Visible = False
             End If
         End Set
         Get
