@@ -122,6 +122,8 @@ Public Class frmyw_cgrkd_Find
                 Me.btndj_cxzf.Visible = False
                 Me.btndj_zf.Visible = False
                 Me.BtnChg.Visible = False
+                Me.BtnDjsh.Visible = False
+                Me.BtnCxsh.Visible = False
             End If
         End Set
 
