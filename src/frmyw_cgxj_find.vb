@@ -96,6 +96,8 @@ Public Class frmyw_cgxj_find
                 btndj_cxzf.Visible = False
                 btndj_zf.Visible = False
                 BtnChg.Visible = False
+                BtnDjsh.Visible = False
+                BtnCxsh.Visible = False
             End If
         End Set
         Get
