@@ -116,6 +116,8 @@ Public Class frmyw_cgys_find
                 btndj_zf.Visible = False
                 BtnChg.Visible = False
 
+                BtnDjsh.Visible = False
+                BtnCxsh.Visible = False
             End If
 
         End Set
