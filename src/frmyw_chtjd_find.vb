@@ -96,6 +96,8 @@ Public Class frmyw_chtjd_find
                 btnlook.Visible = False
                 btndelydd.Visible = False
                 BtnChg.Visible = False
+                BtnDjsh.Visible = False
+                BtnCxsh.Visible = False
             End If
         End Set
     End Property
