@@ -48,6 +48,8 @@ Public Class frmyw_fyzc_find
         btndj_cxzf.Visible = False
         btndj_zf.Visible = False
         BtnChg.Visible = False
+        BtnDjsh.Visible = False
+        BtnCxsh.Visible = False
       End If
     End Set
   End Property
