@@ -85,6 +85,8 @@ Public Class frmyw_pdd_find
                 btndj_cxzf.Visible = False
                 btndj_zf.Visible = False
                 BtnChg.Visible = False
+                BtnDjsh.Visible = False
+                BtnCxsh.Visible = False
             End If
 
         End Set
