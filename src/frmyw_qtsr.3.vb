@@ -222,8 +222,10 @@ Partial Public Class frmyw_qtsr
         ' before rows are read or removed.
         DGV.CurrentCell = Nothing
         Dim myds As New DataSet
+        Dim frmprn As frmprndj = Nothing
+        Dim myfastrp As Report = Nothing
         Try
-            Dim frmprn As New frmprndj(DGV, LOC_Str_PrnFile_Qtsr, "其它收入")
+            frmprn = New frmprndj(DGV, LOC_Str_PrnFile_Qtsr, "其它收入")
 
             ' The selection dialog is shown only for an interactive print. In design mode or with
             ' a named printer, frmprn is Nothing, so it is read only in the branch where no
@@ -234,6 +236,7 @@ Partial Public Class frmyw_qtsr
                     Exit Sub
                 End If
             Else
+                frmprn.Dispose()
                 frmprn = Nothing
             End If
 
@@ -301,7 +304,7 @@ Partial Public Class frmyw_qtsr
 
             Prn_Fill_Dgv_To_DataTable(dt_mx, DGV, LOC_Int_Prn_Emp_Row <> 0, "收入类别")
 
-            Dim myfastrp As New Report
+            myfastrp = New Report
             myfastrp.RegisterData(myds)
             myfastrp.PrintSettings.ShowDialog = False
             If _Edit_Flag Then
@@ -350,6 +353,9 @@ Partial Public Class frmyw_qtsr
 
         Catch ex As Exception
             MessageBox.Show("打印失败！" & vbCrLf & ex.Message)
+        Finally
+            If myfastrp IsNot Nothing Then myfastrp.Dispose()
+            If frmprn IsNot Nothing Then frmprn.Dispose()
         End Try
 
     End Sub
@@ -464,7 +470,7 @@ Partial Public Class frmyw_qtsr
         For Each r As DataGridViewRow In DGV.Rows
             ' A non-zero amount needs a category. A row with a category but a zero amount passes,
             ' but it does not count as an entry.
-            If r.Cells("金额").Value <> 0 And r.Cells("收入类别").Value = "" Then
+            If r.Cells("金额").Value <> 0 And Convert.ToString(r.Cells("收入类别").Value) = "" Then
                 MessageBox.Show("第 " & r.Cells("序号").Value.ToString & " 行的类别没有录入！")
                 Return False
             Else
