@@ -219,6 +219,7 @@ Partial Public Class frmyw_fyzc
         DGV.CurrentCell = Nothing
         Dim myds As New DataSet
         Dim frmprn As frmprndj = Nothing
+        Dim myfastrp As Report = Nothing
         Try
             frmprn = New frmprndj(DGV, LOC_Str_PrnFile_Fyzc, "费用支出")
 
@@ -299,7 +300,7 @@ Partial Public Class frmyw_fyzc
 
             Prn_Fill_Dgv_To_DataTable(dt_mx, DGV, LOC_Int_Prn_Emp_Row <> 0, "费用类别")
 
-            Dim myfastrp As New Report
+            myfastrp = New Report
             myfastrp.RegisterData(myds)
             myfastrp.PrintSettings.ShowDialog = False
             If _Edit_Flag Then
@@ -349,6 +350,7 @@ Partial Public Class frmyw_fyzc
         Catch ex As Exception
             MessageBox.Show("打印失败！" & vbCrLf & ex.Message)
         Finally
+            If myfastrp IsNot Nothing Then myfastrp.Dispose()
             If frmprn IsNot Nothing Then frmprn.Dispose()
         End Try
 
@@ -464,7 +466,7 @@ Partial Public Class frmyw_fyzc
         For Each r As DataGridViewRow In DGV.Rows
             ' A non-zero amount needs a category. A row with a category but a zero amount passes,
             ' but it does not count as an entry.
-            If r.Cells("金额").Value <> 0 And r.Cells("费用类别").Value = "" Then
+            If r.Cells("金额").Value <> 0 And Convert.ToString(r.Cells("费用类别").Value) = "" Then
                 MessageBox.Show("第 " & r.Cells("序号").Value.ToString & " 行的类别没有录入！")
                 Return False
             Else
