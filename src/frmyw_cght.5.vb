@@ -9,6 +9,7 @@ Partial Public Class frmyw_cght
 
     Public Sub Prn_Dj(Optional ByVal _PrinterName As String = "", Optional ByVal _Edit_Flag As Boolean = False, Optional ByVal _FrxFilename As String = "")
         Dim prnform As frmprndj = Nothing
+        Dim Rpt As FastReport.Report = Nothing
         Try
             prnform = New frmprndj(DGV, LOC_Str_PrnFile_Cght, "采购合同")
             Dim ds As New DataSet, dt_dj As New DataTable, dt_group As New DataTable, dt_cpmx As New DataTable, dt_gys As New DataTable
@@ -60,7 +61,7 @@ Partial Public Class frmyw_cght
 
             Prn_Fill_Dgv_To_DataTable(dt_cpmx, DGV, LOC_Int_Prn_Emp_Row, "产品编号")
 
-            Dim Rpt As New FastReport.Report
+            Rpt = New FastReport.Report
             Rpt.RegisterData(ds)
             ' The report's own print dialog is suppressed because printer and copies come from
             ' frmprndj or from _PrinterName.
@@ -93,6 +94,7 @@ Partial Public Class frmyw_cght
         Catch ex As Exception
             MessageBox.Show("打印失败！" + vbCrLf + ex.Message)
         Finally
+            If IsNothing(Rpt) = False Then Rpt.Dispose()
             If IsNothing(prnform) = False Then prnform.Dispose()
         End Try
 
