@@ -237,11 +237,13 @@ Partial Public Class frmyw_cgys
 
     End Sub
     Sub Prn_Dj(Optional ByVal _PrinterName As String = "", Optional ByVal _Edit_Flag As Boolean = False, Optional ByVal _FrxFilename As String = "")
+        Dim frm_prndj As frmprndj = Nothing
+        Dim Report As FastReport.Report = Nothing
 
 
         Try
 
-            Dim frm_prndj As New frmprndj(Me.DGV, LOC_Str_PrnFile_Cgys, "采购验收")
+            frm_prndj = New frmprndj(Me.DGV, LOC_Str_PrnFile_Cgys, "采购验收")
             If _Edit_Flag = False And _PrinterName = "" Then
                 If frm_prndj.ShowDialog <> Windows.Forms.DialogResult.OK Then
                     Exit Sub
@@ -254,6 +256,7 @@ Partial Public Class frmyw_cgys
                 ' The dialog is shown only when printing interactively. With an edit request or a
                 ' named printer, frm_prndj is Nothing, and the branches below only read it when
                 ' _PrinterName is empty and editing is off.
+                frm_prndj.Dispose()
                 frm_prndj = Nothing
             End If
 
@@ -312,7 +315,7 @@ Partial Public Class frmyw_cgys
             Prn_Fill_Dgv_To_DataTable(DT_mxjl, Me.DGV, LOC_Int_Prn_Emp_Row <> 0, "产品编号")
 
             '生成实体
-            Dim Report As New FastReport.Report
+            Report = New FastReport.Report
 
             Report.RegisterData(DS)
             Report.PrintSettings.ShowDialog = False
@@ -344,6 +347,9 @@ Partial Public Class frmyw_cgys
 
         Catch ex As Exception
             MessageBox.Show("打印失败！" + vbCrLf + ex.Message)
+        Finally
+            If Not IsNothing(Report) Then Report.Dispose()
+            If Not IsNothing(frm_prndj) Then frm_prndj.Dispose()
         End Try
 
     End Sub
