@@ -121,6 +121,8 @@ Partial Public Class frmyw_jq
     ''' <param name="_PrinterName">从参数指定的名称打印，不调用打印选择</param>
     Public Sub Prn_Dj(Optional ByVal _PrinterName As String = "", Optional ByVal _Edit_Flag As Boolean = False,
                       Optional ByVal _FrxFilename As String = "")
+        Dim frmprn As frmprndj = Nothing
+        Dim rep As FastReport.Report = Nothing
         Try
 
             '判断是否要打印，求出打印文件名
@@ -137,7 +139,7 @@ Partial Public Class frmyw_jq
                 Case "借出还回"
                     Prn_Filename = LOC_Str_PrnFile_JCHH
             End Select
-            Dim frmprn As New frmprndj(Me.DGV, Prn_Filename, DjYwlx)
+            frmprn = New frmprndj(Me.DGV, Prn_Filename, DjYwlx)
             ' The choice dialog appears only when neither a template edit nor a printer name is
             ' requested. In the other cases frmprn is Nothing, and the branch at 212 that reads it
             ' is reached only in the dialog case.
@@ -145,6 +147,7 @@ Partial Public Class frmyw_jq
                 If frmprn.ShowDialog <> Windows.Forms.DialogResult.OK Then Return
                 If frmprn.chkpic.Checked Then cpbh_set_picpath_to_DGV(Me.DGV, True)
             Else
+                frmprn.Dispose()
                 frmprn = Nothing
             End If
             '建立打印的数据源
@@ -187,7 +190,7 @@ Partial Public Class frmyw_jq
             Dt_Add_ColAndVal_Str(Dt_bill, "重量合计", lbhjzl.Text)
             '明细表------------------------------
             Prn_Fill_Dgv_To_DataTable(DtSource, DGV, (LOC_Int_Prn_Emp_Row <> 0), "产品编号")
-            Dim rep As New FastReport.Report
+            rep = New FastReport.Report
             rep.RegisterData(ds)
             rep.PrintSettings.ShowDialog = False
             If _Edit_Flag Then
@@ -213,6 +216,9 @@ Partial Public Class frmyw_jq
             End If
         Catch ex As Exception
             MessageBox.Show("打印失败！" & vbCrLf & ex.Message)
+        Finally
+            If Not IsNothing(rep) Then rep.Dispose()
+            If Not IsNothing(frmprn) Then frmprn.Dispose()
         End Try
     End Sub
 
