@@ -302,14 +302,17 @@ Partial Public Class frmyw_wtwjgd
     End Sub
 
     Public Sub Prn_Dj(Optional ByVal _PrinterName As String = "", Optional ByVal _Edit_Flag As Boolean = False, Optional ByVal _FrxFilename As String = "")
+        Dim prnform As frmprndj = Nothing
+        Dim Rpt As FastReport.Report = Nothing
         Try
-            Dim prnform As New frmprndj(DGV, LOC_Str_PrnFile_Wtwjgd, "委托外加工单")
+            prnform = New frmprndj(DGV, LOC_Str_PrnFile_Wtwjgd, "委托外加工单")
             Dim ds As New DataSet, dt_dj As New DataTable, dt_group As New DataTable, dt_cpmx As New DataTable, dt_gys As New DataTable
 
             If _Edit_Flag = False And _PrinterName = "" Then
                 If prnform.ShowDialog <> Windows.Forms.DialogResult.OK Then Exit Sub
                 If prnform.chkpic.Checked = True Then cpbh_set_picpath_to_DGV(DGV, True)
             Else
+                prnform.Dispose()
                 prnform = Nothing
             End If
 
@@ -347,7 +350,7 @@ Partial Public Class frmyw_wtwjgd
 
             Prn_Fill_Dgv_To_DataTable(dt_cpmx, DGV, LOC_Int_Prn_Emp_Row, "产品编号")
 
-            Dim Rpt As New FastReport.Report
+            Rpt = New FastReport.Report
             Rpt.RegisterData(ds)
             ' The report's own print dialog is suppressed because printer and copies come from
             ' frmprndj or from _PrinterName.
@@ -379,6 +382,9 @@ Partial Public Class frmyw_wtwjgd
 
         Catch ex As Exception
             MessageBox.Show("打印失败！" + vbCrLf + ex.Message)
+        Finally
+            If Not IsNothing(Rpt) Then Rpt.Dispose()
+            If Not IsNothing(prnform) Then prnform.Dispose()
         End Try
 
 
