@@ -146,12 +146,15 @@ Partial Public Class frmyw_xsckd
     End Sub
 
     Public Sub Prn_Dj(Optional ByVal _PrinterName As String = "", Optional ByVal _Edit_Flag As Boolean = False, Optional ByVal _FrxFilename As String = "")
+        Dim form_prndj As frmprndj = Nothing
+        Dim fr As FastReport.Report = Nothing
         Try
-            Dim form_prndj As New frmprndj(DGV, LOC_Str_PrnFile_Xsckd, "销售出库单")
+            form_prndj = New frmprndj(DGV, LOC_Str_PrnFile_Xsckd, "销售出库单")
             If _Edit_Flag = False And _PrinterName = "" Then
                 If form_prndj.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
                 If form_prndj.chkpic.Checked Then cpbh_set_picpath_to_DGV(DGV, True)
             Else
+                form_prndj.Dispose()
                 form_prndj = Nothing
             End If
             Dim dsprn As New DataSet
@@ -214,7 +217,7 @@ Partial Public Class frmyw_xsckd
             Dt_Add_ColAndVal_Str(dt, "总计欠款", Format(dj_zq, LOA_Str_dj_xsd))
             Prn_Fill_Dgv_To_DataTable(dtmx, DGV, LOC_Int_Prn_Emp_Row <> 0, "产品编号")
 
-            Dim fr As New FastReport.Report
+            fr = New FastReport.Report
             fr.RegisterData(dsprn)
             fr.PrintSettings.ShowDialog = False
             If _Edit_Flag Then
@@ -237,6 +240,9 @@ Partial Public Class frmyw_xsckd
             fr.Print()
         Catch ex As Exception
             MessageBox.Show("打印失败！" & vbCrLf & ex.Message)
+        Finally
+            If Not IsNothing(fr) Then fr.Dispose()
+            If Not IsNothing(form_prndj) Then form_prndj.Dispose()
         End Try
     End Sub
 
