@@ -251,7 +251,7 @@ Partial Public Class frmyw_xsht
 
     End Sub
     Sub Prn_Dj(Optional ByVal _PrinterName As String = "", Optional ByVal _Edit_Flag As Boolean = False, Optional ByVal _FrxFilename As String = "")
-        Dim frmprndj As frmprndj, r As FastReport.Report
+        Dim frmprndj As frmprndj = Nothing, r As FastReport.Report = Nothing
         Dim ds As DataSet, dt_head As DataTable, dt_Company As DataTable, dt_Kh As DataTable
         Dim dt As DataTable
         Try
@@ -260,6 +260,7 @@ Partial Public Class frmyw_xsht
             ' When editing a template or printing to a named printer, the print dialog is skipped
             ' and its form is dropped.
             If _Edit_Flag = True Or _PrinterName <> "" Then
+                frmprndj.Dispose()
                 frmprndj = Nothing
             Else
                 If frmprndj.ShowDialog <> Windows.Forms.DialogResult.OK Then
@@ -358,6 +359,9 @@ Partial Public Class frmyw_xsht
             End If
         Catch ex As Exception
             MessageBox.Show("打印失败！" & vbCrLf & ex.Message)
+        Finally
+            If IsNothing(r) = False Then r.Dispose()
+            If IsNothing(frmprndj) = False Then frmprndj.Dispose()
         End Try
 
     End Sub
