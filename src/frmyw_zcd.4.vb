@@ -160,7 +160,8 @@ Partial Public Class frmyw_zcd
     '/// 打印单据
     '/// </summary>
     Sub Prn_Dj(Optional ByVal _PrinterName As String = "", Optional ByVal _Edit_Flag As Boolean = False, Optional ByVal _FrxFilename As String = "")
-        Dim FrmPrn As frmprndj
+        Dim FrmPrn As frmprndj = Nothing
+        Dim report As FastReport.Report = Nothing
         Try
             FrmPrn = New frmprndj(DGV, LOC_Str_PrnFile_Zcd, "转仓单")
             ' The selection dialog is shown only for a normal print with no printer name;
@@ -173,6 +174,7 @@ Partial Public Class frmyw_zcd
             Else
                 ' FrmPrn is read further down only when no printer name is passed and the template
                 ' is not being edited, which is exactly when the dialog was shown.
+                FrmPrn.Dispose()
                 FrmPrn = Nothing
             End If
 
@@ -211,7 +213,7 @@ Partial Public Class frmyw_zcd
             Dt_Add_ColAndVal_Str(Dj_message_dt, "生产任务单号", txtscrwdh.Text)
 
             Prn_Fill_Dgv_To_DataTable(Detail_dt, DGV, LOC_Int_Prn_Emp_Row <> 0, "产品编号")
-            Dim report As New FastReport.Report
+            report = New FastReport.Report
             report.RegisterData(Ds)
             report.PrintSettings.ShowDialog = False
 
@@ -241,6 +243,9 @@ Partial Public Class frmyw_zcd
 
         Catch ex As Exception
             MessageBox.Show("打印失败！" & vbCrLf & ex.Message)
+        Finally
+            If Not IsNothing(report) Then report.Dispose()
+            If Not IsNothing(FrmPrn) Then FrmPrn.Dispose()
         End Try
 
     End Sub
