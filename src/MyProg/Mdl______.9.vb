@@ -33,7 +33,7 @@ Partial Module Mdl_公共子程序
         If Bq_Type = "客户标签" Then Cpbq_Type = "客户编号"
         Fastreport_Prn.Mdl_prn.Prn_Fill_Dgv_To_DataTable(Dtab1, Dgv, Mdl_全局变量.LOC_Int_Prn_Emp_Row <> 0, Cpbq_Type)
 
-        Dim report1 As New FastReport.Report()
+        Using report1 As New FastReport.Report()
         report1.RegisterData(Dset)
 
         ' Stops FastReport from showing its own print dialog. Printer and copies come from the
@@ -48,7 +48,7 @@ Partial Module Mdl_公共子程序
             ' An empty printer name selects the interactive path, where the user picks the
             ' template, printer, copies and preview.
             If _PrinterName = "" Then
-                Dim _frmpre As New frmprndj(Dgv,
+                Using _frmpre As New frmprndj(Dgv,
                   CStr(IIf((_FrxFilename <> ""), _FrxFilename, Mdl_全局变量.LOC_Str_PrnFile_Cpbq)),
                 Bq_Type)
                 _frmpre.chkpic.Visible = False
@@ -64,12 +64,14 @@ Partial Module Mdl_公共子程序
                     report1.Show(True)
                     Exit Sub
                 End If
+                End Using
             Else
                 report1.PrintSettings.Printer = _PrinterName
             End If
             report1.PrintSettings.ShowDialog = False
             report1.Print()
         End If
+        End Using
     End Sub
     ''' <summary>
     ''' Appends a category entry for LbType at the end of its order. It returns False after showing
