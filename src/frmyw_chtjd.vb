@@ -748,8 +748,8 @@ Partial Public Class frmyw_chtjd
     Sub Prn_Dj(Optional ByVal _PrinterName As String = "", Optional ByVal _Edit_Flag As Boolean = False, Optional ByVal _FrxFilename As String = "")
         '_Edit_Flag为true时,将直接进入编辑状态
         '_PrinterName 不为空时,将直接打印到指定的打印机 
-        Dim Frm_prn As frmprndj
-        Dim frx_new As FastReport.Report
+        Dim Frm_prn As frmprndj = Nothing
+        Dim frx_new As FastReport.Report = Nothing
         Dim ds_prn As DataSet
         Dim dt1, dt2, dt3 As DataTable
 
@@ -761,6 +761,7 @@ Partial Public Class frmyw_chtjd
                 If Not Frm_prn.ShowDialog() = DialogResult.OK Then Exit Sub
                 If Frm_prn.chkpic.Checked = True Then cpbh_set_picpath_to_DGV(DGV, True)
             Else
+                Frm_prn.Dispose()
                 Frm_prn = Nothing
             End If
 
@@ -833,6 +834,9 @@ Partial Public Class frmyw_chtjd
 
         Catch ex As Exception
             MessageBox.Show("打印失败！" & vbNewLine & ex.Message)
+        Finally
+            If Not IsNothing(frx_new) Then frx_new.Dispose()
+            If Not IsNothing(Frm_prn) Then Frm_prn.Dispose()
         End Try
     End Sub
 
@@ -1522,7 +1526,9 @@ Partial Public Class frmyw_chtjd
         If (Dis.Top + Dis.Height > Screen.PrimaryScreen.Bounds.Height) Then Dis.Top = Screen.PrimaryScreen.Bounds.Height - Dis.Height - 50
 
         ' If the dialog is cancelled, nothing is imported.
-        If Dis.ShowDialog() <> DialogResult.OK Then Exit Sub
+        Dim Dlg_Result As DialogResult = Dis.ShowDialog()
+        Dis.Dispose()
+        If Dlg_Result <> DialogResult.OK Then Exit Sub
 
         导入增加行(Me.DGV.CurrentRow.Index, MyIndata, True)
 
