@@ -462,7 +462,9 @@ Partial Public Class frmyw_cgdhd
         ' Keeps the import window 50 pixels above the bottom edge of the primary screen.
         If FrmDebug.Top + FrmDebug.Height > Screen.PrimaryScreen.Bounds.Height Then FrmDebug.Top = Screen.PrimaryScreen.Bounds.Height - FrmDebug.Height - 50
         ' Read as (ShowDialog = OK) = False: any result other than OK cancels the import.
-        If FrmDebug.ShowDialog = Windows.Forms.DialogResult.OK = False Then Exit Sub
+        Dim Dlg_Result As Windows.Forms.DialogResult = FrmDebug.ShowDialog
+        FrmDebug.Dispose()
+        If Dlg_Result = Windows.Forms.DialogResult.OK = False Then Exit Sub
         Me.导入增加行(DGV.CurrentRow.Index, MyInData, True)
 
     End Sub
