@@ -339,7 +339,9 @@ Partial Public Class frmyw_cgxj
         ' Keeps the dialog on screen: with a 1080 px screen, 400 px dialog and top at 870, top
         ' becomes 630.
         If mdl.Top + mdl.Height > Screen.PrimaryScreen.Bounds.Height Then mdl.Top = Screen.PrimaryScreen.Bounds.Height - mdl.Height - 50
-        If mdl.ShowDialog <> Windows.Forms.DialogResult.OK Then Exit Sub
+        Dim Dlg_Result As Windows.Forms.DialogResult = mdl.ShowDialog
+        mdl.Dispose()
+        If Dlg_Result <> Windows.Forms.DialogResult.OK Then Exit Sub
         导入增加行(DGV.CurrentRow.Index, MyInData, True)
     End Sub
     Function 导入增加行(ByVal Start_Row As Integer, ByRef MyInData As Class_MyInData, ByVal Prompt_Flag As Boolean) As Boolean
