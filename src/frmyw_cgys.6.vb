@@ -31,7 +31,9 @@ Partial Public Class frmyw_cgys
         If frm.Top + frm.Height > Screen.PrimaryScreen.Bounds.Height Then
             frm.Top = Screen.PrimaryScreen.Bounds.Height - frm.Height - 50
         End If
-        If frm.ShowDialog <> Windows.Forms.DialogResult.OK Then
+        Dim Dlg_Result As Windows.Forms.DialogResult = frm.ShowDialog
+        frm.Dispose()
+        If Dlg_Result <> Windows.Forms.DialogResult.OK Then
             Exit Sub
         End If
 
