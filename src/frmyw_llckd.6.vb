@@ -339,7 +339,9 @@ Partial Public Class frmyw_llckd
             Frm.Top = Screen.PrimaryScreen.Bounds.Height - Frm.Height - 50
         End If
 
-        If Frm.ShowDialog <> Windows.Forms.DialogResult.OK Then Exit Sub
+        Dim Dlg_Result As Windows.Forms.DialogResult = Frm.ShowDialog
+        Frm.Dispose()
+        If Dlg_Result <> Windows.Forms.DialogResult.OK Then Exit Sub
 
         ' Imported lines start at the current grid row.
         Call 导入增加行(Me.DGV.CurrentRow.Index, MyInData)
