@@ -343,7 +343,9 @@ Partial Public Class frmyw_scrkd
             myfrmin_data.Top = System.Windows.Forms.Screen.PrimaryScreen.Bounds.Height - myfrmin_data.Height - 50
         End If
 
-        If myfrmin_data.ShowDialog <> DialogResult.OK Then
+        Dim Dlg_Result As DialogResult = myfrmin_data.ShowDialog
+        myfrmin_data.Dispose()
+        If Dlg_Result <> DialogResult.OK Then
             Exit Sub
         End If
 
