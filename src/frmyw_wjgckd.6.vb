@@ -274,7 +274,9 @@ Partial Public Class frmyw_wjgckd
             in201.Top = Screen.PrimaryScreen.Bounds.Height - in201.Height - 50
         End If
 
-        If in201.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
+        Dim Dlg_Result As Windows.Forms.DialogResult = in201.ShowDialog()
+        in201.Dispose()
+        If Dlg_Result <> Windows.Forms.DialogResult.OK Then Exit Sub
 
         导入增加行(Me.DGV.CurrentRow.Index, MyInData, True)
 
