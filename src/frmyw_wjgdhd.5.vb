@@ -380,7 +380,9 @@ Partial Public Class frmyw_wjgdhd
         mfrmIn_Data.Left = MousePosition.X
         mfrmIn_Data.Top = MousePosition.Y - 30
         If (mfrmIn_Data.Top + mfrmIn_Data.Height > Screen.PrimaryScreen.Bounds.Height) Then mfrmIn_Data.Top = Screen.PrimaryScreen.Bounds.Height - mfrmIn_Data.Height - 50
-        If mfrmIn_Data.ShowDialog <> Windows.Forms.DialogResult.OK Then Exit Sub
+        Dim Dlg_Result As Windows.Forms.DialogResult = mfrmIn_Data.ShowDialog
+        mfrmIn_Data.Dispose()
+        If Dlg_Result <> Windows.Forms.DialogResult.OK Then Exit Sub
         导入增加行(DGV.CurrentRow.Index, MyInData, True)
     End Sub
 
