@@ -308,7 +308,9 @@ Partial Public Class frmyw_wjgys
         ''设置窗口位
         FRM.Left = MousePosition.X : FRM.Top = MousePosition.Y - 30
         If FRM.Top + FRM.Height > Screen.PrimaryScreen.Bounds.Height Then FRM.Top = Screen.PrimaryScreen.Bounds.Height - FRM.Height - 50
-        If FRM.ShowDialog <> Windows.Forms.DialogResult.OK Then Exit Sub
+        Dim Dlg_Result As Windows.Forms.DialogResult = FRM.ShowDialog
+        FRM.Dispose()
+        If Dlg_Result <> Windows.Forms.DialogResult.OK Then Exit Sub
         导入增加行(DGV.CurrentRow.Index, In_Data, True)
     End Sub
     Public Function 导入增加行(Start_Row As Integer, ByRef MyInData As Class_MyInData, ByVal Prompt_Flag As Boolean) As Boolean
