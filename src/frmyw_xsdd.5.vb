@@ -266,7 +266,9 @@ Partial Public Class frmyw_xsdd
         f2.Left = MousePosition.X
         f2.Top = MousePosition.Y - 30
         If f2.Top + f2.Height > Screen.PrimaryScreen.Bounds.Height Then f2.Top = Screen.PrimaryScreen.Bounds.Height - f2.Height - 50
-        If f2.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub
+        Dim Dlg_Result As System.Windows.Forms.DialogResult = f2.ShowDialog()
+        f2.Dispose()
+        If Dlg_Result <> System.Windows.Forms.DialogResult.OK Then Exit Sub
 
         导入增加行(DGV.CurrentRow.Index, MyIn_DATA, True)
     End Sub
