@@ -29,7 +29,9 @@ Partial Public Class frmyw_xsht
         ' The dialog opens at the mouse position and is lifted if it would run past the bottom of
         ' the primary screen.
         If (fin.Top + fin.Height) > Screen.PrimaryScreen.Bounds.Height Then fin.Top = Screen.PrimaryScreen.Bounds.Height - fin.Height - 50
-        If fin.ShowDialog <> DialogResult.OK Then Exit Sub
+        Dim Dlg_Result As DialogResult = fin.ShowDialog
+        fin.Dispose()
+        If Dlg_Result <> DialogResult.OK Then Exit Sub
 
 
         导入增加行(DGV.CurrentRow.Index, My_TmpIn_Data, True)
