@@ -649,7 +649,9 @@ Partial Public Class frmyw_zcd
         If (Dis.Top + Dis.Height > Screen.PrimaryScreen.Bounds.Height) Then Dis.Top = Screen.PrimaryScreen.Bounds.Height - Dis.Height - 50
 
         ' If the dialog is cancelled, nothing is imported.
-        If Dis.ShowDialog() <> DialogResult.OK Then Exit Sub
+        Dim Dlg_Result As DialogResult = Dis.ShowDialog()
+        Dis.Dispose()
+        If Dlg_Result <> DialogResult.OK Then Exit Sub
 
         导入增加行(Me.DGV.CurrentRow.Index, MyIndata, True)
 
