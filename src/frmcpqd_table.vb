@@ -690,7 +690,9 @@ NEXT_I:
             FFF1.Top = System.Windows.Forms.Screen.PrimaryScreen.Bounds.Height - FFF1.Height - 50
         End If
 
-        If FFF1.ShowDialog() <> Windows.Forms.DialogResult.OK Then
+        Dim Dlg_Result As Windows.Forms.DialogResult = FFF1.ShowDialog()
+        FFF1.Dispose()
+        If Dlg_Result <> Windows.Forms.DialogResult.OK Then
             Exit Sub
         Else
             Call 导入增加行(Me.DGV.CurrentRow.Index, MyInData, True)
