@@ -280,7 +280,9 @@ Public Class frmsys_qc_sp
             Frm.Top = System.Windows.Forms.Screen.PrimaryScreen.Bounds.Height - Frm.Height - 50
         End If
         ' Rows are added only when the import dialog returns OK.
-        If Frm.ShowDialog() <> Windows.Forms.DialogResult.OK Then
+        Dim Dlg_Result As Windows.Forms.DialogResult = Frm.ShowDialog()
+        Frm.Dispose()
+        If Dlg_Result <> Windows.Forms.DialogResult.OK Then
             Exit Sub
         End If
         导入增加行(0, T_MyInData, True)
