@@ -189,7 +189,7 @@ Partial Public Class frmyw_xsckd
     ''' </summary>
     Public Function Dj_CXZF(ByVal Djbh As String) As Boolean
         Dim dr As OleDb.OleDbDataReader = Nothing
-        Dj_CXZF = False '数据库事务使用标志
+        Dim Trans_Flag As Boolean = False '数据库事务使用标志
         Try
             If Ywdj_Read_State(Djbh, "销售出库单", "作废") = False Then
                 MessageBox.Show("单据状态已经不是作废单据，不可以撤消作废！")
@@ -201,21 +201,21 @@ Partial Public Class frmyw_xsckd
             Yshflag = Ywdj_Read_State(Djbh, "销售出库单", "已审核")
 
             CNmain.BeginTransaction()
-            Dj_CXZF = True '标志事务开始
+            Trans_Flag = True '标志事务开始
             If Yshflag Then
-                If Dj_Do(Djbh, "撤消作废", True) = False Then CNmain.Rollback() : Return False
+                If Dj_Do(Djbh, "撤消作废", True) = False Then Return False
             End If
-            If Ywdj_Set_State(Djbh, "销售出库单", "作废", False) = False Then CNmain.Rollback() : Return False
-            If Dj_Operation_History_Add("销售出库单", Djbh, "撤消作废", "") = False Then CNmain.Rollback() : Return False
-            If Dj_CXZF Then CNmain.Commit()
-            Dj_CXZF = False '标志事务完成或未使用
+            If Ywdj_Set_State(Djbh, "销售出库单", "作废", False) = False Then Return False
+            If Dj_Operation_History_Add("销售出库单", Djbh, "撤消作废", "") = False Then Return False
+            If Trans_Flag Then CNmain.Commit()
+            Trans_Flag = False '标志事务完成或未使用
             Return True
         Catch ex As Exception
-            If Dj_CXZF Then CNmain.Rollback()
+            If Trans_Flag Then CNmain.Rollback()
             MessageBox.Show("单据撤消作废操作失败！" & vbCrLf & ex.Message)
             Return False
         Finally
-            If Dj_CXZF Then CNmain.Rollback()
+            If Trans_Flag Then CNmain.Rollback()
             If IsNothing(dr) = False Then dr.Close()
         End Try
     End Function
@@ -225,10 +225,9 @@ Partial Public Class frmyw_xsckd
     ''' </summary>
     Public Function DJ_SH(ByVal Djbh As String, ByVal Prompt_Sh_Select_Window_Flag As Boolean, ByVal Check_Dj_State_Flag As Boolean, ByVal Check_FKC_Flag As Boolean) As Boolean
         Dim dr As OleDb.OleDbDataReader = Nothing
-        ' The function's own name serves as the flag for a started transaction. It is set only
-        ' after BeginTransaction and cleared only after Commit, so a rollback runs only between
-        ' those two points. Return False clears it too, so those returns roll back first.
-        DJ_SH = False '数据库事务使用标志
+        ' Trans_Flag is set only after BeginTransaction and cleared only after Commit, so a
+        ' rollback runs only between those two points.
+        Dim Trans_Flag As Boolean = False '数据库事务使用标志
         Try
             If OC_Check_Ygqx("销售出库单_存为正式单", True, "") = False Then Return False
             If Check_Dj_State_Flag Then
@@ -242,27 +241,27 @@ Partial Public Class frmyw_xsckd
                 End If
             End If
             CNmain.BeginTransaction()
-            DJ_SH = True '标志事务开始
-            If Dj_Do(Djbh, "单据审核", Check_FKC_Flag) = False Then CNmain.Rollback() : Return False
+            Trans_Flag = True '标志事务开始
+            If Dj_Do(Djbh, "单据审核", Check_FKC_Flag) = False Then Return False
 
 
-            If Ywdj_Set_State(Djbh, "销售出库单", "已审核", True) = False Then CNmain.Rollback() : Return False
-            If Dj_Operation_History_Add("销售出库单", Djbh, "审核单据", "") = False Then CNmain.Rollback() : Return False
+            If Ywdj_Set_State(Djbh, "销售出库单", "已审核", True) = False Then Return False
+            If Dj_Operation_History_Add("销售出库单", Djbh, "审核单据", "") = False Then Return False
             CNmain.Commit() '提交事务
-            DJ_SH = False '标志事务完成
+            Trans_Flag = False '标志事务完成
             Return True
         Catch ex As Exception
-            If DJ_SH Then CNmain.Rollback()
+            If Trans_Flag Then CNmain.Rollback()
             MessageBox.Show("单据审核操作失败！" & vbCrLf & ex.Message)
             Return False
         Finally
-            If DJ_SH Then CNmain.Rollback()
+            If Trans_Flag Then CNmain.Rollback()
             If IsNothing(dr) = False Then dr.Close()
         End Try
     End Function
     Public Function DJ_CxSH(ByVal Djbh As String, ByVal Prompt_Flag As Boolean) As Boolean
         Dim dr As OleDb.OleDbDataReader = Nothing
-        DJ_CxSH = False '数据库事务使用标志
+        Dim Trans_Flag As Boolean = False '数据库事务使用标志
         Try
             If OC_Check_Ygqx("销售出库单_存为正式单", True, "") = False Then Return False
             If Ywdj_Read_State(Djbh, "销售出库单", "作废") = True Then
@@ -283,19 +282,19 @@ Partial Public Class frmyw_xsckd
                 If MessageBox.Show("您确认要将单据:" & Djbh & "审核状态撤消吗？", "撤消审核", MessageBoxButtons.YesNo) = DialogResult.No Then Return False
             End If
             CNmain.BeginTransaction()
-            DJ_CxSH = True '标志事务开始
-            If Dj_UnDo(Djbh, "撤消审核") = False Then CNmain.Rollback() : Return False
-            If Ywdj_Set_State(Djbh, "销售出库单", "已审核", False) = False Then CNmain.Rollback() : Return False
-            If Dj_Operation_History_Add("销售出库单", Djbh, "撤消审核", "") = False Then CNmain.Rollback() : Return False
+            Trans_Flag = True '标志事务开始
+            If Dj_UnDo(Djbh, "撤消审核") = False Then Return False
+            If Ywdj_Set_State(Djbh, "销售出库单", "已审核", False) = False Then Return False
+            If Dj_Operation_History_Add("销售出库单", Djbh, "撤消审核", "") = False Then Return False
             CNmain.Commit() '提交事务
-            DJ_CxSH = False '标志事务完成
+            Trans_Flag = False '标志事务完成
             Return True
         Catch ex As Exception
-            If DJ_CxSH Then CNmain.Rollback()
+            If Trans_Flag Then CNmain.Rollback()
             MessageBox.Show("单据审核操作失败！" & vbCrLf & ex.Message)
             Return False
         Finally
-            If DJ_CxSH Then CNmain.Rollback()
+            If Trans_Flag Then CNmain.Rollback()
             If IsNothing(dr) = False Then dr.Close()
         End Try
     End Function
