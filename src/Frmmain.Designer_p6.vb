@@ -1,4 +1,0 @@
-Partial Class Frmmain
-    Inherits System.Windows.Forms.Form
-
-End Class

@@ -1,4 +1,0 @@
-Partial Class frmyw_wjgdhd
-    Inherits System.Windows.Forms.Form
-
-End Class
