@@ -9,7 +9,8 @@ Namespace ywdj_pic
     ''' </summary>
     Public Module ywdj_pic
 
-        ' A command on CNmain's own connection, so it runs inside the document's transaction.
+        ' A command on CNmain's own connection, so it runs inside the document's transaction. A value
+        ' left Nothing goes in as empty text, as it did when such values were written into the SQL.
         Friend Function Db_Cmd(ByVal Sql As String, ByVal ParamArray Vals() As Object) As OleDbCommand
             Dim Cn As OleDbConnection = Nothing
             CNmain.Get_Oledb(Cn)
@@ -19,7 +20,7 @@ Namespace ywdj_pic
                 If TypeOf V Is Byte() Then
                     Cmd.Parameters.Add("?", OleDbType.LongVarBinary).Value = V
                 Else
-                    Cmd.Parameters.Add("?", OleDbType.VarWChar).Value = V
+                    Cmd.Parameters.Add("?", OleDbType.VarWChar).Value = If(V, "")
                 End If
             Next
             Return Cmd

@@ -151,9 +151,11 @@ Namespace lanrinia.Tests
             F.选取所有行ToolStripMenuItem1.PerformClick()
             Assert.Equal(100D, CDec(F.txthjsk.Text))
             F.cmbjsfs.Text = "现金"
+            F.cmbdjbz.Text = "O'Neil 货款"
             Dim Skd As String = F.Txtdjbh.Text
             F.BtnSave.PerformClick()
             F.Close()
+            Assert.Equal("O'Neil 货款", Val("select 单据备注 from 收付款单 where 单据编号='" & Skd & "'"))
             Assert.Equal(0D, Kh.Get_kh_Ysk("C1"))
             Assert.Equal(100D, Cash())
             Assert.Equal("True", Val("select 结款 from 业务单据明细 where 单据编号='" & Xs & "'").ToString)
@@ -168,6 +170,19 @@ Namespace lanrinia.Tests
             Assert.True(G.Load_Dj(Skd))
             Assert.Equal(1, G.DGV.Rows.Count)
             G.Close()
+        End Sub
+
+        <Fact>
+        Public Sub A_Waybill_With_A_Quote_Is_Written_To_The_Delivery()
+            End_Opening()
+            Dim Xs As String = Sell_Or_Buy(True, 1, 10)
+            Using F As New frminput_WL(New String() {Xs}, "销售出库单")
+                F.Show()
+                F.cmbwl_gs.Text = "D'Artagnan 快运"
+                F.txtwl_ydhm.Text = "SF-1"
+                F.btnok.PerformClick()
+            End Using
+            Assert.Equal("D'Artagnan 快运", Val("select 物流公司 from 业务单据 where 单据编号='" & Xs & "'"))
         End Sub
 
         <Fact>

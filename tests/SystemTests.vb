@@ -101,7 +101,7 @@ Namespace lanrinia.Tests
             Using F As New frmyw_SendMessage("采购订单")
                 F.Show()
                 F.cmbsendywlx.Text = "采购入库单"
-                F.txtbz.Text = "请入库"
+                F.txtbz.Text = "请入库, it's urgent"
                 F.BtnSave.PerformClick()
                 Assert.NotEqual("", F.txtdjbh.Text)
             End Using

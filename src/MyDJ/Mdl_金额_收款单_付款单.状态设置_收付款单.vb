@@ -68,7 +68,7 @@ Partial Module Mdl_金额_收款单_付款单
     End Function
     Function Ywdj_Set_WL(ByVal djbh$, ByVal Ywlx$, ByVal WL_gs$, ByVal WL_ydhm$) As Boolean
         Try
-            CNmain.RunSql("update 业务单据 set 物流公司='" & WL_gs & "' , 运单号码='" & WL_ydhm & "' where 单据编号='" & djbh & "' and 业务类型='" & Ywlx & "'")
+            ywdj_pic.Db_Cmd("update 业务单据 set 物流公司=? , 运单号码=? where 单据编号=? and 业务类型=?", WL_gs, WL_ydhm, djbh, Ywlx).ExecuteNonQuery()
             Dj_Operation_History_Add(Ywlx, djbh, "物流信息", "物流公司=" & WL_gs.ToString & ",运单号码=" & WL_ydhm)
             Return True
         Catch ex As Exception
@@ -223,19 +223,9 @@ ExitLine:
             SqlStr = "insert into [推送消息] (业务类型,单据编号,日期,推送部门,推送给业务,制单人,推送备注,推送接收人,推送接收日期) " & _
                  "values ("
 
-            SqlStr += "'" & ZB.Ywlx & "'"
-            SqlStr += ",'" & ZB.Djbh & "'"
-            SqlStr += ",'" & ZB.Rq.ToString(OC_format_DateTime) & "'"
-            SqlStr += ",'" & ZB.souywlx & "'"
-            SqlStr += ",'" & ZB.sendywlx & "'"
-            SqlStr += ",'" & ZB.Zdr & "'"
-            SqlStr += ",'" & ZB.Bz & "'"
-            SqlStr += ",'" & ZB.Jsgh & "'"
-            SqlStr += ",'" & ZB.Jsrq & "'"
+            SqlStr += "?,?,?,?,?,?,?,?,?)"
 
-            SqlStr += ")"
-
-            CNmain.RunSql(SqlStr.ToString)
+            ywdj_pic.Db_Cmd(SqlStr, ZB.Ywlx, ZB.Djbh, ZB.Rq.ToString(OC_format_DateTime), ZB.souywlx, ZB.sendywlx, ZB.Zdr, ZB.Bz, ZB.Jsgh, ZB.Jsrq).ExecuteNonQuery()
             Return True
         Catch ex As Exception
             MsgBox("保存推送消息时出错！" & vbCrLf & vbCrLf & ex.Message, MsgBoxStyle.Critical)
@@ -259,28 +249,11 @@ ExitLine:
                                     ",结算方式,结算金额,单据备注,经手人,机器编号,从预收款中扣除,单据金额,发票票号,发票类型,发票金额,开票日期) " & _
                  "values ("
 
-            SqlStr += "'" & ZB.Ywlx & "'"
-            SqlStr += ",'" & ZB.Djbh & "'"
-            SqlStr += ",'" & ZB.Rq.ToString(OC_format_DateTime) & "'"
-            SqlStr += ",'" & ZB.DwType & "'"
-            SqlStr += ",'" & ZB.DwType_Dwbh & "'"
+            SqlStr += "?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)"
 
-            SqlStr += ",'" & ZB.Jsfs & "'"
-            SqlStr += "," & ZB.Je
-            SqlStr += ",'" & ZB.Bz & "'"
-            SqlStr += ",'" & ZB.Jsr & "'"
-            SqlStr += ",'" & ZB.Jqbh & "'"
-
-            SqlStr += "," & ZB.Dec_YSFkje
-            SqlStr += "," & ZB.DjJe
-            SqlStr += ",'" & ZB.FP_code & "'"
-            SqlStr += ",'" & ZB.FP_lx & "'"
-            SqlStr += "," & ZB.FP_je
-            SqlStr += ",'" & ZB.FP_rq & "'"
-
-            SqlStr += ")"
-
-            CNmain.RunSql(SqlStr.ToString)
+            ywdj_pic.Db_Cmd(SqlStr, ZB.Ywlx, ZB.Djbh, ZB.Rq.ToString(OC_format_DateTime), ZB.DwType, ZB.DwType_Dwbh,
+                            ZB.Jsfs, ZB.Je, ZB.Bz, ZB.Jsr, ZB.Jqbh,
+                            ZB.Dec_YSFkje, ZB.DjJe, ZB.FP_code, ZB.FP_lx, ZB.FP_je, ZB.FP_rq).ExecuteNonQuery()
 
             If Not IsNothing(ZB.MX) Then
                 For i = 0 To ZB.MX.GetUpperBound(0)
@@ -290,23 +263,12 @@ ExitLine:
                                                     ",明细_结款) " & _
                              "values ("
 
-                    SqlStr += "'" & ZB.Ywlx & "'"
-                    SqlStr += ",'" & ZB.Djbh & "'"
+                    SqlStr += "?,?,?,?,?,?,?,?,?,?,?)"
 
-                    SqlStr += ",'" & ZB.MX(i).mx_djtype & "'"
-                    SqlStr += ",'" & ZB.MX(i).mx_djbh & "'"
-                    SqlStr += ",'" & ZB.MX(i).mx_rq & "'"
-                    SqlStr += ",'" & ZB.MX(i).mx_cpbh & "'"
-
-                    SqlStr += ",'" & ZB.MX(i).mx_cpmc & "'"
-                    SqlStr += ",'" & ZB.MX(i).mx_ggxh & "'"
-
-                    SqlStr += "," & ZB.MX(i).mx_sl
-                    SqlStr += "," & ZB.MX(i).mx_je
-                    SqlStr += "," & ZB.MX(i).mx_jk_flag
-                    SqlStr += ")"
-
-                    CNmain.RunSql(SqlStr.ToString)
+                    With ZB.MX(i)
+                        ywdj_pic.Db_Cmd(SqlStr, ZB.Ywlx, ZB.Djbh, .mx_djtype, .mx_djbh, .mx_rq, .mx_cpbh,
+                                        .mx_cpmc, .mx_ggxh, .mx_sl, .mx_je, .mx_jk_flag).ExecuteNonQuery()
+                    End With
                 Next
             End If
 
@@ -381,6 +343,8 @@ ExitLine:
             Return ret
         Catch ex As Exception
             MsgBox("读取收付款单时出错！" & vbCrLf & vbCrLf & ex.Message, MsgBoxStyle.Critical)
+        Finally
+            If Not IsNothing(ReadRs) Then ReadRs.Close()
         End Try
     End Function
 End Module
