@@ -150,7 +150,7 @@ Partial Class frminput_xlh
         'btnclose
         '
         Me.btnclose.AutoSize = True
-        Me.btnclose.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.btnclose.DialogResult = System.Windows.Forms.DialogResult.None
         Me.btnclose.Dock = System.Windows.Forms.DockStyle.Left
         Me.btnclose.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.btnclose.Location = New System.Drawing.Point(460, 3)

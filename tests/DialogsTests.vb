@@ -155,5 +155,28 @@ Namespace lanrinia.Tests
                 Assert.Equal("螺钉", F.CmbLb.Text)
             End Using
         End Sub
+
+        <Fact>
+        Public Sub Serials_Stay_Open_When_Leaving_Is_Answered_No()
+            CNmain.RunSql("insert into 序列号清单 (单据编号,产品编号,序列号) values ('D1','P1','SN1')")
+            OC_Curr_Gh_Qx = MyYgxx.Mdl_相关函数_员工.Get_ALL_Qx_List()
+            Dim Answers As New Queue(Of String)(New String() {"No", "Yes"})
+            Dim Open_After_No As Boolean
+            Using T As New Timer With {.Interval = 300}, F As New frminput_xlh("D1", "P1")
+                AddHandler T.Tick, Sub()
+                                       Dim Box As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x IsNot F AndAlso x.Modal)
+                                       If Box IsNot Nothing Then
+                                           Dim Answer As String = Answers.Dequeue()
+                                           Box.Controls.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = Answer).PerformClick()
+                                       ElseIf F.Visible AndAlso Answers.Count > 0 Then
+                                           If Answers.Count = 1 Then Open_After_No = True
+                                           F.BeginInvoke(New MethodInvoker(AddressOf F.btnclose.PerformClick))
+                                       End If
+                                   End Sub
+                T.Start()
+                F.ShowDialog()
+            End Using
+            Assert.True(Open_After_No)
+        End Sub
     End Class
 End Namespace
