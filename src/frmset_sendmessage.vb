@@ -272,7 +272,7 @@ Public Class frmset_sendmessage
 
             Return frm.cmbmc.Text
         Else
-            Return ""
+            Return souywlx
         End If
 
     End Function
@@ -289,8 +289,8 @@ Public Class frmset_sendmessage
             ' The value is read before the dialog opens so the dialog can be prefilled with it.
             Dim souywlx As String = DGV.CurrentRow.Cells("推送消息对象").Value.ToString
 
-            ' The result is always written back, so closing the dialog without OK leaves the
-            ' recipient empty.
+            ' The result is always written back; closing the dialog without OK gives back the
+            ' recipient it had.
             DGV.CurrentRow.Cells("推送消息对象").Value = Select_sendmessage_ywlx(souywlx)
             ' Commits the edit so the new value reaches the bound DataTable row.
             DGV.EndEdit()
