@@ -391,9 +391,9 @@ Partial Module Mdl_公共子程序
     End Function
     Public Function OC_Cmb_val_ExistAndSetValAndRetTrue_NoexistRetFalse(ByRef cmb As ComboBox, Val As String) As Boolean
         For I = 0 To cmb.Items.Count - 1
-            ' Matching is against the combo's current text, ignoring case; on a match the text
-            ' takes the item's own casing.
-            If cmb.Text.ToUpper = cmb.Items(I).ToString.ToUpper Then
+            ' Matching is against Val, ignoring case; on a match the text takes the item's own
+            ' casing.
+            If Val.ToUpper = cmb.Items(I).ToString.ToUpper Then
                 cmb.Text = cmb.Items(I).ToString
                 Return True
             End If
