@@ -216,6 +216,12 @@ Public Class frmreport_spxshzb
         ' form's conditions.
         MyProg.Mdl_公共子程序.Copy_UC_find_windows_sp(UC_find_windows_sp1, F.UC_find_windows_sp1)
         F.Find_SP_Window_FLag_SetAndRet = Me.Find_SP_Window_FLag_SetAndRet
+        ' A chosen product row narrows the details to that product.
+        If spbh <> "" Then
+            F.Find_SP_Window_FLag_SetAndRet = True
+            F.UC_find_windows_sp1.Txtcpbh.Text = spbh
+            F.UC_find_windows_sp1.chkFind_SPbh_mhcz.Checked = False
+        End If
         F.Uc_kh1.cmbkh.Text = Me.Uc_kh1.cmbkh.Text
 
         F.DTPrq1.Value = DTPrq1.Value

@@ -105,6 +105,16 @@ Namespace lanrinia.Tests
         End Sub
 
         <Fact>
+        Public Sub Sales_Summary_Opens_The_Details_Of_The_Chosen_Product()
+            Add_Dj("销售出库单", "X1", False, "P1", 2D, 10D, "P2", 4D, 25D)
+            Dim Hz As New frmreport_spxshzb : Hz.Show() : Hz.Find_sp()
+            Hz.DGV.CurrentCell = Hz.DGV.Rows.Cast(Of DataGridViewRow).First(Function(r) "P2".Equals(r.Cells("产品编号").Value)).Cells("出库数量")
+            Hz.Btnlookckmx.PerformClick()
+            Dim Mx As frmreport_spxsmxb = Application.OpenForms.OfType(Of frmreport_spxsmxb).Single
+            Assert.Equal({4D, 100D}, Total(Mx.DGV, "数量", "销售金额"))
+        End Sub
+
+        <Fact>
         Public Sub Sales_Summary_Hides_Cost_And_Profit_Without_The_Purchase_Price_Right()
             OC_Curr_Gh_Qx = OC_Curr_Gh_Qx.Where(Function(q) q <> "查看进货价" AndAlso q <> "禁看所有单价金额").ToArray
             Add_Dj("销售出库单", "X1", False, "P2", 4D, 25D)
