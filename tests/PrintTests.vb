@@ -179,6 +179,37 @@ Namespace lanrinia.Tests
         End Sub
 
         <Fact>
+        Public Sub Contract_Exported_With_Pictures_Keeps_Its_Total_Below_The_Lines()
+            Dim Kh As New Class_Kh
+            Kh.Khxx.Khbh = "C1" : Kh.Khxx.Khmc = "客户一"
+            Assert.True(Kh.KH_Add("新增"))
+            ' The contract layout: rows 0-44 of eight cells; row 10 is the sample line, row 11 takes the total.
+            Dim Mb As New NPOI.HSSF.UserModel.HSSFWorkbook
+            Dim Mb_Sh = Mb.CreateSheet()
+            For r As Integer = 0 To 44
+                Dim Row = Mb_Sh.CreateRow(r)
+                For c As Integer = 0 To 7 : Row.CreateCell(c) : Next
+            Next
+            Dim Mbfn As String = IO.Path.Combine(Application.StartupPath, "图片模板购销合同.xls")
+            Using Fs As New IO.FileStream(Mbfn, IO.FileMode.Create) : Mb.Write(Fs) : End Using
+            Dim Dt As New DataTable
+            For Each C As String In {"产品编号", "产品名称", "规格型号", "备注", "数量", "含税单价", "含税金额", "图片路径"} : Dt.Columns.Add(C) : Next
+            Dt.Rows.Add("P1", "产品P1", "", "", 2, 10, 20, "")
+            Dim Fn As String = ExcelProc.Mdl_npoi.Xshtd_T0_Xls_Pic("HT1", "张三", 20D, "C1", Dt)
+            IO.File.Delete(Mbfn)
+            Assert.NotEqual("", Fn)
+            Using Fs As New IO.FileStream(Fn, IO.FileMode.Open, IO.FileAccess.Read)
+                Dim Sh = NPOI.SS.UserModel.WorkbookFactory.Create(Fs).GetSheetAt(0)
+                Dim Rows = Enumerable.Range(0, Sh.LastRowNum + 1).Select(Function(r) Sh.GetRow(r)).ToList
+                Dim Line As Integer = Rows.FindIndex(Function(r) r IsNot Nothing AndAlso r.GetCell(1)?.ToString = "产品P1")
+                Dim Hj As Integer = Rows.FindIndex(Function(r) r IsNot Nothing AndAlso r.GetCell(0)?.ToString = "金额/total（人民币）:20.00")
+                Assert.NotEqual(-1, Line)
+                Assert.True(Hj > Line, "total row " & Hj & ", line row " & Line)
+            End Using
+            IO.File.Delete(Fn)
+        End Sub
+
+        <Fact>
         Public Sub Layout_Chosen_In_Print_Settings_Is_Kept_And_Loaded_By_The_Next_Print()
             Using F As New frmset_prn
                 F.Show()

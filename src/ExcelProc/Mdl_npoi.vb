@@ -327,8 +327,9 @@ Module Mdl_npoi
 
     ''' <summary>
     ''' Fills the contract template. The document number goes in row 3, the customer name in row 5,
-    ''' the total with two decimals in row 11, and customer details in rows 37–44. Detail rows start
-    ''' at row 11, copied from sample row 10, with pictures from 图片路径 resized in column 7.
+    ''' the total with two decimals in row 11, and customer details in rows 37–44. Detail rows are
+    ''' inserted from row 11 on, copied from sample row 10, pushing the total and the rows below it
+    ''' down; pictures from 图片路径 are resized in column 7.
     ''' </summary>
     Public Function Xshtd_T0_Xls_Pic(ByVal Djbh As String, ByVal jsr As String, ByVal Hjje As Decimal, ByVal Khbh As String, ByRef SourceTable As DataTable) As String
         Try
@@ -378,8 +379,8 @@ Module Mdl_npoi
             For i% = 0 To SourceTable.Rows.Count - 1
                 rsc = SourceTable.Rows(i).Item("产品编号").ToString
                 If rsc = "" Then Continue For
-                row = sheet.CreateRow(RowNum)
-                sheet.CopyRow(ColNum, RowNum)
+                ' CopyRow inserts the sample line here and pushes the total and the rows below it down.
+                row = sheet.CopyRow(ColNum, RowNum)
                 row.Height = Row_H
                 cell = row.CreateCell(1)
                 cell.SetCellValue(SourceTable.Rows(i).Item("产品名称").ToString)
