@@ -534,8 +534,8 @@ Partial Public Class frmyw_scrkdhd
 
     End Function
     ''' <summary>
-    ''' Sums 到货数量 over rows that have a product code. Non-numeric quantities are skipped rather than
-    ''' raising an error.
+    ''' Sums 到货数量, and 到货数量 times 单品重量 as the weight, over rows that have a product code.
+    ''' Non-numeric quantities and weights are skipped rather than raising an error.
     ''' </summary>
     Private Function Re_Cmp_HjVal() As Boolean
 
@@ -556,6 +556,9 @@ Partial Public Class frmyw_scrkdhd
                 If Me.DGV.Rows(R).Cells("产品编号").Value.ToString <> "" Then
                     If IsNumeric(Me.DGV.Rows(R).Cells("到货数量").Value) = True Then
                         hjsl = hjsl + CDec(Me.DGV.Rows(R).Cells("到货数量").Value)
+                        If IsNumeric(Me.DGV.Rows(R).Cells("单品重量").Value) = True Then
+                            hjzl = hjzl + CDec(Me.DGV.Rows(R).Cells("到货数量").Value) * CDec(Me.DGV.Rows(R).Cells("单品重量").Value)
+                        End If
                     End If     'If IsNumeric(Me.DGV.Rows(R).Cells("到货数量").Value)=True Then
 
 
