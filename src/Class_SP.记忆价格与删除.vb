@@ -8,11 +8,14 @@ Partial Public Class Class_SP
         Dim Sou_CK(1000) As String
         Dim Sou_Pch(1000) As String
         Dim Sou_Sl(1000) As Decimal
+        Dim Sou_Scrq(1000) As String
+        Dim Sou_Dqrq(1000) As String
         Dim Sl_Row As Int32 = -1
         Try
 
             For I = 0 To SysVal_Ck_Info.GetUpperBound(0)
-                SqlStr = "select  批次,sum(数量) as 小计 from   [产品批次表]   where 产品编号='" & Sql_Text(Cpbh) & "' and 仓库='" & Sql_Text(SysVal_Ck_Info(I)) & "' group by 批次"
+                ' A merged batch keeps the later of its rows' dates, so a filled date wins over an empty one.
+                SqlStr = "select  批次,sum(数量) as 小计,max(生产日期) as 合并生产日期,max(到期日期) as 合并到期日期 from   [产品批次表]   where 产品编号='" & Sql_Text(Cpbh) & "' and 仓库='" & Sql_Text(SysVal_Ck_Info(I)) & "' group by 批次"
                 CNmain.RunSql(SqlStr.ToString, sjdr)
                 If sjdr.HasRows = True Then
                     Do While sjdr.Read = True
@@ -20,22 +23,29 @@ Partial Public Class Class_SP
                         Sou_CK(Sl_Row) = SysVal_Ck_Info(I)
                         Sou_Pch(Sl_Row) = OC_DbFiledVal_Ret_StrVal(sjdr("批次"))
                         Sou_Sl(Sl_Row) = OC_DbFiledVal_Ret_DecimalVal(sjdr("小计"))
+                        ' An engine that hands the larger date back as a date gets it in the program's date form.
+                        Sou_Scrq(Sl_Row) = If(TypeOf sjdr("合并生产日期") Is Date, CDate(sjdr("合并生产日期")).ToString(OC_format_Date), OC_DbFiledVal_Ret_StrVal(sjdr("合并生产日期")))
+                        Sou_Dqrq(Sl_Row) = If(TypeOf sjdr("合并到期日期") Is Date, CDate(sjdr("合并到期日期")).ToString(OC_format_Date), OC_DbFiledVal_Ret_StrVal(sjdr("合并到期日期")))
                     Loop
                 End If
                 If Not IsNothing(sjdr) Then sjdr.Close()
             Next
 
 
+            ' The delete and the inserts stand or fall together.
+            CNmain.BeginTransaction()
             SqlStr = "delete * from [产品批次表]   where 产品编号='" & Sql_Text(Cpbh) & "'"
             CNmain.RunSql(SqlStr.ToString)
             For i = 0 To Sl_Row
-                SqlStr = "insert into [产品批次表] (产品编号,仓库,批次,数量,生产日期,到期日期)  values ('" & Sql_Text(Cpbh) & "','" & Sql_Text(Sou_CK(i)) & "','" & Sql_Text(Sou_Pch(i)) & "'," & Sou_Sl(i) & ",'','')"
+                SqlStr = "insert into [产品批次表] (产品编号,仓库,批次,数量,生产日期,到期日期)  values ('" & Sql_Text(Cpbh) & "','" & Sql_Text(Sou_CK(i)) & "','" & Sql_Text(Sou_Pch(i)) & "'," & Sou_Sl(i) & ",'" & Sql_Text(Sou_Scrq(i)) & "','" & Sql_Text(Sou_Dqrq(i)) & "')"
                 CNmain.RunSql(SqlStr.ToString)
             Next
+            CNmain.Commit()
 
             Return True
 
         Catch ex As Exception
+            CNmain.Rollback()
             MsgBox("产品相同批次的库存数量合并失败！" & vbCrLf & vbCrLf & ex.Message, MsgBoxStyle.Critical)
             Return False
         Finally

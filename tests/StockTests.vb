@@ -544,6 +544,16 @@ Namespace lanrinia.Tests
         End Sub
 
         <Fact>
+        Public Sub Merging_Batches_Of_The_Same_Name_Keeps_Their_Dates()
+            For Each Sl As String In New String() {"2", "3"}
+                CNmain.RunSql("insert into 产品批次表 (产品编号,仓库,批次,数量,生产日期,到期日期) values ('P1','主仓库','A'," & Sl & ",'2024-01-01','2025-01-01')")
+            Next
+            Assert.True(New Class_SP().PC_SampName_HB("P1"))
+            Assert.Equal(1D, CDec(CNmain.GetOneData("select count(*) from 产品批次表 where 产品编号='P1'")))
+            Assert.Equal(1D, CDec(CNmain.GetOneData("select count(*) from 产品批次表 where 产品编号='P1' and 数量=5 and 生产日期='2024-01-01' and 到期日期='2025-01-01'")))
+        End Sub
+
+        <Fact>
         Public Sub Outsourcing_Order_Is_Saved_And_Found()
             Dim Djbh As String = Save(New frmyw_wtwjgd(True), Two(2, 3, 5))
             Assert.True(Ywdj_Read_State(Djbh, "委托外加工单", "已审核"))
