@@ -131,7 +131,8 @@ Partial Public Class frmyw_cgdhd
         End Try
     End Function
     ''' <summary>
-    ''' Sums 到货数量 over rows that have a product code. Non-numeric quantities count as zero.
+    ''' Sums 到货数量, and 到货数量 times 单品重量 as the weight, over rows that have a product code.
+    ''' Non-numeric quantities and weights count as zero.
     ''' </summary>
     Private Function Re_Cmp_HjVal() As Boolean
         Try
@@ -143,6 +144,9 @@ Partial Public Class frmyw_cgdhd
 
                     If IsNumeric(DGV.Rows(I).Cells("到货数量").Value) Then
                         Hj_Sl = Hj_Sl + CDec(DGV.Rows(I).Cells("到货数量").Value)
+                        If IsNumeric(DGV.Rows(I).Cells("单品重量").Value) Then
+                            Hj_Zl = Hj_Zl + CDec(DGV.Rows(I).Cells("到货数量").Value) * CDec(DGV.Rows(I).Cells("单品重量").Value)
+                        End If
                     End If
 
                 End If

@@ -537,10 +537,12 @@ Namespace lanrinia.Tests
         End Sub
 
         <Fact>
-        Public Sub Production_Arrival_Totals_The_Weight_Of_Its_Lines()
+        Public Sub Arrival_Notes_Total_The_Weight_Of_Their_Lines()
             CNmain.RunSql("update 产品信息 set 单品重量=1.5 where 产品编号='P1'")
             Dim Dh As String = Save(New frmyw_scrkdhd(True), Two(2, 3))
             Assert.Equal(3D, CDec(CNmain.GetOneData("select 合计重量 from 业务单据 where 业务类型='生产到货单' and 单据编号='" & Dh & "'")))
+            Dh = Save(New frmyw_cgdhd(True), Two(2, 3))
+            Assert.Equal(3D, CDec(CNmain.GetOneData("select 合计重量 from 业务单据 where 业务类型='采购到货单' and 单据编号='" & Dh & "'")))
         End Sub
 
         <Fact>
